@@ -1,0 +1,219 @@
+Option Strict Off
+Option Explicit On
+
+Imports stdole
+Partial Public Class FrmJs
+	Inherits System.Windows.Forms.Form
+	
+	Private Sub OpenMsgCltc(Optional ByRef iFlag As Short = 0)
+		Dim rgCl As C1.Win.C1FlexGrid.CellRange
+		Dim iCol As Integer
+        Dim slBh As Integer
+        Dim fClSl As Single
+        Dim sCLMC As String
+        Dim sDW As String
+		
+		' Bit 1 of iFlag rebuilds the material grid; the source grid below is rebuilt on every
+		' call.
+		If iFlag And &H1 Then
+            With msgCl
+                ' Two fixed header rows, one data row (row 2) and the total row (row 3).
+                .Rows.Count = 4
+                '构造标题
+                .Rows.Fixed = 2
+                .Cols.Count = 13
+                .Cols(11).Visible = False
+                .Cols(12).Visible = False
+                ' Column letters run from "A" (code 65), so columns 1 to 12 get A to L, including
+                ' the two hidden ones.
+                slBh = 65
+                For iCol = 1 To .Cols.Count - 1
+                    .Item(0, iCol) = Chr(slBh)
+                    slBh = slBh + 1
+                Next
+                ' Centres only the visible header area, columns 1 to 11 across both header rows.
+                rgCl = .GetCellRange(0, 1, 1, 11)
+                rgCl.StyleNew.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
+                .Cols(1).ComboList = " |汇总|调差|汇总调差"
+                msgCl.Item(1, 1) = "状态"
+                .Cols(1).DataType = GetType(System.String)
+                msgCl.Item(1, 2) = "材料名称"
+                .Cols(2).DataType = GetType(System.String)
+                msgCl.Item(1, 3) = "单位"
+                .Cols(3).DataType = GetType(System.String)
+                msgCl.Item(1, 4) = "单价"
+                .Cols(4).DataType = GetType(System.Double)
+                .Cols(4).Format = "0.00"
+                msgCl.Item(1, 5) = "数量"
+                .Cols(5).DataType = GetType(System.Double)
+                .Cols(5).Format = "0.000"
+                msgCl.Item(1, 6) = "市场价"
+                .Cols(6).DataType = GetType(System.Double)
+                .Cols(6).Format = "0.00"
+                msgCl.Item(1, 7) = "差价"
+                .Cols(7).DataType = GetType(System.Double)
+                .Cols(7).Format = "0.00"
+                msgCl.Item(1, 8) = "合计"
+                .Cols(8).DataType = GetType(System.Double)
+                .Cols(8).Format = "0.00"
+                msgCl.Item(1, 9) = "备注"
+                .Cols(9).DataType = GetType(System.String)
+                msgCl.Item(1, 10) = "分类"
+                .Cols(10).DataType = GetType(System.String)
+                '总计行
+                msgCl.Item(3, 2) = "  总  计"
+                ' UserData 2 tags row 3 as the total row.
+                .Rows(3).UserData = 2
+                ' Only status, market price and notes (columns 1, 6 and 9) are left editable; the
+                ' other values are filled in or derived.
+                .Cols(2).AllowEditing = False
+                .Cols(3).AllowEditing = False
+                .Cols(4).AllowEditing = False
+                .Cols(5).AllowEditing = False
+                .Cols(7).AllowEditing = False
+                .Cols(8).AllowEditing = False
+                .Cols(10).AllowEditing = False
+                ReDim msAllCL(0)
+                ' Starts one before the first data row, here 2 - 1 = 1.
+                miClID = msgCl.Rows.Fixed - 1
+                '编号
+                mFlexGrid.CreateNum(msgCl, 1)
+            End With
+        End If
+
+        ' A single header row here, so the data starts at row 1.
+        With fgLy
+            .Rows.Count = 2
+            .Cols.Count = 6
+
+            fgLy.Item(0, 1) = "定额编号"
+            .Cols(1).DataType = GetType(System.String)
+            fgLy.Item(0, 2) = "项目名称"
+            .Cols(2).DataType = GetType(System.String)
+            fgLy.Item(0, 3) = "主单位"
+            .Cols(3).DataType = GetType(System.String)
+            fgLy.Item(0, 4) = "工程量"
+            .Cols(4).DataType = GetType(System.Double)
+            .Cols(4).Format = "0.000"
+            fgLy.Item(0, 5) = "数量"
+            .Cols(5).DataType = GetType(System.Double)
+            .Cols(5).Format = "0.000"
+
+            rgCl = .GetCellRange(0, 1, 0, 5)
+            rgCl.StyleNew.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
+        End With
+
+    End Sub
+
+    Private Sub OpenMsgFyqd(Optional ByRef iFlag As Short = 0)
+        Dim rgCl As C1.Win.C1FlexGrid.CellRange
+        Dim iCol As Integer
+        Dim slBh As Integer
+
+        ' Bit 2 of iFlag rebuilds the fee list; it is independent of bit 1.
+        If iFlag And &H2 Then
+            With msgFy
+                '构造标题
+                .Rows.Count = 3
+                .Rows.Fixed = 2
+                .Cols.Count = 7
+                ' Column 6 is hidden but still gets the letter F from the loop.
+                .Cols(6).Visible = False
+                slBh = 65
+                For iCol = 1 To .Cols.Count - 1
+                    .Item(0, iCol) = Chr(slBh)
+                    If iCol < 4 Then .Cols(iCol).TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
+                    slBh = slBh + 1
+                Next
+                rgCl = .GetCellRange(0, 1, 1, 5)
+                rgCl.StyleNew.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
+                msgFy.Item(1, 1) = "序号"
+                .Cols(1).DataType = GetType(System.Int64)
+                msgFy.Item(1, 2) = "费用名称"
+                .Cols(2).DataType = GetType(System.String)
+                msgFy.Item(1, 3) = "计算公式"
+                .Cols(3).DataType = GetType(System.String)
+                msgFy.Item(1, 4) = "费率（%）"
+                .Cols(4).DataType = GetType(System.Double)
+                .Cols(4).Format = "0.000"
+                msgFy.Item(1, 5) = "费用金额（元）"
+                .Cols(5).DataType = GetType(System.Double)
+                .Cols(5).Format = "0.00"
+                ' Only the rate column stays editable; the number, name, formula and amount are
+                ' read-only.
+                For iCol = 1 To 5
+                    If iCol <> 4 Then .Cols(iCol).AllowEditing = False
+                Next
+            End With
+        End If
+    End Sub
+
+    Private Sub OpenMsgZB(Optional ByRef iFlag As Short = 0)
+
+        Dim iRow As Integer
+        Dim iCol As Integer
+
+        ' Uses the same bit 1 as the material grid, so both are rebuilt together.
+        If iFlag And &H1 Then
+            With msgZb
+                .Rows.Count = 7
+                .Cols.Count = 2
+                iCol = 65
+                iRow = .Cols.Count - 1
+                .Item(0, iRow) = Chr(iCol)
+                .Cols(iRow).TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
+                msgZb.Item(1, 0) = "施工图号"
+                msgZb.Item(2, 0) = "合    同"
+                msgZb.Item(3, 0) = "使用定额"
+                msgZb.Item(4, 0) = "材料价格"
+                msgZb.Item(5, 0) = "其    它"
+                msgZb.Item(6, 0) = "说明"
+                .Cols(1).TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter
+                ' The notes row is made 15 times the height of a normal row.
+                .Rows(6).Height = .Rows(1).Height * 15
+            End With
+        End If
+
+    End Sub
+
+    Private Sub ReadLSTX()
+        Dim tSub As Integer
+        Dim tCol As Integer
+        Dim tStr() As String
+        Dim tStrA() As String
+        Dim tCount As Integer
+        tStrA = gData.OpenQuery("select Sub.DekName from Sub", "|")
+        ' Starts at index 1, so element 0 of the query result is never read.
+        For tSub = 1 To tStrA.Length - 1
+            tStr = PublicFunc.Split(tStrA(tSub), ",", -1, CompareMethod.Binary)
+            If tStr.Length > 0 Then
+                ' Each matched record fills a fixed slot of msLSTX: 0 for steel, 1 for fir logs, 2
+                ' for cement. It needs at least four comma-separated fields and a msLSTX of at
+                ' least 3 by 4.
+                Select Case tStr(0)
+                    Case "临时设施摊销钢材"
+                        For tCol = 0 To 3
+                            msLSTX(0, tCol) = tStr(tCol)
+                        Next
+                        tCount = tCount + 1
+                    Case "临时设施摊销杉原木"
+                        For tCol = 0 To 3
+                            msLSTX(1, tCol) = tStr(tCol)
+                        Next
+                        tCount = tCount + 1
+                    Case "临时设施摊销水泥"
+                        For tCol = 0 To 3
+                            msLSTX(2, tCol) = tStr(tCol)
+                        Next
+                        tCount = tCount + 1
+                End Select
+            End If
+            ' Counts matches, not distinct names, so a repeated name also counts toward the three
+            ' that end the scan.
+            If tCount = 3 Then
+                Exit For
+            End If
+        Next
+    End Sub
+
+End Class
