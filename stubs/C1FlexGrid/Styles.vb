@@ -137,6 +137,13 @@ Public Class CellStyle
         Return s.ToString()
     End Function
 
+    ''' <summary>Takes the settings of a string BuildString wrote (the saved calculation).</summary>
+    Public Function ParseString(text As String) As Boolean
+        Parse(text)
+        Changed()
+        Return True
+    End Function
+
     ''' <summary>Reads "Name:value;" pairs as BuildString writes them.</summary>
     Friend Sub Parse(text As String)
         For Each item In text.Split(";"c)
