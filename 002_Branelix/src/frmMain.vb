@@ -85,8 +85,11 @@ Public Class frmMain
         End If
         Select Case item.Name
             Case S_mnuFileNew
-                ' New frmNewWork (miType 0).ShowDialog, then the new project opens as in OpenFile:
-                ' joined by issue 8 (frmNewWork needs the calculation window FrmJs).
+                ' frmNewWork writes the project file; Cancel leaves Prog1 without a name.
+                Dim frmNew As New frmNewWork
+                frmNew.miType = 0
+                frmNew.ShowDialog()
+                If Prog1.Name <> "" Then OpenFile(Prog1.Name & ".JZP")
             Case S_mnuFileNewSheet
                 ' LoadNewD(New frmSheet, "", 4): joined by issue 9 (sheets).
             Case S_mnuFileOpen
@@ -94,19 +97,27 @@ Public Class frmMain
             Case S_mnuFileClose
                 If Not ActiveMdiChild Is Nothing Then ActiveMdiChild.Close()
             Case S_mnuFileSave
-                ' FrmJs.WriteData(1) or frmSheet.SaveSheet(1) of the active window: joined by
-                ' issues 8 and 9.
+                ' frmSheet.SaveSheet(1) of the active window: joined by issue 9.
+                If TypeOf ActiveMdiChild Is FrmJs Then CType(ActiveMdiChild, FrmJs).WriteData(1)
             Case S_mnuFileSaveAs
                 ' frmSheet.SaveSheet(2) of the active window: joined by issue 9.
             Case S_mnuFileSaveAll
-                ' WriteData(1) or SaveSheet(1) of every window in colForms: joined by issues 8 and 9.
+                ' SaveSheet(1) of every sheet in colForms: joined by issue 9.
+                Dim i As Integer
+                For i = 1 To colForms.Count
+                    If TypeOf colForms(i) Is FrmJs Then CType(colForms(i), FrmJs).WriteData(1)
+                Next
             Case S_mnuFilePageSetup
-                ' New frmPageSettings(msgPrintersetting, msgPageSetting) of the active FrmJs:
-                ' joined by issue 8.
+                If TypeOf ActiveMdiChild Is FrmJs Then
+                    With CType(ActiveMdiChild, FrmJs)
+                        Dim frmPage As New frmPageSettings(.msgPrintersetting, .msgPageSetting)
+                        frmPage.ShowDialog()
+                    End With
+                End If
             Case S_mnuFilePrintView, S_tbbPrintView
-                ' FrmJs.PrintOut("", 1) of the active window: joined by issue 8.
+                If TypeOf ActiveMdiChild Is FrmJs Then CType(ActiveMdiChild, FrmJs).PrintOut("", 1)
             Case S_mnuFilePrint, S_tbbPrint
-                ' FrmJs.PrintOut("", 0) of the active window: joined by issue 8.
+                If TypeOf ActiveMdiChild Is FrmJs Then CType(ActiveMdiChild, FrmJs).PrintOut("", 0)
             Case S_mnuFileExit
                 Me.Close()
             Case S_mnuEditCut, S_mnuEditCopy, S_mnuEditPaste
@@ -116,15 +127,19 @@ Public Class frmMain
             Case S_mnuDeAdd
                 ' The quota library in gData, then LoadNewD(New frmAdd, key, 3): joined by issue 10.
             Case S_mnuDeTzxs
-                ' FrmJs.Tzxs(-1) of the active window: joined by issue 8.
+                If TypeOf ActiveMdiChild Is FrmJs Then CType(ActiveMdiChild, FrmJs).Tzxs(-1)
             Case S_mnuDeGcxx
-                ' New frmNewWork with miType = 1 (project properties): joined by issue 8.
+                ' Project properties of the open project.
+                Dim frmGc As New frmNewWork
+                frmGc.miType = 1
+                frmGc.ShowDialog()
             Case S_mnuDeSetH, S_mnuDeSetW
-                ' mFlexGrid.SetRowHeight / SetColWidth of the focused grid: joined with mFlexGrid.vb,
-                ' which waits for frmSetWorH (issue 8).
+                Dim g As C1FlexGrid = ActiveGrid()
+                If g Is Nothing Then Exit Sub
+                If item.Name = S_mnuDeSetH Then SetRowHeight(g) Else SetColWidth(g)
             Case S_mnuToolOption
-                ' New frmOptions().ShowDialog(): frmOptions restyles the grids of FrmJs, so it
-                ' comes in with the calculation window (issue 8), its own issue being 11.
+                Dim frmOpt As New frmOptions
+                frmOpt.ShowDialog()
             Case S_mnuWindowCascade
                 Me.LayoutMdi(MdiLayout.Cascade)
             Case S_mnuWindowTileHorizontal
@@ -139,10 +154,10 @@ Public Class frmMain
                     S_tbbTop, S_tbbCent1, S_tbbBottom, S_tbbColor, S_tbbBackColor
                 FormatCommand(item.Name)
             Case S_cboLocate
-                ' FrmJs.FindLocate(cboLocate.ControlText) of the active window: joined by issue 8.
+                If TypeOf ActiveMdiChild Is FrmJs Then CType(ActiveMdiChild, FrmJs).FindLocate(cboLocate.ControlText)
             Case S_cboText
-                ' Writes cboText.ControlText into the current cell of the active FrmJs grid: joined
-                ' by issue 8.
+                Dim g As C1FlexGrid = ActiveGrid()
+                If g IsNot Nothing AndAlso ActiveKind() = FormType.Js Then SetCell(g, g.Row, g.Col, cboText.ControlText)
             Case S_tbbDataAction
                 gbMsgDataAction = Not gbMsgDataAction
                 ShowDataAction()
@@ -181,8 +196,14 @@ Public Class frmMain
     Public Sub OpenFile(ByVal sPath As String)
         Select Case GetFileType(sPath)
             Case 3
-                ' A project (.jzp): Prog1.LoadWork, its quota library in gData, then
-                ' LoadNewD(New FrmJs, key, 2): joined by issue 8 (the calculation window).
+                ' One project at a time: Prog1 is a single global.
+                If giJsNum > 0 Then
+                    MsgBox("请先关闭当前工程！", MsgBoxStyle.Exclamation)
+                    Exit Sub
+                End If
+                If Prog1.LoadWork(sPath) <> 0 Then Exit Sub
+                If Not OpenLibrary(Prog1.DEKpathName) Then Exit Sub
+                OpenJs()
             Case 4
                 ' A sheet (.sht): LoadNewD(New frmSheet, sPath, 4), then OpenSheet(sPath): joined
                 ' by issue 9.
@@ -191,6 +212,57 @@ Public Class frmMain
                 ' issue 10.
         End Select
     End Sub
+
+    ''' <summary>
+    ''' Opens the quota library in gData. Any answer of DataADO.OpenDE but 0 gives a message and
+    ''' stops; 2 is the library's own check refusing it.
+    ''' </summary>
+    Private Function OpenLibrary(ByVal sPath As String) As Boolean
+        Dim iRet As Integer
+        gData = New DataADO
+        gData.DataBaseName = sPath
+        iRet = gData.OpenDE(sPath)
+        If iRet = 2 Then MsgBox("定额库 " & sPath & " 未通过检查，不能打开！", MsgBoxStyle.Exclamation)
+        OpenLibrary = (iRet = 0)
+    End Function
+
+    ''' <summary>
+    ''' What follows the library's check for a project: the library's table sets, then the
+    ''' calculation window on the project's set (Prog1.TableName, else the first set, kept in the
+    ''' project), which takes the set's key from its caption.
+    ''' </summary>
+    Public Sub OpenJs()
+        Dim sKey As String = Prog1.TableName
+        Dim tn As DeTableName = Nothing
+        gData.LoadTables()
+        Try
+            If sKey <> "" Then tn = gData.Tables(sKey)
+        Catch
+        End Try
+        If tn Is Nothing Then
+            sKey = Mid(gData.Tables(1).DeTable, 3)
+            Prog1.TableName = sKey
+        End If
+        If LoadNewD(New FrmJs, sKey, FormType.Js) = 0 Then Exit Sub
+        Prog1.JsFormIndex = colForms.Count
+        toolbarJs.Visible = True
+        mnuFileNew.Enabled = False
+        contDeCl.SubItems(S_tbbClZH).Enabled = gData.FuLuTableFlag
+        AddMRU(Prog1.Name & ".JZP")
+    End Sub
+
+    ''' <summary>
+    ''' The grid of the active window: the calculation window's grid of its tab, or the focused grid.
+    ''' </summary>
+    Private Function ActiveGrid() As C1FlexGrid
+        If TypeOf ActiveMdiChild Is FrmJs Then
+            With CType(ActiveMdiChild, FrmJs)
+                ActiveGrid = .msgDisp(.miSSTab)
+            End With
+        Else
+            ActiveGrid = TryCast(FocusedControl(), C1FlexGrid)
+        End If
+    End Function
 
     ''' <summary>
     ''' The control with the focus in the active window, inside nested containers.
@@ -207,8 +279,7 @@ Public Class frmMain
     ''' Cut, Copy and Paste on the focused text box or grid. On a grid Copy puts its Clip (the
     ''' selection, tabs between columns) on the clipboard, as Ctrl+C does; Paste writes the
     ''' clipboard's text into the editable cells from the cursor on, Cut copies and empties the
-    ''' editable cells of the selection. In a calculation window Cut and Paste must go through its
-    ''' editing, which recalculates: joined by issue 8.
+    ''' editable cells of the selection. In a calculation window they go through its editing (SetCell).
     ''' </summary>
     Private Sub EditCommand(ByVal sCmd As String)
         Dim c As Control = FocusedControl()
@@ -225,11 +296,11 @@ Public Class frmMain
             Dim g As C1FlexGrid = c
             Dim r, k As Integer
             If sCmd <> S_mnuEditPaste Then Clipboard.SetDataObject(g.Clip)
-            If sCmd = S_mnuEditCopy Or ActiveKind() = FormType.Js Then Exit Sub
+            If sCmd = S_mnuEditCopy Then Exit Sub
             If sCmd = S_mnuEditCut Then
                 For r = Math.Min(g.Row, g.RowSel) To Math.Max(g.Row, g.RowSel)
                     For k = Math.Min(g.Col, g.ColSel) To Math.Max(g.Col, g.ColSel)
-                        If CellEditable(g, r, k) Then g(r, k) = Nothing
+                        If CellEditable(g, r, k) Then SetCell(g, r, k, "")
                     Next
                 Next
             Else
@@ -238,11 +309,27 @@ Public Class frmMain
                 For r = 0 To UBound(sRows)
                     sCells = Split(sRows(r), vbTab)
                     For k = 0 To UBound(sCells)
-                        If CellEditable(g, g.Row + r, g.Col + k) Then g(g.Row + r, g.Col + k) = sCells(k)
+                        If CellEditable(g, g.Row + r, g.Col + k) Then SetCell(g, g.Row + r, g.Col + k, sCells(k))
                     Next
                 Next
             End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes a cell. In a calculation window it goes through the grid's editing, so the window
+    ''' checks and recalculates as for typing.
+    ''' </summary>
+    Private Sub SetCell(ByVal g As C1FlexGrid, ByVal r As Integer, ByVal k As Integer, ByVal sText As String)
+        If ActiveKind() <> FormType.Js Then
+            If sText = "" Then g(r, k) = Nothing Else g(r, k) = sText
+            Exit Sub
+        End If
+        g.Select(r, k)
+        g.StartEditing()
+        If g.Editor Is Nothing Then Exit Sub
+        g.Editor.Text = sText
+        g.FinishEditing()
     End Sub
 
     Private Function CellEditable(ByVal g As C1FlexGrid, ByVal r As Integer, ByVal k As Integer) As Boolean

@@ -1093,6 +1093,11 @@ Public Class C1FlexGrid
         BeginEdit(Nothing)
     End Sub
 
+    ''' <summary>Commits the open editor as Enter does, without moving; False when none was open.</summary>
+    Public Function FinishEditing() As Boolean
+        Return FinishEdit(True)
+    End Function
+
     Private Function BeginEdit(first As Char?) As Boolean
         Dim r = mRow, c = mCol
         If mEditor IsNot Nothing OrElse Not AllowEditing Then Return False
