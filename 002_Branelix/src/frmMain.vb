@@ -125,7 +125,8 @@ Public Class frmMain
             Case S_mnuEditFont
                 EditFont()
             Case S_mnuDeAdd
-                ' The quota library in gData, then LoadNewD(New frmAdd, key, 3): joined by issue 10.
+                ' The quota library in gData (OpenDE, and LoadTables when it answers 0), then
+                ' LoadNewD(New frmAdd, key, 3): joined by issue 10.
             Case S_mnuDeTzxs
                 If TypeOf ActiveMdiChild Is FrmJs Then CType(ActiveMdiChild, FrmJs).Tzxs(-1)
             Case S_mnuDeGcxx
@@ -208,8 +209,8 @@ Public Class frmMain
                 ' A sheet (.sht): LoadNewD(New frmSheet, sPath, 4), then OpenSheet(sPath): joined
                 ' by issue 9.
             Case 2
-                ' A quota library (.mdb): gData, then LoadNewD(New frmAdd, key, 3): joined by
-                ' issue 10.
+                ' A quota library (.mdb): gData (OpenDE, and LoadTables when it answers 0), then
+                ' LoadNewD(New frmAdd, key, 3): joined by issue 10.
         End Select
     End Sub
 
