@@ -65,20 +65,122 @@ Public Class CalcWindowTest
         Application.DoEvents()
     End Sub
 
-    <Fact>
-    Public Sub AQuotaCodeAndItsQuantityGiveTheTotals()
+    ''' <summary>Answers the next modal dialog of type T as the user would, once it is shown.</summary>
+    Private Sub Answer(Of T As Form)(ByVal answer As Action(Of T))
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms
+                                    If TypeOf f Is T Then
+                                        tm.Stop()
+                                        answer(CType(f, T))
+                                        Exit Sub
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+    End Sub
+
+    ''' <summary>A new project opened on the sample library with quota 1D0001 (unit 10m3) typed in.</summary>
+    Private Sub OpenWithQuota(ByVal sQuantity As String)
         NewProject("p1")
         OpenProject(Prog1.Name & ".JZP")
-        Dim de As C1FlexGrid = mJs.msgDe
-        TypeIn(de, 2, 1, "1d1")
-        TypeIn(de, 3, 4, "25")
-        Dim s As String = ""
-        For r As Integer = 0 To de.Rows.Count - 1
-            For c As Integer = 0 To 14
-                s &= CStr(de(r, c)) & "|"
-            Next
-            s &= vbLf
-        Next
-        Console.WriteLine(s)
+        TypeIn(mJs.msgDe, 2, 1, "1d1")
+        TypeIn(mJs.msgDe, 3, 4, sQuantity)
     End Sub
+
+    <Fact>
+    Public Sub ANewProjectOpensOnItsLibrarysTableSet()
+        NewProject("p1")
+        Assert.True(File.Exists(Path.Combine(mDir, "work", "p1.JZP")))
+        OpenProject(Path.Combine(mDir, "work", "p1.JZP"))
+        Assert.Equal("JZ (计算) - p1", mJs.Text)
+        Assert.Equal("JZ", Prog1.TableName)
+        Assert.True(frmM.DotNetBar1.Bars("toolbarJs").Visible)
+        Assert.False(frmM.DotNetBar1.Items("mnuFileNew").Enabled)
+        Assert.True(frmM.DotNetBar1.ContextMenus("contDeCl").SubItems("tbbClZH").Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub AQuotaCodeAndItsQuantityGiveTheTotals()
+        OpenWithQuota("25")
+        With mJs.msgDe
+            ' 1d1 is 1D0001 in section D; 25 m3 is 2.5 of its unit 10m3.
+            Assert.Equal({"1D0001", "M5水泥砂浆砌砖基础", "10m3"}, {.Item(3, 1), .Item(3, 2), .Item(3, 3)})
+            Assert.Equal(2.5, .Item(3, 4))
+            Dim iLast As Integer = .Rows.Count - 1
+            Assert.Equal({4282.0, 900.0, 3333.25, 48.75}, {.Item(iLast, 9), .Item(iLast, 10), .Item(iLast, 11), .Item(iLast, 12)})
+        End With
+        ' Its materials, by the quantity.
+        Assert.Equal("标准砖", mJs.msgCl(3, 2))
+        Assert.Equal(13.1, mJs.msgCl(3, 5), 6)
+    End Sub
+
+    <Fact>
+    Public Sub AFormulaQuantityIsComputed()
+        OpenWithQuota("25")
+        TypeIn(mJs.msgDe, 3, 4, "=2*3.5")
+        Assert.Equal(0.7, mJs.msgDe(3, 4), 6)
+        Assert.Equal(1198.96, mJs.msgDe(mJs.msgDe.Rows.Count - 1, 9), 6)
+    End Sub
+
+    <Fact>
+    Public Sub AMaterialAddedToAQuotaJoinsTheMaterials()
+        OpenWithQuota("25")
+        mJs.msgDe.Select(3, 1)
+        Answer(Of FrmAddCl)(Sub(f)
+                                f.txtName.Text = "防水粉"
+                                f.txtDw.Text = "kg"
+                                f.txtDj.Text = "4"
+                                f.txtSl.Text = "10"
+                                f.cmdOK.PerformClick()
+                            End Sub)
+        mJs.ExecuteCommand("tbbAddCl", Nothing)
+        Dim r As Integer
+        For r = 2 To mJs.msgCl.Rows.Count - 1
+            If mJs.msgCl(r, 2) = "防水粉" Then Exit For
+        Next
+        Assert.Equal("kg", mJs.msgCl(r, 3))
+        ' The quantity is the row's; its cost, 4 × 10, joins the quota's materials.
+        Assert.Equal(10.0, mJs.msgCl(r, 5), 6)
+        Assert.Equal(3333.25 + 40, mJs.msgDe(mJs.msgDe.Rows.Count - 1, 11), 6)
+    End Sub
+
+    <Fact>
+    Public Sub TheFeeSheetFollowsTheRates()
+        OpenWithQuota("25")
+        With mJs.msgFy
+            ' 建筑工程 三类 三级取费: 直接费 4282, 其它直接费 3 %, 临时设施费 2 %, 利润 4 % of rows 1-3.
+            Assert.Equal({4282.0, 128.46, 85.64}, {.Item(2, 5), .Item(3, 5), .Item(4, 5)})
+            Assert.Equal(4675.944, .Item(6, 5), 6)
+            mJs.TabJs.SelectedIndex = 2
+            TypeIn(mJs.msgFy, 3, 4, "5")
+            Assert.Equal(214.1, .Item(3, 5), 6)
+            Assert.Equal((4282 + 214.1 + 85.64) * 1.04, .Item(6, 5), 6)
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub ASavedCalculationReopensWithItsGrids()
+        OpenWithQuota("25")
+        Dim sBefore() As String = GridTexts()
+        Assert.Equal(0S, mJs.WriteData(1))
+        mJs.Close()
+        Application.DoEvents()
+        Assert.Equal(0, colForms.Count)
+        OpenProject(Prog1.Name & ".JZP")
+        Assert.Equal(sBefore, GridTexts())
+    End Sub
+
+    ''' <summary>Every cell of the four grids as text.</summary>
+    Private Function GridTexts() As String()
+        Dim s As New List(Of String)
+        For Each g As C1FlexGrid In mJs.msgDisp
+            For r As Integer = 0 To g.Rows.Count - 1
+                For c As Integer = 0 To g.Cols.Count - 1
+                    s.Add(r & "," & c & "=" & CStr(g(r, c)))
+                Next
+            Next
+        Next
+        Return s.ToArray()
+    End Function
 End Class

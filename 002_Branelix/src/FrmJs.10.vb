@@ -63,7 +63,7 @@ Partial Public Class FrmJs
         mbValueChange = False
         ' An unchanged value sets mbValueChange, which stops AfterEdit from arming the
         ' AfterSelChange work.
-        If dga(e.Row, e.Col) = dga.Editor.Text Then
+        If CStr(dga(e.Row, e.Col)) = dga.Editor.Text Then
             mbValueChange = True
             Exit Sub
         End If
@@ -113,7 +113,7 @@ Partial Public Class FrmJs
     End Sub
     Private Sub msgFy_StartEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles msgFy.StartEdit
 
-        If msgFy(e.Row, e.Col) = "" Then
+        If CStr(msgFy(e.Row, e.Col)) = "" Then
             e.Cancel = True
             Exit Sub
         End If
