@@ -213,7 +213,7 @@ Partial Public Class FrmJs
             frm.mData = sData
             frm.ShowDialog()
             If msData <> "取消" Then
-                sTmp = Split(msData, vbTab)
+                sTmp = Strings.Split(msData, vbTab)
                 For i = 1 To .Cols.Count - 1
                     .Item(lRow, i) = sTmp(i - 1)
                 Next
@@ -459,7 +459,7 @@ Partial Public Class FrmJs
                 ' in later records still point at the rows they were built against; walking
                 ' backwards keeps removals from shifting rows not yet checked.
                 For i = .Rows.Count - 1 To 1 Step -1
-                    If .Item(i, 0) = "-" Then .Rows.Remove(i)
+                    If CStr(.Item(i, 0)) = "-" Then .Rows.Remove(i)
                 Next
             End With
 
