@@ -111,7 +111,7 @@ Friend Class frmOptions
             gsNewClScj = ""
         End If
         If chkNewSCJforFile.CheckState = CheckState.Checked Then
-            gsClScj = calcText1.Text
+            gsClScj = lblFileName.Text
         Else
             gsClScj = ""
         End If
@@ -199,6 +199,7 @@ Friend Class frmOptions
             FileOpen(I, gsPathName & "\user.ini", OpenMode.Output)
             PrintLine(I, nStr)
             FileClose(I)
+            gsUser = Split(nStr, ",")
         End If
 
         Me.Close()
@@ -245,6 +246,7 @@ Friend Class frmOptions
         If gsNewClScj <> "" Then chkNewSCJ.CheckState = 1
         If gsClScj <> "" Then
             chkNewSCJforFile.CheckState = 1
+            lblFileName.Text = gsClScj
         Else
             calcText1.Enabled = False
             calcCmd1.Enabled = False
