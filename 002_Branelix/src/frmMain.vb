@@ -125,8 +125,15 @@ Public Class frmMain
             Case S_mnuEditFont
                 EditFont()
             Case S_mnuDeAdd
-                ' The quota library in gData (OpenDE, and LoadTables when it answers 0), then
-                ' LoadNewD(New frmAdd, key, 3): joined by issue 10.
+                ' On the library the open windows use, else on one chosen in dek\ as File > Open does.
+                If giJsNum + giAddNum + giDisplayNum > 0 Then
+                    OpenAdd()
+                Else
+                    Dim dlg As New OpenFileDialog
+                    dlg.Filter = "定额库 (*.mdb)|*.mdb"
+                    dlg.InitialDirectory = gsPathName & "\dek"
+                    If dlg.ShowDialog(Me) = DialogResult.OK Then OpenFile(dlg.FileName)
+                End If
             Case S_mnuDeTzxs
                 If TypeOf ActiveMdiChild Is FrmJs Then CType(ActiveMdiChild, FrmJs).Tzxs(-1)
             Case S_mnuDeGcxx
@@ -209,8 +216,17 @@ Public Class frmMain
                 ' A sheet (.sht): LoadNewD(New frmSheet, sPath, 4), then OpenSheet(sPath): joined
                 ' by issue 9.
             Case 2
-                ' A quota library (.mdb): gData (OpenDE, and LoadTables when it answers 0), then
-                ' LoadNewD(New frmAdd, key, 3): joined by issue 10.
+                ' gData is single: while windows use a library, only that one is opened again.
+                If giJsNum + giAddNum + giDisplayNum > 0 Then
+                    If StrComp(Replace(sPath, "\", "/"), Replace(gData.DataBaseName, "\", "/"), CompareMethod.Text) <> 0 Then
+                        MsgBox("请先关闭使用定额库 " & gData.DataBaseName & " 的窗口！", MsgBoxStyle.Exclamation)
+                        Exit Sub
+                    End If
+                ElseIf Not OpenLibrary(sPath) Then
+                    Exit Sub
+                End If
+                OpenAdd()
+                AddMRU(sPath)
         End Select
     End Sub
 
@@ -250,6 +266,19 @@ Public Class frmMain
         mnuFileNew.Enabled = False
         contDeCl.SubItems(S_tbbClZH).Enabled = gData.FuLuTableFlag
         AddMRU(Prog1.Name & ".JZP")
+    End Sub
+
+    ''' <summary>
+    ''' What follows the library's check for adding quota: the library's table sets, then the
+    ''' add-quota window on the project's set while a calculation is open, else on the first set.
+    ''' The window takes the set's key from its caption and hides toolbarJs itself.
+    ''' </summary>
+    Public Sub OpenAdd()
+        Dim sKey As String = ""
+        gData.LoadTables()
+        If giJsNum > 0 Then sKey = Prog1.TableName
+        If sKey = "" Then sKey = Mid(gData.Tables(1).DeTable, 3)
+        LoadNewD(New frmAdd, sKey, FormType.Add)
     End Sub
 
     ''' <summary>
