@@ -1068,14 +1068,16 @@ ErrorHandler:
                         rTemp.Item("lx") = rowN
                         .Rows.Add(rTemp)
                     End With
-                    ' Must equal the auto-increment value the new CL row received from the seed
-                    ' set in OpenTable. mlClID is advanced only after the CL update succeeds.
-                    clID = mlClID + 1
+                    ' The auto-increment value the new CL row received from the seed set in
+                    ' OpenTable.
+                    clID = rTemp.Item("clid")
                 End If
                 '添加数据
                 With mDataSet.Tables("DATA")
                     rTemp = .NewRow
-                    rTemp.Item("debh") = txtDebh.Text
+                    ' The code of the row AddNewDe saved, the last of DE: by now its box is cleared or
+                    ' refilled for the next quota.
+                    rTemp.Item("debh") = mDataSet.Tables("DE").Rows(mDataSet.Tables("DE").Rows.Count - 1).Item("debh")
                     rTemp.Item("clID") = clID
                     rTemp.Item("Data") = msgCl.Item(inx, 4)
                     rowN = CInt(Val(msgCl.Item(inx, 5)))

@@ -1,0 +1,259 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports C1.Win.C1FlexGrid
+
+''' <summary>
+''' The add-quota window as the main window opens it on the sample library: the library's check
+''' refuses it (OpenDE answers 2), then the code that follows the check (OpenAdd) opens the window.
+''' </summary>
+Public Class QuotaEditorTest
+    Implements IDisposable
+
+    Private ReadOnly mDir As String = Path.Combine(Path.GetTempPath(), "add" & Guid.NewGuid().ToString("N"))
+    Private mAdd As frmAdd
+    Private mJs As FrmJs
+    ''' <summary>The captions of the message boxes closed by CloseMessageBoxes.</summary>
+    Private ReadOnly mMessages As New List(Of String)
+    ''' <summary>CloseMessageBoxes' timer, stopped with the test.</summary>
+    Private ReadOnly mTimer As New Timer With {.Interval = 50}
+
+    Public Sub New()
+        Directory.CreateDirectory(Path.Combine(mDir, "dek"))
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "dek", "sample.mdb"), Path.Combine(mDir, "dek", "sample.mdb"))
+        gsPathName = mDir
+        gsUser = Nothing
+        gbMsgDataAction = False
+        frmSp = Nothing
+        frmM = New frmMain()
+        MsgBar("")
+        frmM.Show()
+        Application.DoEvents()
+        ' The adding options at their defaults (the settings other tests saved aside): the boxes
+        ' cleared after each quota, no price checks.
+        giAddMode = 0 : giAddRow = 0 : giAddCljj = 0
+        gbAddJc = False : gbAddAutoDebh = False : gbAddClDj0 = False : gbAddDy = False
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mTimer.Dispose()
+        If mAdd IsNot Nothing AndAlso Not mAdd.IsDisposed Then mAdd.Close()
+        If mJs IsNot Nothing AndAlso Not mJs.IsDisposed Then
+            mJs.miWorkChange = 0
+            mJs.Close()
+        End If
+        gbAddJc = False     ' the main window saves the settings as it closes
+        frmM.Close()
+        frmM = Nothing
+        Directory.Delete(mDir, True)
+    End Sub
+
+    ''' <summary>Opens the sample library as File > Open on a .mdb does, from behind the library's check.</summary>
+    Private Sub OpenLibrary()
+        gData = New DataADO
+        gData.DataBaseName = Path.Combine(mDir, "dek", "sample.mdb")
+        Assert.Equal(2, gData.OpenDE(gData.DataBaseName))
+        frmM.OpenAdd()
+        mAdd = CType(colForms(colForms.Count), frmAdd)
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Enter in a box: its KeyDown, as a key press raises it (SendKeys reaches no window on Xvfb here).</summary>
+    Private Shared Sub PressEnter(ByVal box As TextBox)
+        box.Focus()
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, New Object() {New KeyEventArgs(Keys.Enter)})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>A quota typed into the boxes; Enter on the unit, the last box, ends it.</summary>
+    Private Sub TypeQuota(ByVal sDebh As String, ByVal sName As String, ByVal sJj As String, ByVal sFrg As String, ByVal sFcl As String, ByVal sFjx As String, ByVal sDw As String)
+        With mAdd
+            .txtDebh.Text = sDebh
+            .txtXmmc.Text = sName
+            .txtJJ.Text = sJj
+            .txtFrg.Text = sFrg
+            .txtFcl.Text = sFcl
+            .txtFjx.Text = sFjx
+            .txtDw.Text = sDw
+            PressEnter(.txtDw)
+        End With
+    End Sub
+
+    ''' <summary>A material of the quota: its type button, its boxes, Enter on the quantity.</summary>
+    Private Sub TypeMaterial(ByVal cmdType As Button, ByVal sName As String, ByVal sDw As String, ByVal sDj As String, ByVal sData As String)
+        With mAdd
+            cmdType.PerformClick()
+            .txtClName.Text = sName
+            .txtClDw.Text = sDw
+            .txtClDj.Text = sDj
+            .txtClData.Text = sData
+            PressEnter(.txtClData)
+        End With
+    End Sub
+
+    ''' <summary>Closes each message box once it is shown, as the user's OK does, and keeps its caption.</summary>
+    Private Sub CloseMessageBoxes()
+        AddHandler mTimer.Tick, Sub()
+                                For Each f As Form In Application.OpenForms
+                                    If f.Modal Then
+                                        mMessages.Add(f.Text)
+                                        f.Close()
+                                        Exit Sub
+                                    End If
+                                Next
+                            End Sub
+        mTimer.Start()
+    End Sub
+
+    ''' <summary>Clicks a command of the menu bar as the user does.</summary>
+    Private Sub ClickMenu(ByVal sName As String)
+        FindMenuItem(frmM.MainMenuStrip.Items, sName).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    Private Function FindMenuItem(ByVal items As ToolStripItemCollection, ByVal sName As String) As ToolStripItem
+        Dim found As ToolStripItem
+        For Each it As ToolStripItem In items
+            If it.Name = sName Then Return it
+            If TypeOf it Is ToolStripMenuItem Then
+                found = FindMenuItem(CType(it, ToolStripMenuItem).DropDownItems, sName)
+                If found IsNot Nothing Then Return found
+            End If
+        Next
+        Return Nothing
+    End Function
+
+    Private Function Count(ByVal sTable As String) As Integer
+        Return CInt(gData.OpenQuery("select count(*) from " & sTable)(0))
+    End Function
+
+    <Fact>
+    Public Sub TheLibraryIsListedAndMovingInTheQuotasShowsTheirMaterials()
+        OpenLibrary()
+        Assert.Equal("JZ (添加定额)", mAdd.Text)
+        Assert.False(frmM.DotNetBar1.Bars("toolbarJs").Visible)
+        Assert.Equal(3, CType(mAdd.dgDe.DataSource, DataTable).Rows.Count)
+        Assert.Equal(6, CType(mAdd.dgCl.DataSource, DataTable).Rows.Count)
+        ' It starts on the last quota, with its five materials and their quantities.
+        Assert.Equal("定额 1D0001 的材料及用量", mAdd.dgTheCl.CaptionText)
+        Assert.Equal(5, CType(mAdd.dgTheCl.DataSource, DataTable).Rows.Count)
+
+        mAdd.dgDe.CurrentCell = New DataGridCell(1, 0)
+        Application.DoEvents()
+        Assert.Equal({"1A0002", "人工回填土 夯填", "350", "100m3"}, {mAdd.txtDebh.Text, mAdd.txtXmmc.Text, mAdd.txtJJ.Text, mAdd.txtDw.Text})
+        Assert.Equal("定额 1A0002 的材料及用量", mAdd.dgTheCl.CaptionText)
+        Dim theCl As DataTable = mAdd.dgTheCl.DataSource
+        Assert.Equal({"综合工日", "电动打夯机"}, {theCl.Rows(0)("xmname"), theCl.Rows(1)("xmname")})
+        Assert.Equal({10.0, 2.0}, {theCl.Rows(0)("data"), theCl.Rows(1)("data")})
+    End Sub
+
+    <Fact>
+    Public Sub AQuotaAddedWithTwoMaterialsIsPricedInACalculation()
+        ' A calculation on the sample library is open; De > Add works on its library.
+        Dim frmNew As New frmNewWork
+        frmNew.miType = 0
+        frmNew.Show()
+        frmNew.txtName.Text = "p1"
+        frmNew.lstDE.SelectedIndex = 0
+        frmNew.cmdOK.PerformClick()
+        Assert.Equal(0, Prog1.LoadWork(Prog1.Name & ".JZP"))
+        gData = New DataADO
+        Assert.Equal(2, gData.OpenDE(Prog1.DEKpathName))
+        frmM.OpenJs()
+        mJs = CType(colForms(Prog1.JsFormIndex), FrmJs)
+        Dim library As DataADO = gData
+        ClickMenu("mnuDeAdd")
+        mAdd = CType(colForms(colForms.Count), frmAdd)
+        Assert.Same(library, gData)
+
+        ' Its base price is the sum of its parts; an existing material, then a new one.
+        TypeQuota("1d0002", "砖墙 防水", "1000", "300", "650", "50", "10m3")
+        Assert.True(mAdd.CmdClEnd.Enabled)
+        TypeMaterial(mAdd.cmdCl, "标准砖", "千块", "200", "3")
+        TypeMaterial(mAdd.cmdCl, "防水粉", "kg", "1", "50")
+        mAdd.CmdClEnd.PerformClick()
+        Application.DoEvents()
+        Assert.False(mAdd.CmdClEnd.Enabled)
+        Assert.Equal(7, Count("CLJZ"))
+
+        ' The calculation finds it by its code: the quota's prices, and both materials by the quantity.
+        Dim de As C1FlexGrid = mJs.msgDe
+        For Each t In {Tuple.Create(2, 1, "1d2"), Tuple.Create(3, 4, "20")}
+            de.Select(t.Item1, t.Item2)
+            de.StartEditing()
+            de.Editor.Text = t.Item3
+            de.FinishEditing()
+            de.Select(t.Item1 + 1, t.Item2)
+            Application.DoEvents()
+        Next
+        Assert.Equal({"1D0002", "砖墙 防水", "10m3"}, {de(3, 1), de(3, 2), de(3, 3)})
+        Assert.Equal({2.0, 1000.0, 2000.0}, {de(3, 4), de(3, 5), de(3, 9)})
+        Dim found As New Dictionary(Of String, Double)
+        For r As Integer = 2 To mJs.msgCl.Rows.Count - 1
+            If CStr(mJs.msgCl(r, 2)) <> "" Then found(mJs.msgCl(r, 2)) = mJs.msgCl(r, 5)
+        Next
+        Assert.Equal(6.0, found("标准砖"), 6)
+        Assert.Equal(100.0, found("防水粉"), 6)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingTheWindowFreesItsPlace()
+        OpenLibrary()
+        mAdd.Close()
+        Application.DoEvents()
+        Assert.Equal(0, giAddNum)
+        Assert.Equal(0, colForms.Count)
+        Assert.False(frmM.DotNetBar1.Items("mnuFileClose").Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub ABasePriceThatIsNotTheSumOfItsPartsIsRefused()
+        gbAddJc = True
+        OpenLibrary()
+        CloseMessageBoxes()
+        TypeQuota("1d0002", "砖墙 防水", "999", "300", "650", "50", "10m3")
+        Assert.Equal({"输入数据错误"}, mMessages)
+        ' Back to the base price; no material entry, nothing saved.
+        Assert.Same(mAdd.txtJJ, mAdd.ActiveControl)
+        Assert.False(mAdd.CmdClEnd.Enabled)
+        Assert.Equal(3, Count("DEJZ"))
+    End Sub
+
+    <Fact>
+    Public Sub AQuotaCodeTheLibraryHasIsRefused()
+        OpenLibrary()
+        CloseMessageBoxes()
+        With mAdd
+            .txtDebh.Text = "1A0001"
+            .txtXmmc.Text = "人工挖一般土方 二类土"
+            .txtDw.Text = "100m3"
+            .CmdNextDe.PerformClick()
+        End With
+        Application.DoEvents()
+        ' The library's error, then the window's own; the boxes stay for a correction.
+        Assert.Equal({"Branelix", "错误"}, mMessages)
+        Assert.Equal(3, Count("DEJZ"))
+        Assert.Equal(3, CType(mAdd.dgDe.DataSource, DataTable).Rows.Count)
+        Assert.Equal("1A0001", mAdd.txtDebh.Text)
+    End Sub
+
+    <Fact>
+    Public Sub OpeningALibraryFromTheFileMenuStopsAtItsCheck()
+        CloseMessageBoxes()
+        frmM.OpenFile(Path.Combine(mDir, "dek", "sample.mdb"))
+        Assert.Equal(1, mMessages.Count)
+        Assert.Equal(0, colForms.Count)
+        Assert.Equal(0, giAddNum)
+    End Sub
+
+    <Fact>
+    Public Sub AnotherLibraryIsNotOpenedWhileWindowsUseOne()
+        OpenLibrary()
+        Dim library As DataADO = gData
+        File.Copy(gData.DataBaseName, Path.Combine(mDir, "dek", "other.mdb"))
+        CloseMessageBoxes()
+        frmM.OpenFile(Path.Combine(mDir, "dek", "other.mdb"))
+        Assert.Equal(1, mMessages.Count)
+        Assert.Same(library, gData)
+        Assert.Equal(1, colForms.Count)
+    End Sub
+End Class
