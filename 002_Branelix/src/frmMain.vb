@@ -91,21 +91,23 @@ Public Class frmMain
                 frmNew.ShowDialog()
                 If Prog1.Name <> "" Then OpenFile(Prog1.Name & ".JZP")
             Case S_mnuFileNewSheet
-                ' LoadNewD(New frmSheet, "", 4): joined by issue 9 (sheets).
+                ' An untitled sheet ("表" & slot): its first save asks for a path.
+                LoadNewD(New frmSheet, "", FormType.Sheet)
             Case S_mnuFileOpen
                 OpenDialog()
             Case S_mnuFileClose
                 If Not ActiveMdiChild Is Nothing Then ActiveMdiChild.Close()
             Case S_mnuFileSave
-                ' frmSheet.SaveSheet(1) of the active window: joined by issue 9.
                 If TypeOf ActiveMdiChild Is FrmJs Then CType(ActiveMdiChild, FrmJs).WriteData(1)
+                If TypeOf ActiveMdiChild Is frmSheet Then CType(ActiveMdiChild, frmSheet).SaveSheet(1)
             Case S_mnuFileSaveAs
-                ' frmSheet.SaveSheet(2) of the active window: joined by issue 9.
+                ' A sheet only: SaveSheet(2) always asks for the path.
+                If TypeOf ActiveMdiChild Is frmSheet Then CType(ActiveMdiChild, frmSheet).SaveSheet(2)
             Case S_mnuFileSaveAll
-                ' SaveSheet(1) of every sheet in colForms: joined by issue 9.
                 Dim i As Integer
                 For i = 1 To colForms.Count
                     If TypeOf colForms(i) Is FrmJs Then CType(colForms(i), FrmJs).WriteData(1)
+                    If TypeOf colForms(i) Is frmSheet Then CType(colForms(i), frmSheet).SaveSheet(1)
                 Next
             Case S_mnuFilePageSetup
                 If TypeOf ActiveMdiChild Is FrmJs Then
@@ -206,8 +208,12 @@ Public Class frmMain
                 If Not OpenLibrary(Prog1.DEKpathName) Then Exit Sub
                 OpenJs()
             Case 4
-                ' A sheet (.sht): LoadNewD(New frmSheet, sPath, 4), then OpenSheet(sPath): joined
-                ' by issue 9.
+                ' The sheet's path is its caption, which SaveSheet writes back to. OpenSheet comes
+                ' after LoadNewD, whose Show runs frmSheet_Load (the sheet types).
+                Dim frmS As New frmSheet
+                If LoadNewD(frmS, sPath, FormType.Sheet) = 0 Then Exit Sub
+                frmS.OpenSheet(sPath)
+                AddMRU(sPath)
             Case 2
                 ' A quota library (.mdb): gData (OpenDE, and LoadTables when it answers 0), then
                 ' LoadNewD(New frmAdd, key, 3): joined by issue 10.
