@@ -18,9 +18,12 @@ Partial Public Class C1FlexGrid
         AddHandler doc.PrintPage, AddressOf PrintOnePage
         Try
             If (flags And 16) <> 0 Then
+                ' Mono's preview leaves its own controller on the document; later prints need theirs back.
+                Dim ctl = doc.PrintController
                 Using dlg As New PrintPreviewDialog With {.Document = doc}
                     dlg.ShowDialog()
                 End Using
+                doc.PrintController = ctl
             Else
                 doc.Print()
             End If
@@ -36,7 +39,33 @@ Partial Public Class C1FlexGrid
         PrintParameters.mPageNumber = 0
     End Sub
 
+    ''' <summary>
+    ''' Mono's printer graphics place text in points but lines and clips in page units (1/100 inch), so
+    ''' printed text lands 100/72 too far right and down, outside its cells' clips. On Mono a page
+    ''' for the printer (not the preview) is drawn on a 200 dpi bitmap, which then fills the page.
+    ''' </summary>
     Private Sub PrintOnePage(sender As Object, e As PrintPageEventArgs)
+        If Type.GetType("Mono.Runtime") Is Nothing OrElse PrintParameters.PrintDocument.PrintController.IsPreview Then
+            DrawPage(e)
+            Return
+        End If
+        Const k = 2
+        Dim pb = e.PageBounds
+        Using bmp As New Bitmap(pb.Width * k, pb.Height * k)
+            bmp.SetResolution(100, 100)
+            Using g = Graphics.FromImage(bmp)
+                g.Clear(Color.White)
+                g.PageUnit = GraphicsUnit.Pixel
+                g.ScaleTransform(k, k)
+                Dim pe As New PrintPageEventArgs(g, e.MarginBounds, pb, e.PageSettings)
+                DrawPage(pe)
+                e.HasMorePages = pe.HasMorePages
+            End Using
+            e.Graphics.DrawImage(bmp, New Rectangle(0, 0, pb.Width, pb.Height))
+        End Using
+    End Sub
+
+    Private Sub DrawPage(e As PrintPageEventArgs)
         Dim pp = PrintParameters
         If pp.Pages Is Nothing Then pp.Pages = PageBreaks(e.MarginBounds.Height)
         pp.mPageNumber += 1
