@@ -1,0 +1,351 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports C1.Win.C1FlexGrid
+
+''' <summary>
+''' Report templates (.sht): the sheet editor as the main window opens and saves it, the templates
+''' that ship beside the program, and a calculation's page setup, preview and print through them.
+''' </summary>
+Public Class SheetTest
+    Implements IDisposable
+
+    Private ReadOnly mDir As String = Path.Combine(Path.GetTempPath(), "sht" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly mSheetDir As String = Path.Combine(mDir, "sheet")
+    Private mJs As FrmJs
+
+    Public Sub New()
+        ' The program's folder: the sample library and the shipped sheets beside it.
+        Directory.CreateDirectory(Path.Combine(mDir, "dek"))
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "dek", "sample.mdb"), Path.Combine(mDir, "dek", "sample.mdb"))
+        Directory.CreateDirectory(mSheetDir)
+        For Each f As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sheet"), "*.sht")
+            File.Copy(f, Path.Combine(mSheetDir, Path.GetFileName(f)))
+        Next
+        gsPathName = mDir
+        gsUser = Nothing
+        ' The settings another test's main window kept name that test's folder.
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(ThisApp & "\" & ThisSet, False)
+        frmSp = Nothing
+        frmM = New frmMain()
+        MsgBar("")
+        frmM.Show()
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Do While colForms.Count > 0
+            Dim f As Form = CType(colForms(1), Form)
+            If TypeOf f Is FrmJs Then
+                CType(f, FrmJs).miWorkChange = 0
+                f.Close()
+            Else
+                ' A sheet asks whether to save it as it closes (MsgBox): it is let go without
+                ' closing, as its Closed handler would.
+                UNForm(CStr(f.Tag))
+                giSheetNum -= 1
+                f.Dispose()
+            End If
+            Application.DoEvents()
+        Loop
+        frmM.Close()
+        frmM = Nothing
+        Directory.Delete(mDir, True)
+    End Sub
+
+    Private Sub ClickMenu(ByVal sName As String)
+        FindMenuItem(frmM.MainMenuStrip.Items, sName).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <remarks>Mono's ToolStripItemCollection.Find does not look into the menus.</remarks>
+    Private Function FindMenuItem(ByVal items As ToolStripItemCollection, ByVal sName As String) As ToolStripItem
+        Dim found As ToolStripItem
+        For Each it As ToolStripItem In items
+            If it.Name = sName Then Return it
+            If TypeOf it Is ToolStripMenuItem Then
+                found = FindMenuItem(CType(it, ToolStripMenuItem).DropDownItems, sName)
+                If found IsNot Nothing Then Return found
+            End If
+        Next
+        Return Nothing
+    End Function
+
+    Private Sub ClickToolbar(ByVal sName As String)
+        CType(frmM.Controls.Find("toolbarMain", False)(0), ToolStrip).Items(sName).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Answers the next modal dialog that matches, as the user would, once it is shown.</summary>
+    Private Sub Answer(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms
+                                    If match(f) Then
+                                        tm.Stop()
+                                        act(f)
+                                        Exit Sub
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+    End Sub
+
+    Private Sub AnswerForm(Of T As Form)(ByVal act As Action(Of T))
+        Answer(Function(f) TypeOf f Is T, Sub(f) act(CType(f, T)))
+    End Sub
+
+    ''' <summary>A drag with the left mouse button from one cell to another, as the user selects a range.</summary>
+    Private Sub Drag(ByVal g As C1FlexGrid, ByVal r1 As Integer, ByVal c1 As Integer, ByVal r2 As Integer, ByVal c2 As Integer)
+        Dim a As Drawing.Rectangle = g.GetCellRect(r1, c1, False), b As Drawing.Rectangle = g.GetCellRect(r2, c2, False)
+        Mouse(g, "OnMouseDown", a)
+        Mouse(g, "OnMouseMove", b)
+        Mouse(g, "OnMouseUp", b)
+    End Sub
+
+    Private Sub Mouse(ByVal c As Control, ByVal sEvent As String, ByVal rc As Drawing.Rectangle)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, rc.X + rc.Width \ 2, rc.Y + rc.Height \ 2, 0)
+        GetType(Control).GetMethod(sEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, New Object() {e})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Types into a cell as the user does: the editor, then Enter.</summary>
+    Private Sub TypeIn(ByVal g As C1FlexGrid, ByVal r As Integer, ByVal c As Integer, ByVal sText As String)
+        g.Select(r, c)
+        g.StartEditing()
+        g.Editor.Text = sText
+        g.FinishEditing()
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub ANewSheetSavedAndReopenedKeepsItsCellsMergesAndSizes()
+        ClickMenu("mnuFileNewSheet")
+        Dim s As frmSheet = CType(frmM.ActiveMdiChild, frmSheet)
+        Assert.Equal("表1", s.Text)
+        ' A fee sheet: headings over 5 columns, one body row of fee columns.
+        s.cboType.SelectedIndex = 2
+        s.txtCaption.Text = "`name` 取费表"
+        s.ActiveControl = s.txtCaption
+        ClickToolbar("tbbH")
+        Dim g As C1FlexGrid = s.msgSheet
+        s.ActiveControl = g
+        ' A column inserted before column 2, the last one deleted, one added at the end: both grids.
+        g.Select(1, 2)
+        s.ExecuteCommand("tbbInsCol", g)
+        g.Select(1, 6)
+        s.ExecuteCommand("tbbDelCol", g)
+        s.ExecuteCommand("tbbInsColInEnd", g)
+        Assert.Equal({7, 7}, {g.Cols.Count, s.msgText.Cols.Count})
+        ' A row inserted above row 2 and deleted again.
+        TypeIn(g, 2, 2, "名称")
+        g.Select(2, 1)
+        s.ExecuteCommand("tbbInsRow", g)
+        Assert.Equal("名称", g(3, 2))
+        s.ExecuteCommand("tbbDelRow", g)
+        Assert.Equal(3, g.Rows.Count)
+        TypeIn(g, 1, 1, "序号")
+        TypeIn(g, 1, 2, "费用")
+        TypeIn(g, 2, 3, "公式")
+        TypeIn(g, 2, 4, "费率")
+        ' 费用 over 名称 and 公式; 费率 merged over two columns and parted again.
+        Drag(g, 1, 2, 1, 3)
+        s.ExecuteCommand("tbbHB", g)
+        Drag(g, 2, 4, 2, 5)
+        s.ExecuteCommand("tbbHB", g)
+        Assert.Equal("费率", g(2, 5))
+        s.ExecuteCommand("tbbNotHB", g)
+        ' Row 1 1.5 cm high, column 3 3 cm wide, as typed into frmSetWorH.
+        g.Select(1, 3)
+        AnswerForm(Of frmSetWorH)(Sub(f)
+                                      f.Text1.Text = "1.5"
+                                      f.cmdOK.PerformClick()
+                                  End Sub)
+        s.ExecuteCommand("tbbSetH", g)
+        AnswerForm(Of frmSetWorH)(Sub(f)
+                                      f.Text1.Text = "3"
+                                      f.cmdOK.PerformClick()
+                                  End Sub)
+        s.ExecuteCommand("tbbSetW", g)
+        Dim dpi As Drawing.Graphics = g.CreateGraphics()
+        Assert.Equal(CInt(1.5 * dpi.DpiY / 2.54F), g.Rows(1).Height)
+        Assert.Equal(CInt(3 * dpi.DpiX / 2.54F), g.Cols(3).Width)
+        ' 序号 bold and right-aligned from the toolbar.
+        g.Select(1, 1)
+        ClickToolbar("tbbH")
+        ClickToolbar("tbbRight")
+        ' The body: fee columns A, B, C.
+        s.msgText(1, 1) = "A"
+        s.msgText(1, 2) = "B"
+        s.msgText(1, 3) = "C"
+
+        ' The first save asks for the path and is given the one offered: the sheet folder, the window's name.
+        Answer(Function(f) f.Modal, Sub(f) CType(f.AcceptButton, Button).PerformClick())
+        ClickMenu("mnuFileSave")
+        Dim sPath As String = s.Text
+        Assert.Equal(Path.Combine(mSheetDir, "表1.sht"), Path.GetFullPath(sPath.Replace("\", "/")))
+
+        ' Opened again from File > Open's path, in a window of its own.
+        frmM.OpenFile(sPath)
+        Dim r As frmSheet = CType(frmM.ActiveMdiChild, frmSheet)
+        Assert.NotSame(s, r)
+        Assert.Equal(sPath, r.Text)
+        Assert.Equal(2, r.cboType.SelectedIndex)
+        Assert.Equal("`name` 取费表", r.txtCaption.Text)
+        Assert.True(r.txtCaption.Font.Bold)
+        Dim h As C1FlexGrid = r.msgSheet
+        Assert.Equal({3, 7, 7}, {h.Rows.Count, h.Cols.Count, r.msgText.Cols.Count})
+        For i As Integer = 0 To 2
+            For j As Integer = 0 To 6
+                Assert.Equal(CStr(g(i, j)) & "", CStr(h(i, j)) & "")
+            Next
+        Next
+        Assert.Equal({2, 3}, {h.GetMergedRange(1, 2).c1, h.GetMergedRange(1, 2).c2})
+        Assert.Equal({4, 4}, {h.GetMergedRange(2, 4).c1, h.GetMergedRange(2, 4).c2})
+        Assert.Equal({g.Rows(1).Height, g.Cols(3).Width, g.Cols(3).Width}, {h.Rows(1).Height, h.Cols(3).Width, r.msgText.Cols(3).Width})
+        Assert.True(h.GetCellStyle(1, 1).Font.Bold)
+        Assert.Equal(TextAlignEnum.RightCenter, h.GetCellStyle(1, 1).TextAlign)
+        Assert.Equal({"A", "B", "C", ""}, {r.msgText(1, 1), r.msgText(1, 2), r.msgText(1, 3), r.msgText(1, 4)})
+    End Sub
+
+    <Fact>
+    Public Sub ANewProjectPrintsThroughTheShippedTemplates()
+        ' gsSheetNo's defaults, which a new project takes, are the templates beside the program; the
+        ' printing reads each as its kind: 0 quota list, 1 materials, 2 fees, 3 fixed text.
+        Dim iKind() As Integer = {0, 1, 1, 2, 2, 3}
+        Dim iType() As Integer = {0, 5, 1, 2, 2, 3}
+        For i As Integer = 0 To 5
+            Dim ps As New PrintSheet
+            Assert.Equal(iKind(i), ps.OpenSheet(gsSheetNo(i)))
+            Assert.Equal(iType(i), ps.miType)
+            Assert.NotNull(ps.Caption.CellFont)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub PageSetupOfACalculationShowsAndKeepsItsSettings()
+        OpenNewProject()
+        Dim sShown As String = ""
+        AnswerForm(Of frmPageSettings)(Sub(f)
+                                           sShown = f.cboPrint.Text & "|" & f.cboPaper.Text & "|" & f.rbH.Checked & "|" & f.txtUp.Value & "|" & f.txtLeft.Value
+                                           ' Landscape, then a left margin of 2 cm.
+                                           f.rbW.Checked = True
+                                           f.txtLeft.Value = 2D
+                                           f.bttOK.PerformClick()
+                                       End Sub)
+        ClickMenu("mnuFilePageSetup")
+        ' The printer and paper as set, portrait, margins of 100 hundredths of an inch shown in cm.
+        Assert.Equal("PDF|A4|True|2.5|2.5", sShown)
+        With mJs.msgPageSetting
+            Assert.True(.Landscape)
+            Assert.Equal(79, .Margins.Left)
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub ACalculationIsPreviewedAndPrintedThroughTheTemplatesOfItsTabs()
+        OpenNewProject()
+        TypeInJs(mJs.msgDe, 2, 1, "1d1")
+        TypeInJs(mJs.msgDe, 3, 4, "25")
+        ' The quota tab's preview shows the project's rows in the quota sheet's columns.
+        Dim sPreview As String = ""
+        AnswerForm(Of PrintPreviewDialog)(Sub(f)
+                                              sPreview = GridText(mJs.msgPrint)
+                                              f.Close()
+                                          End Sub)
+        ClickMenu("mnuFilePrintView")
+        Assert.Contains("|序号|定额编号|项目名称|", sPreview)
+        Assert.Contains("|1D0001|M5水泥砂浆砌砖基础|10m3|2.5|1712.8|4282|900|", sPreview)
+        ' The materials tab asks which sheet: 调差 prints the price-difference sheet.
+        mJs.TabJs.SelectedIndex = 1
+        AnswerForm(Of frmSelectSheet)(Sub(f)
+                                          f.Option2.Checked = True
+                                          f.cmdOK.PerformClick()
+                                      End Sub)
+        AnswerForm(Of PrintPreviewDialog)(Sub(f)
+                                              sPreview = GridText(mJs.msgPrint)
+                                              f.Close()
+                                          End Sub)
+        ClickMenu("mnuFilePrintView")
+        Assert.Contains("|市场价|差价|", sPreview)
+
+        ' Printed after the previews, the fee tab lands in the printer's folder with its pages.
+        mJs.TabJs.SelectedIndex = 2
+        Dim sDir As String = PrinterFolder()
+        Dim before As New HashSet(Of String)(Directory.GetFiles(sDir, "*.pdf"))
+        ClickMenu("mnuFilePrint")
+        Dim iPages As Integer = mJs.msgPrint.PrintParameters.PageCount
+        Assert.True(iPages > 0)
+        Dim sPdf As String = Nothing
+        Dim t As DateTime = DateTime.Now.AddSeconds(30)
+        Do While sPdf Is Nothing AndAlso DateTime.Now < t
+            Threading.Thread.Sleep(500)
+            For Each f As String In Directory.GetFiles(sDir, "*.pdf")
+                If Not before.Contains(f) AndAlso PdfPages(f) > 0 Then sPdf = f
+            Next
+        Loop
+        Assert.NotNull(sPdf)
+        Assert.Equal(iPages, PdfPages(sPdf))
+        File.Delete(sPdf)
+    End Sub
+
+    ''' <summary>File > New (frmNewWork with a name and the sample library), opened behind the library's check.</summary>
+    Private Sub OpenNewProject()
+        Dim frm As New frmNewWork
+        frm.miType = 0
+        frm.Show()
+        frm.txtName.Text = "p1"
+        frm.lstDE.SelectedIndex = 0
+        frm.cmdOK.PerformClick()
+        Assert.Equal(0, Prog1.LoadWork(Prog1.Name & ".JZP"))
+        gData = New DataADO
+        Assert.Equal(2, gData.OpenDE(Prog1.DEKpathName))
+        frmM.OpenJs()
+        mJs = CType(colForms(Prog1.JsFormIndex), FrmJs)
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Types into a calculation cell: the editor, then Enter, which commits and moves down.</summary>
+    Private Sub TypeInJs(ByVal g As C1FlexGrid, ByVal r As Integer, ByVal c As Integer, ByVal sText As String)
+        TypeIn(g, r, c, sText)
+        g.Select(r + 1, c)
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>The grid's rows, each as "|cell|cell|...|" on a line.</summary>
+    Private Function GridText(ByVal g As C1FlexGrid) As String
+        Dim sb As New Text.StringBuilder
+        For r As Integer = 0 To g.Rows.Count - 1
+            sb.Append("|")
+            For c As Integer = 0 To g.Cols.Count - 1
+                sb.Append(CStr(g(r, c))).Append("|")
+            Next
+            sb.AppendLine()
+        Next
+        Return sb.ToString()
+    End Function
+
+    ''' <summary>
+    ''' Where cups-pdf puts the prints: PDF in the home of the user printing, from the user database
+    ''' (the tests run with a HOME of their own).
+    ''' </summary>
+    Private Function PrinterFolder() As String
+        For Each sLine As String In File.ReadAllLines("/etc/passwd")
+            Dim f() As String = sLine.Split(":"c)
+            If f(0) = Environment.UserName Then Return Path.Combine(f(5), "PDF")
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>The page count pdfinfo reads from the file, 0 while it is not a whole PDF.</summary>
+    Private Function PdfPages(ByVal sPdf As String) As Integer
+        Dim psi As New Diagnostics.ProcessStartInfo("pdfinfo", """" & sPdf & """") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
+        Using p As Diagnostics.Process = Diagnostics.Process.Start(psi)
+            Dim sOut As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            For Each sLine As String In sOut.Split(ChrW(10))
+                If sLine.StartsWith("Pages:") Then Return CInt(sLine.Substring(6).Trim())
+            Next
+        End Using
+        Return 0
+    End Function
+End Class
