@@ -49,6 +49,9 @@ Public Class SheetTest
         Loop
         frmM.Close()
         frmM = Nothing
+        ' The settings and recent files it kept name this test's folder: other tests start without them.
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(ThisApp & "\" & ThisSet, False)
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(ThisApp & "\" & ThisRecentFile, False)
         Directory.Delete(mDir, True)
     End Sub
 
