@@ -10,6 +10,8 @@ Public Class MainWindowTest
     Public Sub New()
         Directory.CreateDirectory(mDir)
         gsPathName = mDir
+        ' Other tests' windows may have kept recent files (the run's registry is shared).
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(ThisApp & "\" & ThisRecentFile, False)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
