@@ -222,15 +222,7 @@ Public Class frmMain
                 frmS.OpenSheet(sPath)
                 AddMRU(sPath)
             Case 2
-                ' gData is single: while windows use a library, only that one is opened again.
-                If giJsNum + giAddNum + giDisplayNum > 0 Then
-                    If StrComp(Replace(sPath, "\", "/"), Replace(gData.DataBaseName, "\", "/"), CompareMethod.Text) <> 0 Then
-                        MsgBox("请先关闭使用定额库 " & gData.DataBaseName & " 的窗口！", MsgBoxStyle.Exclamation)
-                        Exit Sub
-                    End If
-                ElseIf Not OpenLibrary(sPath) Then
-                    Exit Sub
-                End If
+                If Not OpenLibrary(sPath) Then Exit Sub
                 OpenAdd()
                 AddMRU(sPath)
         End Select
@@ -238,10 +230,16 @@ Public Class frmMain
 
     ''' <summary>
     ''' Opens the quota library in gData. Any answer of DataADO.OpenDE but 0 gives a message and
-    ''' stops; 2 is the library's own check refusing it.
+    ''' stops; 2 is the library's own check refusing it. gData is single: while windows use a
+    ''' library, that one is used again and no other is opened.
     ''' </summary>
     Private Function OpenLibrary(ByVal sPath As String) As Boolean
         Dim iRet As Integer
+        If giJsNum + giAddNum + giDisplayNum > 0 Then
+            If StrComp(Replace(sPath, "\", "/"), Replace(gData.DataBaseName, "\", "/"), CompareMethod.Text) = 0 Then Return True
+            MsgBox("请先关闭使用定额库 " & gData.DataBaseName & " 的窗口！", MsgBoxStyle.Exclamation)
+            Return False
+        End If
         gData = New DataADO
         gData.DataBaseName = sPath
         iRet = gData.OpenDE(sPath)
