@@ -53,11 +53,6 @@ Public Class FrmAddCl
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        If Trim(txtName.Text) = "" Then
-            MsgBox("请输入材料名称！", MsgBoxStyle.Exclamation)
-            txtName.Focus()
-            Exit Sub
-        End If
         CType(Module1.colForms(Module1.giFormNum), FrmJs).msData = Trim(txtName.Text) & vbTab & Trim(txtDw.Text) & vbTab & Val(txtDj.Text) & vbTab & _
             Val(txtSl.Text) & vbTab & cboLx.Text & vbTab & cboJj.Text & vbTab & cboFl.Text
         mbOK = True

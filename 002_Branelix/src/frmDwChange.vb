@@ -22,12 +22,6 @@ Public Class frmDwChange
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        ' A factor that is not a positive number would divide the quantity by zero.
-        If Val(txtNum.Text) <= 0 Then
-            MsgBox("请输入换算数值！", MsgBoxStyle.Exclamation)
-            txtNum.Focus()
-            Exit Sub
-        End If
         If Option1.Checked Then
             CType(Module1.colForms(Module1.giFormNum), FrmJs).msData = txtNum.Text & "*" & txtDw.Text
         Else
