@@ -9,81 +9,25 @@ Imports C1.Win.C1FlexGrid
 Public Class CalcWindowTest
     Implements IDisposable
 
-    Private ReadOnly mDir As String = Path.Combine(Path.GetTempPath(), "js" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly mDir As String = CopySample("js")
     Private mJs As FrmJs
 
     Public Sub New()
-        Directory.CreateDirectory(Path.Combine(mDir, "dek"))
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "dek", "sample.mdb"), Path.Combine(mDir, "dek", "sample.mdb"))
         gsPathName = mDir
         gsUser = Nothing
         gbMsgDataAction = False
-        frmSp = Nothing
-        frmM = New frmMain()
-        MsgBar("")
-        frmM.Show()
-        Application.DoEvents()
+        StartMain()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If mJs IsNot Nothing AndAlso Not mJs.IsDisposed Then
-            mJs.miWorkChange = 0
-            mJs.Close()
-        End If
-        frmM.Close()
-        frmM = Nothing
+        CloseJs(mJs)
+        CloseMain()
         Directory.Delete(mDir, True)
-    End Sub
-
-    ''' <summary>File > New as the user fills frmNewWork: a name and the sample library, the rest as offered.</summary>
-    Private Sub NewProject(ByVal sName As String)
-        Dim frm As New frmNewWork
-        frm.miType = 0
-        frm.Show()
-        frm.txtName.Text = sName
-        frm.lstDE.SelectedIndex = 0
-        frm.cmdOK.PerformClick()
-    End Sub
-
-    ''' <summary>Opens the project as File > Open does, from behind the library's check.</summary>
-    Private Sub OpenProject(ByVal sJzp As String)
-        Assert.Equal(0, Prog1.LoadWork(sJzp))
-        gData = New DataADO
-        Assert.Equal(2, gData.OpenDE(Prog1.DEKpathName))
-        frmM.OpenJs()
-        mJs = CType(colForms(Prog1.JsFormIndex), FrmJs)
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>Types into a cell as the user does: the editor, then Enter, which commits and moves down.</summary>
-    Private Sub TypeIn(ByVal g As C1FlexGrid, ByVal r As Integer, ByVal c As Integer, ByVal sText As String)
-        g.Select(r, c)
-        g.StartEditing()
-        g.Editor.Text = sText
-        g.FinishEditing()
-        g.Select(r + 1, c)
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>Answers the next modal dialog of type T as the user would, once it is shown.</summary>
-    Private Sub Answer(Of T As Form)(ByVal answer As Action(Of T))
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                For Each f As Form In Application.OpenForms
-                                    If TypeOf f Is T Then
-                                        tm.Stop()
-                                        answer(CType(f, T))
-                                        Exit Sub
-                                    End If
-                                Next
-                            End Sub
-        tm.Start()
     End Sub
 
     ''' <summary>A new project opened on the sample library with quota 1D0001 (unit 10m3) typed in.</summary>
     Private Sub OpenWithQuota(ByVal sQuantity As String)
-        NewProject("p1")
-        OpenProject(Prog1.Name & ".JZP")
+        mJs = OpenNewProject()
         TypeIn(mJs.msgDe, 2, 1, "1d1")
         TypeIn(mJs.msgDe, 3, 4, sQuantity)
     End Sub
@@ -92,7 +36,7 @@ Public Class CalcWindowTest
     Public Sub ANewProjectOpensOnItsLibrarysTableSet()
         NewProject("p1")
         Assert.True(File.Exists(Path.Combine(mDir, "work", "p1.JZP")))
-        OpenProject(Path.Combine(mDir, "work", "p1.JZP"))
+        mJs = OpenProject(Path.Combine(mDir, "work", "p1.JZP"))
         Assert.Equal("JZ (计算) - p1", mJs.Text)
         Assert.Equal("JZ", Prog1.TableName)
         Assert.True(frmM.DotNetBar1.Bars("toolbarJs").Visible)
@@ -167,7 +111,7 @@ Public Class CalcWindowTest
         mJs.Close()
         Application.DoEvents()
         Assert.Equal(0, colForms.Count)
-        OpenProject(Prog1.Name & ".JZP")
+        mJs = OpenProject(Prog1.Name & ".JZP")
         Assert.Equal(sBefore, GridTexts())
     End Sub
 

@@ -14,10 +14,8 @@ Public Class DataADOTest
     Private ReadOnly mData As New DataADO
 
     Public Sub New()
-        mDir = Path.Combine(Path.GetTempPath(), "branelix-data-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(mDir)
-        mFile = Path.Combine(mDir, "sample.mdb")
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "dek", "sample.mdb"), mFile)
+        mDir = CopySample("branelix-data-")
+        mFile = Path.Combine(mDir, "dek", "sample.mdb")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

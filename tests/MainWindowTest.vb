@@ -11,7 +11,7 @@ Public Class MainWindowTest
         Directory.CreateDirectory(mDir)
         gsPathName = mDir
         ' Other tests' windows may have kept recent files (the run's registry is shared).
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(ThisApp & "\" & ThisRecentFile, False)
+        ForgetKept(ThisRecentFile)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -20,45 +20,15 @@ Public Class MainWindowTest
             UNForm(CStr(colForms(1).Tag))
         Loop
         giSheetNum = 0
-        If Not frmM Is Nothing AndAlso Not frmM.IsDisposed Then frmM.Close()
-        frmM = Nothing
+        CloseMain()
         Directory.Delete(mDir, True)
     End Sub
-
-    ''' <summary>Sub Main without Application.Run.</summary>
-    Private Sub Start()
-        frmSp = New frmSplash
-        frmSp.Show()
-        frmM = New frmMain()
-        MsgBar("")
-        frmM.Show()
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>Clicks a command of the menu bar as the user does.</summary>
-    Private Sub ClickMenu(ByVal sName As String)
-        FindMenuItem(frmM.MainMenuStrip.Items, sName).PerformClick()
-        Application.DoEvents()
-    End Sub
-
-    ''' <remarks>Mono's ToolStripItemCollection.Find does not look into the menus.</remarks>
-    Private Function FindMenuItem(ByVal items As ToolStripItemCollection, ByVal sName As String) As ToolStripItem
-        Dim found As ToolStripItem
-        For Each it As ToolStripItem In items
-            If it.Name = sName Then Return it
-            If TypeOf it Is ToolStripMenuItem Then
-                found = FindMenuItem(CType(it, ToolStripMenuItem).DropDownItems, sName)
-                If found IsNot Nothing Then Return found
-            End If
-        Next
-        Return Nothing
-    End Function
 
     <Fact>
     Public Sub StartsAndTilesTheWindowsFromTheWindowMenu()
         ' user.ini as frmOptions writes it.
         File.WriteAllText(Path.Combine(mDir, "user.ini"), "张三,1,三级取费,1,0,0,0,0,0,0,0" & vbCrLf)
-        Start()
+        StartMain(True)
         Assert.Null(frmSp)
         Assert.Equal("就绪", frmM.stBarMain.Panels(0).Text)
         Assert.Equal(11, gsUser.Length)
@@ -75,7 +45,7 @@ Public Class MainWindowTest
 
     <Fact>
     Public Sub SettingsAndRecentFilesAreKeptFromExitToTheNextStart()
-        Start()
+        StartMain(True)
         giAutoSaveTimer = 7
         frmM.AddMRU(mDir & "\work\a.JZP")
         frmM.AddMRU(mDir & "\work\b.JZP")
@@ -84,7 +54,7 @@ Public Class MainWindowTest
         Assert.True(frmM.IsDisposed)
 
         giAutoSaveTimer = 0
-        Start()
+        StartMain(True)
         Assert.Equal(7, giAutoSaveTimer)
         Dim recent = frmM.DotNetBar1.GetItem("mnuFileNewFile").SubItems
         Assert.Equal(2, recent.Count)
@@ -93,12 +63,12 @@ Public Class MainWindowTest
 
     <Fact>
     Public Sub BoldFromTheToolbarGoesToTheFocusedGrid()
-        Start()
+        StartMain(True)
         Dim f As New Form, g As New C1.Win.C1FlexGrid.C1FlexGrid
         f.Controls.Add(g)
         LoadNewD(f, "", 4)
         f.ActiveControl = g
-        CType(frmM.Controls.Find("toolbarMain", False)(0), ToolStrip).Items("tbbH").PerformClick()
+        ClickToolbar("tbbH")
         Assert.True(g.GetCellStyleDisplay(1, 1).Font.Bold)
         Assert.False(g.GetCellStyleDisplay(2, 1).Font.Bold)
     End Sub

@@ -11,24 +11,18 @@ Imports Microsoft.Win32
 Public Class OptionsTest
     Implements IDisposable
 
-    Private ReadOnly mDir As String = Path.Combine(Path.GetTempPath(), "opt" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly mDir As String = CopySample("opt")
     Private mJs As FrmJs
 
     Public Sub New()
-        Directory.CreateDirectory(Path.Combine(mDir, "dek"))
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "dek", "sample.mdb"), Path.Combine(mDir, "dek", "sample.mdb"))
         gsPathName = mDir
         ResetSettings()
-        Start()
+        StartMain()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If mJs IsNot Nothing AndAlso Not mJs.IsDisposed Then
-            mJs.miWorkChange = 0
-            mJs.Close()
-        End If
-        frmM.Close()
-        frmM = Nothing
+        CloseJs(mJs)
+        CloseMain()
         ' The settings saved at close would be the next test's start.
         Registry.CurrentUser.DeleteSubKeyTree(ThisApp, False)
         ResetSettings()
@@ -48,15 +42,6 @@ Public Class OptionsTest
         Next
     End Sub
 
-    ''' <summary>Sub Main without the splash and Application.Run.</summary>
-    Private Sub Start()
-        frmSp = Nothing
-        frmM = New frmMain()
-        MsgBar("")
-        frmM.Show()
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>Tool > Options, shown without blocking; the caller sets its controls and clicks OK.</summary>
     Private Function ShowOptions() As frmOptions
         Dim frm As New frmOptions
@@ -65,40 +50,9 @@ Public Class OptionsTest
         Return frm
     End Function
 
-    ''' <summary>File > New as the user fills frmNewWork: a name and the sample library, the rest as offered.</summary>
-    Private Sub NewProject(ByVal sName As String)
-        Dim frm As New frmNewWork
-        frm.miType = 0
-        frm.Show()
-        frm.txtName.Text = sName
-        frm.lstDE.SelectedIndex = 0
-        frm.cmdOK.PerformClick()
-    End Sub
-
-    ''' <summary>Opens the project as File > Open does, from behind the library's check.</summary>
-    Private Sub OpenProject(ByVal sJzp As String)
-        Assert.Equal(0, Prog1.LoadWork(sJzp))
-        gData = New DataADO
-        Assert.Equal(2, gData.OpenDE(Prog1.DEKpathName))
-        frmM.OpenJs()
-        mJs = CType(colForms(Prog1.JsFormIndex), FrmJs)
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>Types into a cell as the user does: the editor, then Enter, which commits and moves down.</summary>
-    Private Sub TypeIn(ByVal g As C1FlexGrid, ByVal r As Integer, ByVal c As Integer, ByVal sText As String)
-        g.Select(r, c)
-        g.StartEditing()
-        g.Editor.Text = sText
-        g.FinishEditing()
-        g.Select(r + 1, c)
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>A project with quota 1D0001, whose materials include 标准砖 (千块, 200) in row 3 of msgCl.</summary>
     Private Sub OpenProjectWithBrick()
-        NewProject("p1")
-        OpenProject(Prog1.Name & ".JZP")
+        mJs = OpenNewProject()
         TypeIn(mJs.msgDe, 2, 1, "1d1")
         TypeIn(mJs.msgDe, 3, 4, "25")
         mJs.TabJs.SelectedIndex = 1
@@ -108,8 +62,7 @@ Public Class OptionsTest
 
     <Fact>
     Public Sub TheOpenCalculationFollowsBordersWrapAndQuantityMode()
-        NewProject("p1")
-        OpenProject(Prog1.Name & ".JZP")
+        mJs = OpenNewProject()
         Dim frm As frmOptions = ShowOptions()
         frm.calcTxtWidth.Text = "2"
         frm.calcPicColor.BackColor = Color.Red
@@ -202,7 +155,7 @@ Public Class OptionsTest
             ' File > Exit, then the program started anew.
             frmM.Close()
             ResetSettings()
-            Start()
+            StartMain()
         Next
     End Sub
 End Class

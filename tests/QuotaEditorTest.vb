@@ -9,7 +9,7 @@ Imports C1.Win.C1FlexGrid
 Public Class QuotaEditorTest
     Implements IDisposable
 
-    Private ReadOnly mDir As String = Path.Combine(Path.GetTempPath(), "add" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly mDir As String = CopySample("add")
     Private mAdd As frmAdd
     Private mJs As FrmJs
     ''' <summary>The captions of the message boxes closed by CloseMessageBoxes.</summary>
@@ -18,16 +18,10 @@ Public Class QuotaEditorTest
     Private ReadOnly mTimer As New Timer With {.Interval = 50}
 
     Public Sub New()
-        Directory.CreateDirectory(Path.Combine(mDir, "dek"))
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "dek", "sample.mdb"), Path.Combine(mDir, "dek", "sample.mdb"))
         gsPathName = mDir
         gsUser = Nothing
         gbMsgDataAction = False
-        frmSp = Nothing
-        frmM = New frmMain()
-        MsgBar("")
-        frmM.Show()
-        Application.DoEvents()
+        StartMain()
         ' The adding options at their defaults (the settings other tests saved aside): the boxes
         ' cleared after each quota, no price checks.
         giAddMode = 0 : giAddRow = 0 : giAddCljj = 0
@@ -37,13 +31,9 @@ Public Class QuotaEditorTest
     Public Sub Dispose() Implements IDisposable.Dispose
         mTimer.Dispose()
         If mAdd IsNot Nothing AndAlso Not mAdd.IsDisposed Then mAdd.Close()
-        If mJs IsNot Nothing AndAlso Not mJs.IsDisposed Then
-            mJs.miWorkChange = 0
-            mJs.Close()
-        End If
+        CloseJs(mJs)
         gbAddJc = False     ' the main window saves the settings as it closes
-        frmM.Close()
-        frmM = Nothing
+        CloseMain()
         Directory.Delete(mDir, True)
     End Sub
 
@@ -60,8 +50,7 @@ Public Class QuotaEditorTest
     ''' <summary>Enter in a box: its KeyDown, as a key press raises it (SendKeys reaches no window on Xvfb here).</summary>
     Private Shared Sub PressEnter(ByVal box As TextBox)
         box.Focus()
-        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, New Object() {New KeyEventArgs(Keys.Enter)})
-        Application.DoEvents()
+        Raise(box, "OnKeyDown", New KeyEventArgs(Keys.Enter))
     End Sub
 
     ''' <summary>A quota typed into the boxes; Enter on the unit, the last box, ends it.</summary>
@@ -104,24 +93,6 @@ Public Class QuotaEditorTest
         mTimer.Start()
     End Sub
 
-    ''' <summary>Clicks a command of the menu bar as the user does.</summary>
-    Private Sub ClickMenu(ByVal sName As String)
-        FindMenuItem(frmM.MainMenuStrip.Items, sName).PerformClick()
-        Application.DoEvents()
-    End Sub
-
-    Private Function FindMenuItem(ByVal items As ToolStripItemCollection, ByVal sName As String) As ToolStripItem
-        Dim found As ToolStripItem
-        For Each it As ToolStripItem In items
-            If it.Name = sName Then Return it
-            If TypeOf it Is ToolStripMenuItem Then
-                found = FindMenuItem(CType(it, ToolStripMenuItem).DropDownItems, sName)
-                If found IsNot Nothing Then Return found
-            End If
-        Next
-        Return Nothing
-    End Function
-
     Private Function Count(ByVal sTable As String) As Integer
         Return CInt(gData.OpenQuery("select count(*) from " & sTable)(0))
     End Function
@@ -149,17 +120,7 @@ Public Class QuotaEditorTest
     <Fact>
     Public Sub AQuotaAddedWithTwoMaterialsIsPricedInACalculation()
         ' A calculation on the sample library is open; De > Add works on its library.
-        Dim frmNew As New frmNewWork
-        frmNew.miType = 0
-        frmNew.Show()
-        frmNew.txtName.Text = "p1"
-        frmNew.lstDE.SelectedIndex = 0
-        frmNew.cmdOK.PerformClick()
-        Assert.Equal(0, Prog1.LoadWork(Prog1.Name & ".JZP"))
-        gData = New DataADO
-        Assert.Equal(2, gData.OpenDE(Prog1.DEKpathName))
-        frmM.OpenJs()
-        mJs = CType(colForms(Prog1.JsFormIndex), FrmJs)
+        mJs = OpenNewProject()
         Dim library As DataADO = gData
         ClickMenu("mnuDeAdd")
         mAdd = CType(colForms(colForms.Count), frmAdd)
@@ -177,14 +138,8 @@ Public Class QuotaEditorTest
 
         ' The calculation finds it by its code: the quota's prices, and both materials by the quantity.
         Dim de As C1FlexGrid = mJs.msgDe
-        For Each t In {Tuple.Create(2, 1, "1d2"), Tuple.Create(3, 4, "20")}
-            de.Select(t.Item1, t.Item2)
-            de.StartEditing()
-            de.Editor.Text = t.Item3
-            de.FinishEditing()
-            de.Select(t.Item1 + 1, t.Item2)
-            Application.DoEvents()
-        Next
+        TypeIn(de, 2, 1, "1d2")
+        TypeIn(de, 3, 4, "20")
         Assert.Equal({"1D0002", "砖墙 防水", "10m3"}, {de(3, 1), de(3, 2), de(3, 3)})
         Assert.Equal({2.0, 1000.0, 2000.0}, {de(3, 4), de(3, 5), de(3, 9)})
         Dim found As New Dictionary(Of String, Double)

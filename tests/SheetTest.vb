@@ -9,14 +9,12 @@ Imports C1.Win.C1FlexGrid
 Public Class SheetTest
     Implements IDisposable
 
-    Private ReadOnly mDir As String = Path.Combine(Path.GetTempPath(), "sht" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly mDir As String = CopySample("sht")
     Private ReadOnly mSheetDir As String = Path.Combine(mDir, "sheet")
     Private mJs As FrmJs
 
     Public Sub New()
         ' The program's folder: the sample library and the shipped sheets beside it.
-        Directory.CreateDirectory(Path.Combine(mDir, "dek"))
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "dek", "sample.mdb"), Path.Combine(mDir, "dek", "sample.mdb"))
         Directory.CreateDirectory(mSheetDir)
         For Each f As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sheet"), "*.sht")
             File.Copy(f, Path.Combine(mSheetDir, Path.GetFileName(f)))
@@ -24,12 +22,8 @@ Public Class SheetTest
         gsPathName = mDir
         gsUser = Nothing
         ' The settings another test's main window kept name that test's folder.
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(ThisApp & "\" & ThisSet, False)
-        frmSp = Nothing
-        frmM = New frmMain()
-        MsgBar("")
-        frmM.Show()
-        Application.DoEvents()
+        ForgetKept(ThisSet)
+        StartMain()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -47,54 +41,10 @@ Public Class SheetTest
             End If
             Application.DoEvents()
         Loop
-        frmM.Close()
-        frmM = Nothing
+        CloseMain()
         ' The settings and recent files it kept name this test's folder: other tests start without them.
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(ThisApp & "\" & ThisSet, False)
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(ThisApp & "\" & ThisRecentFile, False)
+        ForgetKept(ThisSet, ThisRecentFile)
         Directory.Delete(mDir, True)
-    End Sub
-
-    Private Sub ClickMenu(ByVal sName As String)
-        FindMenuItem(frmM.MainMenuStrip.Items, sName).PerformClick()
-        Application.DoEvents()
-    End Sub
-
-    ''' <remarks>Mono's ToolStripItemCollection.Find does not look into the menus.</remarks>
-    Private Function FindMenuItem(ByVal items As ToolStripItemCollection, ByVal sName As String) As ToolStripItem
-        Dim found As ToolStripItem
-        For Each it As ToolStripItem In items
-            If it.Name = sName Then Return it
-            If TypeOf it Is ToolStripMenuItem Then
-                found = FindMenuItem(CType(it, ToolStripMenuItem).DropDownItems, sName)
-                If found IsNot Nothing Then Return found
-            End If
-        Next
-        Return Nothing
-    End Function
-
-    Private Sub ClickToolbar(ByVal sName As String)
-        CType(frmM.Controls.Find("toolbarMain", False)(0), ToolStrip).Items(sName).PerformClick()
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>Answers the next modal dialog that matches, as the user would, once it is shown.</summary>
-    Private Sub Answer(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                For Each f As Form In Application.OpenForms
-                                    If match(f) Then
-                                        tm.Stop()
-                                        act(f)
-                                        Exit Sub
-                                    End If
-                                Next
-                            End Sub
-        tm.Start()
-    End Sub
-
-    Private Sub AnswerForm(Of T As Form)(ByVal act As Action(Of T))
-        Answer(Function(f) TypeOf f Is T, Sub(f) act(CType(f, T)))
     End Sub
 
     ''' <summary>A drag with the left mouse button from one cell to another, as the user selects a range.</summary>
@@ -106,18 +56,7 @@ Public Class SheetTest
     End Sub
 
     Private Sub Mouse(ByVal c As Control, ByVal sEvent As String, ByVal rc As Drawing.Rectangle)
-        Dim e As New MouseEventArgs(MouseButtons.Left, 1, rc.X + rc.Width \ 2, rc.Y + rc.Height \ 2, 0)
-        GetType(Control).GetMethod(sEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, New Object() {e})
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>Types into a cell as the user does: the editor, then Enter.</summary>
-    Private Sub TypeIn(ByVal g As C1FlexGrid, ByVal r As Integer, ByVal c As Integer, ByVal sText As String)
-        g.Select(r, c)
-        g.StartEditing()
-        g.Editor.Text = sText
-        g.FinishEditing()
-        Application.DoEvents()
+        Raise(c, sEvent, New MouseEventArgs(MouseButtons.Left, 1, rc.X + rc.Width \ 2, rc.Y + rc.Height \ 2, 0))
     End Sub
 
     <Fact>
@@ -140,16 +79,16 @@ Public Class SheetTest
         s.ExecuteCommand("tbbInsColInEnd", g)
         Assert.Equal({7, 7}, {g.Cols.Count, s.msgText.Cols.Count})
         ' A row inserted above row 2 and deleted again.
-        TypeIn(g, 2, 2, "名称")
+        TypeIn(g, 2, 2, "名称", False)
         g.Select(2, 1)
         s.ExecuteCommand("tbbInsRow", g)
         Assert.Equal("名称", g(3, 2))
         s.ExecuteCommand("tbbDelRow", g)
         Assert.Equal(3, g.Rows.Count)
-        TypeIn(g, 1, 1, "序号")
-        TypeIn(g, 1, 2, "费用")
-        TypeIn(g, 2, 3, "公式")
-        TypeIn(g, 2, 4, "费率")
+        TypeIn(g, 1, 1, "序号", False)
+        TypeIn(g, 1, 2, "费用", False)
+        TypeIn(g, 2, 3, "公式", False)
+        TypeIn(g, 2, 4, "费率", False)
         ' 费用 over 名称 and 公式; 费率 merged over two columns and parted again.
         Drag(g, 1, 2, 1, 3)
         s.ExecuteCommand("tbbHB", g)
@@ -159,15 +98,15 @@ Public Class SheetTest
         s.ExecuteCommand("tbbNotHB", g)
         ' Row 1 1.5 cm high, column 3 3 cm wide, as typed into frmSetWorH.
         g.Select(1, 3)
-        AnswerForm(Of frmSetWorH)(Sub(f)
-                                      f.Text1.Text = "1.5"
-                                      f.cmdOK.PerformClick()
-                                  End Sub)
+        Answer(Of frmSetWorH)(Sub(f)
+                                  f.Text1.Text = "1.5"
+                                  f.cmdOK.PerformClick()
+                              End Sub)
         s.ExecuteCommand("tbbSetH", g)
-        AnswerForm(Of frmSetWorH)(Sub(f)
-                                      f.Text1.Text = "3"
-                                      f.cmdOK.PerformClick()
-                                  End Sub)
+        Answer(Of frmSetWorH)(Sub(f)
+                                  f.Text1.Text = "3"
+                                  f.cmdOK.PerformClick()
+                              End Sub)
         s.ExecuteCommand("tbbSetW", g)
         Dim dpi As Drawing.Graphics = g.CreateGraphics()
         Assert.Equal(CInt(1.5 * dpi.DpiY / 2.54F), g.Rows(1).Height)
@@ -226,15 +165,15 @@ Public Class SheetTest
 
     <Fact>
     Public Sub PageSetupOfACalculationShowsAndKeepsItsSettings()
-        OpenNewProject()
+        mJs = OpenNewProject()
         Dim sShown As String = ""
-        AnswerForm(Of frmPageSettings)(Sub(f)
-                                           sShown = f.cboPrint.Text & "|" & f.cboPaper.Text & "|" & f.rbH.Checked & "|" & f.txtUp.Value & "|" & f.txtLeft.Value
-                                           ' Landscape, then a left margin of 2 cm.
-                                           f.rbW.Checked = True
-                                           f.txtLeft.Value = 2D
-                                           f.bttOK.PerformClick()
-                                       End Sub)
+        Answer(Of frmPageSettings)(Sub(f)
+                                       sShown = f.cboPrint.Text & "|" & f.cboPaper.Text & "|" & f.rbH.Checked & "|" & f.txtUp.Value & "|" & f.txtLeft.Value
+                                       ' Landscape, then a left margin of 2 cm.
+                                       f.rbW.Checked = True
+                                       f.txtLeft.Value = 2D
+                                       f.bttOK.PerformClick()
+                                   End Sub)
         ClickMenu("mnuFilePageSetup")
         ' The printer and paper as set, portrait, margins of 100 hundredths of an inch shown in cm.
         Assert.Equal("PDF|A4|True|2.5|2.5", sShown)
@@ -246,28 +185,28 @@ Public Class SheetTest
 
     <Fact>
     Public Sub ACalculationIsPreviewedAndPrintedThroughTheTemplatesOfItsTabs()
-        OpenNewProject()
-        TypeInJs(mJs.msgDe, 2, 1, "1d1")
-        TypeInJs(mJs.msgDe, 3, 4, "25")
+        mJs = OpenNewProject()
+        TypeIn(mJs.msgDe, 2, 1, "1d1")
+        TypeIn(mJs.msgDe, 3, 4, "25")
         ' The quota tab's preview shows the project's rows in the quota sheet's columns.
         Dim sPreview As String = ""
-        AnswerForm(Of PrintPreviewDialog)(Sub(f)
-                                              sPreview = GridText(mJs.msgPrint)
-                                              f.Close()
-                                          End Sub)
+        Answer(Of PrintPreviewDialog)(Sub(f)
+                                          sPreview = GridText(mJs.msgPrint)
+                                          f.Close()
+                                      End Sub)
         ClickMenu("mnuFilePrintView")
         Assert.Contains("|序号|定额编号|项目名称|", sPreview)
         Assert.Contains("|1D0001|M5水泥砂浆砌砖基础|10m3|2.5|1712.8|4282|900|", sPreview)
         ' The materials tab asks which sheet: 调差 prints the price-difference sheet.
         mJs.TabJs.SelectedIndex = 1
-        AnswerForm(Of frmSelectSheet)(Sub(f)
-                                          f.Option2.Checked = True
-                                          f.cmdOK.PerformClick()
+        Answer(Of frmSelectSheet)(Sub(f)
+                                      f.Option2.Checked = True
+                                      f.cmdOK.PerformClick()
+                                  End Sub)
+        Answer(Of PrintPreviewDialog)(Sub(f)
+                                          sPreview = GridText(mJs.msgPrint)
+                                          f.Close()
                                       End Sub)
-        AnswerForm(Of PrintPreviewDialog)(Sub(f)
-                                              sPreview = GridText(mJs.msgPrint)
-                                              f.Close()
-                                          End Sub)
         ClickMenu("mnuFilePrintView")
         Assert.Contains("|市场价|差价|", sPreview)
 
@@ -289,29 +228,6 @@ Public Class SheetTest
         Assert.NotNull(sPdf)
         Assert.Equal(iPages, PdfPages(sPdf))
         File.Delete(sPdf)
-    End Sub
-
-    ''' <summary>File > New (frmNewWork with a name and the sample library), opened behind the library's check.</summary>
-    Private Sub OpenNewProject()
-        Dim frm As New frmNewWork
-        frm.miType = 0
-        frm.Show()
-        frm.txtName.Text = "p1"
-        frm.lstDE.SelectedIndex = 0
-        frm.cmdOK.PerformClick()
-        Assert.Equal(0, Prog1.LoadWork(Prog1.Name & ".JZP"))
-        gData = New DataADO
-        Assert.Equal(2, gData.OpenDE(Prog1.DEKpathName))
-        frmM.OpenJs()
-        mJs = CType(colForms(Prog1.JsFormIndex), FrmJs)
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>Types into a calculation cell: the editor, then Enter, which commits and moves down.</summary>
-    Private Sub TypeInJs(ByVal g As C1FlexGrid, ByVal r As Integer, ByVal c As Integer, ByVal sText As String)
-        TypeIn(g, r, c, sText)
-        g.Select(r + 1, c)
-        Application.DoEvents()
     End Sub
 
     ''' <summary>The grid's rows, each as "|cell|cell|...|" on a line.</summary>
