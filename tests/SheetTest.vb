@@ -213,6 +213,7 @@ Public Class SheetTest
         ' Printed after the previews, the fee tab lands in the printer's folder with its pages.
         mJs.TabJs.SelectedIndex = 2
         Dim sDir As String = PrinterFolder()
+        Directory.CreateDirectory(sDir)   ' cups-pdf makes it only at its first print
         Dim before As New HashSet(Of String)(Directory.GetFiles(sDir, "*.pdf"))
         ClickMenu("mnuFilePrint")
         Dim iPages As Integer = mJs.msgPrint.PrintParameters.PageCount
