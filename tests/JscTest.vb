@@ -64,12 +64,20 @@ Public Class JscTest
     End Sub
 
     <Fact>
-    Public Sub WhatCannotBeComputedGivesNothing()
+    Public Sub WhatCannotBeComputedGivesNothingAndRaisesError()
         Dim oJsc As New Calc.Jsc
+        Dim heard As New List(Of String)
+        AddHandler oJsc.Error, Sub(sender As Object, e As Calc.ErrorEventArgs)
+                                   Assert.NotEmpty(e.Message)
+                                   heard.Add(e.Expression)
+                               End Sub
         Assert.Null(oJsc.Evaluate("总人工费+ 300 "))  ' a fee name CalcFy left unreplaced
         Assert.Null(oJsc.Evaluate("FOO(1)"))          ' a function never registered
         Assert.Null(oJsc.Evaluate("2*(3"))
+        Assert.Null(oJsc.Evaluate("1 + "))
         Assert.Null(oJsc.Evaluate("1/0"))
         Assert.Null(oJsc.Evaluate(""))                ' Lchange hands over "" for "="
+        Assert.Equal(2.0, oJsc.Evaluate("1 + 1"))
+        Assert.Equal({"总人工费+ 300 ", "FOO(1)", "2*(3", "1 + ", "1/0", ""}, heard)
     End Sub
 End Class

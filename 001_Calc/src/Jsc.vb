@@ -8,6 +8,8 @@ Imports Microsoft.VisualBasic.CompilerServices
 Public Class Jsc
     ''' <summary>Raised for each call of a registered function; the handler sets CFSetResult.</summary>
     Public Event CustomFunction As FunctionHandler
+    ''' <summary>Raised when Evaluate can't compute an expression, before it answers Nothing.</summary>
+    Public Event [Error] As ErrorHandler
 
     ' Registered names (any case) to their name as registered and their most arguments.
     Private ReadOnly mFunctions As New Hashtable(StringComparer.OrdinalIgnoreCase)
@@ -49,6 +51,7 @@ Public Class Jsc
             If Double.IsNaN(d) OrElse Double.IsInfinity(d) Then Return Nothing
             Return d
         Catch ex As Exception
+            RaiseEvent [Error](Me, New ErrorEventArgs(ex.Message, text))
             Return Nothing
         End Try
     End Function
