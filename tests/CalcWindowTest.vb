@@ -60,6 +60,20 @@ Public Class CalcWindowTest
     End Sub
 
     <Fact>
+    Public Sub AMaterialSumsEachQuotaRowItComesFromOnce()
+        ' Eleven 1A0001 rows (3 to 13, 综合工日 20 工日 per 100m3): row 3 is not row 13.
+        mJs = OpenNewProject()
+        For r As Integer = 2 To 13
+            If r <> 3 Then TypeIn(mJs.msgDe, r, 1, "1a1")
+        Next
+        TypeIn(mJs.msgDe, 13, 4, "100")
+        TypeIn(mJs.msgDe, 3, 4, "200")
+        Assert.Equal(1800.0, mJs.msgDe(mJs.msgDe.Rows.Count - 1, 9))
+        Assert.Equal("综合工日", mJs.msgCl(2, 2))
+        Assert.Equal(60.0, mJs.msgCl(2, 5), 6)
+    End Sub
+
+    <Fact>
     Public Sub AFormulaQuantityIsComputed()
         OpenWithQuota("25")
         TypeIn(mJs.msgDe, 3, 4, "=2*3.5")
@@ -87,6 +101,12 @@ Public Class CalcWindowTest
         ' The quantity is the row's; its cost, 4 × 10, joins the quota's materials.
         Assert.Equal(10.0, mJs.msgCl(r, 5), 6)
         Assert.Equal(3333.25 + 40, mJs.msgDe(mJs.msgDe.Rows.Count - 1, 11), 6)
+        ' 附录换算 finds no mix for it in the library and leaves it as it is.
+        For r = 1 To mJs.fgCl.Rows.Count - 1
+            If CStr(mJs.fgCl(r, 1)) = "防水粉" Then mJs.fgCl.Select(r, 1)
+        Next
+        mJs.ExecuteCommand("tbbClZH", Nothing)
+        Assert.Equal(3333.25 + 40, mJs.msgDe(mJs.msgDe.Rows.Count - 1, 11), 6)
     End Sub
 
     <Fact>
@@ -100,6 +120,8 @@ Public Class CalcWindowTest
             TypeIn(mJs.msgFy, 3, 4, "5")
             Assert.Equal(214.1, .Item(3, 5), 6)
             Assert.Equal((4282 + 214.1 + 85.64) * 1.04, .Item(6, 5), 6)
+            TypeIn(mJs.msgFy, 3, 4, "")
+            Assert.Equal(0.0, .Item(3, 5), 6)
         End With
     End Sub
 
@@ -113,6 +135,19 @@ Public Class CalcWindowTest
         Assert.Equal(0, colForms.Count)
         mJs = OpenProject(Prog1.Name & ".JZP")
         Assert.Equal(sBefore, GridTexts())
+    End Sub
+
+    <Fact>
+    Public Sub AutosaveGoesOnWhenItsIntervalIsLowered()
+        OpenWithQuota("25")
+        ' Every 3 minutes, 2 passed, then every 2 (Options): the next minute saves.
+        giAutoSaveTimer = 3
+        For i As Integer = 1 To 3
+            If i = 3 Then giAutoSaveTimer = 2
+            GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(mJs.timerAutoSave, {EventArgs.Empty})
+        Next
+        giAutoSaveTimer = 0
+        Assert.True(File.Exists(Prog1.Name & ".dat.Auto"))
     End Sub
 
     ''' <summary>Every cell of the four grids as text.</summary>

@@ -103,6 +103,9 @@ Public Class OptionsTest
 
         TypeIn(mJs.msgCl, 3, 1, "调差")
         Assert.Equal(250.0, CDbl(mJs.msgCl(3, 6)))
+        ' A price typed over it keeps the mark.
+        TypeIn(mJs.msgCl, 3, 6, "260")
+        Assert.Equal("调差", mJs.msgCl(3, 1))
     End Sub
 
     <Fact>
@@ -118,6 +121,30 @@ Public Class OptionsTest
         Assert.Equal(sScj, frm.lblFileName.Text)
         frm.cmdOk.PerformClick()
         Assert.Equal(sScj, gsClScj)
+    End Sub
+
+    <Fact>
+    Public Sub CustomFeeRatesGiveTheProfitOfTheNextProjects()
+        Dim frm As frmOptions = ShowOptions()
+        frm.txtName.Text = "某建筑公司"
+        frm.oFy2.Checked = True
+        frm.txtFy_0.Text = "0.5" : frm.txtFy_1.Text = "1.5" : frm.txtFy_2.Text = "7"
+        frm.txtFy_3.Text = "2" : frm.txtFy_4.Text = "6" : frm.txtFy_5.Text = "30"
+        frm.cmdOk.PerformClick()
+        ' 利润 of a 基价 project (直接费 fees) and of a 装饰工程 project (人工费 fees).
+        For Each k As Integer In {0, 5}
+            Dim fNew As New frmNewWork With {.miType = 0}
+            fNew.Show()
+            fNew.txtName.Text = "p" & k
+            fNew.lstDE.SelectedIndex = 0
+            fNew.cboGCLX.SelectedIndex = k
+            fNew.cmdOK.PerformClick()
+            mJs = OpenProject(Prog1.Name & ".JZP")
+            For r As Integer = 1 To mJs.msgFy.Rows.Count - 1
+                If CStr(mJs.msgFy(r, 2)) = "利润" Then Assert.Equal(If(k = 0, 7.0, 30.0), CDbl(mJs.msgFy(r, 4)))
+            Next
+            CloseJs(mJs)
+        Next
     End Sub
 
     <Fact>

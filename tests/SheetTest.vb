@@ -96,19 +96,23 @@ Public Class SheetTest
         s.ExecuteCommand("tbbHB", g)
         Assert.Equal("费率", g(2, 5))
         s.ExecuteCommand("tbbNotHB", g)
-        ' Row 1 1.5 cm high, column 3 3 cm wide, as typed into frmSetWorH.
+        ' Row 1 1.5 cm high, column 3 3 cm wide, as typed into frmSetWorH over the sizes it offers.
         g.Select(1, 3)
+        Dim sOffered As String = ""
         Answer(Of frmSetWorH)(Sub(f)
+                                  sOffered = f.Text1.Text
                                   f.Text1.Text = "1.5"
                                   f.cmdOK.PerformClick()
                               End Sub)
         s.ExecuteCommand("tbbSetH", g)
         Answer(Of frmSetWorH)(Sub(f)
+                                  sOffered &= "|" & f.Text1.Text
                                   f.Text1.Text = "3"
                                   f.cmdOK.PerformClick()
                               End Sub)
         s.ExecuteCommand("tbbSetW", g)
         Dim dpi As Drawing.Graphics = g.CreateGraphics()
+        Assert.Equal(g.Rows.DefaultSize / (dpi.DpiY / 2.54F) & "|" & g.Cols.DefaultSize / (dpi.DpiX / 2.54F), sOffered)
         Assert.Equal(CInt(1.5 * dpi.DpiY / 2.54F), g.Rows(1).Height)
         Assert.Equal(CInt(3 * dpi.DpiX / 2.54F), g.Cols(3).Width)
         ' 序号 bold and right-aligned from the toolbar.

@@ -101,7 +101,7 @@ Partial Public Class FrmJs
         Dim dga As C1.Win.C1FlexGrid.C1FlexGrid
         dga = msgFy
         mbValueChange = False
-        If dga(e.Row, e.Col) = dga.Editor.Text Then
+        If CStr(dga(e.Row, e.Col)) = dga.Editor.Text Then
             mbValueChange = True
             Exit Sub
         End If

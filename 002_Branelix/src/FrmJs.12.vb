@@ -277,7 +277,7 @@ Partial Public Class FrmJs
         ' A setting of 0 turns autosave off and leaves the count where it was.
         If giAutoSaveTimer <> 0 Then
             c = c + 1
-            If c = giAutoSaveTimer Then
+            If c >= giAutoSaveTimer Then
                 WriteData(2)
                 c = 0
             End If

@@ -19,7 +19,7 @@ Partial Public Class FrmJs
                 sFylbTable = "FL_QFJB_ZJ"
                 sFyTable = "FL_GCLB_ZJ"
                 sZjTable = "FL_Table_ZJ"
-                ' The offset picks gsUser slots 6 to 8 for the first table set, or 9 to 11 for the
+                ' The offset picks gsUser slots 5 to 7 for the first table set, or 8 to 10 for the
                 ' second.
                 i = 0
             Else
@@ -75,19 +75,19 @@ Partial Public Class FrmJs
                                     ' A QFJB of "-1" takes the rates from gsUser instead of the
                                     ' grade table. If gsUser is Nothing, the rate stays 0.
                                     If Prog1.QFJB = "-1" Then
-                                        If Not gsUser Is Nothing Then rValu(j) = gsUser(6 + i)
+                                        If Not gsUser Is Nothing Then rValu(j) = gsUser(5 + i)
                                     Else
                                         rValu(j) = rs3.Rows(0).Item("cwf")
                                     End If
                                 Case "劳动保险费"
                                     If Prog1.QFJB = "-1" Then
-                                        If Not gsUser Is Nothing Then rValu(j) = gsUser(7 + i)
+                                        If Not gsUser Is Nothing Then rValu(j) = gsUser(6 + i)
                                     Else
                                         rValu(j) = rs3.Rows(0).Item("ldbxf")
                                     End If
                                 Case "利润"
                                     If Prog1.QFJB = "-1" Then
-                                        If Not gsUser Is Nothing Then rValu(j) = gsUser(8 + i)
+                                        If Not gsUser Is Nothing Then rValu(j) = gsUser(7 + i)
                                     Else
                                         ' A QFJB2 outside 1 to 3 leaves the profit rate at 0.
                                         Select Case Prog1.QFJB2

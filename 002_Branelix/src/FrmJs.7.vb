@@ -277,7 +277,7 @@ Partial Public Class FrmJs
                                 dTemp = Val(GetSZ(sClDw, msTzxs(iLx + 1), 1, -1)) '当期出库
                                 '--------------------------------------------------------------------
                                 dHj = CalcClData(dNum, Val(arr(3)), dTemp)
-                                iPos = InStr(sDeId, sCode)
+                                iPos = InStr("|" & sDeId, "|" & sCode & "|")
                                 If iPos Then       '此项已经将当前的工程量加进去
                                     arrDe = Split(sDeId, "|", -1, CompareMethod.Binary)
                                     iDe = UBound(arrDe)

@@ -262,7 +262,7 @@ Partial Public Class FrmJs
                 ".xmname='" & Replace(sTmpXm, "'", "''") & "' And " & mTableName.ClTable & ".dy='" & Replace(sTmpDy, "'", "''") & "' And " & mTableName.ClTable & _
                 ".dj=" & sTmpDj & ")"
                 rs = gData.OpenQueryT(convertact)
-                If rs IsNot Nothing Then
+                If rs IsNot Nothing AndAlso rs.Rows.Count > 0 Then
                     With rs
                         If Not IsDBNull(.Rows(0).Item(0)) Then
                             sCmp = .Rows(0).Item(0)

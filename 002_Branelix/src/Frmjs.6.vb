@@ -517,7 +517,7 @@ ErrorHand:
                     dH = Val(.Item(lRow, lCol))
                     '增补汇总调差到清单表中
                     If dH <> 0.0# Then
-                        If .Item(lRow, 1) <> "调差" Or _
+                        If .Item(lRow, 1) <> "调差" And _
                             .Item(lRow, 1) <> "汇总调差" Then ' 调整费
                             .Item(lRow, 1) = "汇总调差"
                             .Rows(lRow).UserData = 4

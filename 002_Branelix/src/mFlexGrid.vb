@@ -132,7 +132,7 @@ Module mFlexGrid
         cPx = MSG.CreateGraphics.DpiY / 2.54F
         With MSG
             iRow = .Row
-            cCell = .Rows.Item(iRow).Height / cPx
+            cCell = If(.Rows.Item(iRow).Height = -1, .Rows.DefaultSize, .Rows.Item(iRow).Height) / cPx
         End With
         gsCellWorH = CStr(cCell)
         With New frmSetWorH
@@ -156,7 +156,7 @@ Module mFlexGrid
 
         With MSG
             iCol = .Col
-            cCell = .Cols.Item(iCol).Width / cPx ' 返回厘米 
+            cCell = If(.Cols.Item(iCol).Width = -1, .Cols.DefaultSize, .Cols.Item(iCol).Width) / cPx ' 返回厘米 
         End With
         gsCellWorH = CStr(cCell)
         With New frmSetWorH
