@@ -165,12 +165,27 @@ Public Class QuotaEditorTest
         gbAddJc = True
         OpenLibrary()
         CloseMessageBoxes()
-        TypeQuota("1d0002", "砖墙 防水", "999", "300", "650", "50", "10m3")
+        TypeQuota("1a0001", "砖墙 防水", "999", "300", "650", "40", "10m3")
         Assert.Equal({"输入数据错误"}, mMessages)
         ' Back to the base price; no material entry, nothing saved.
         Assert.Same(mAdd.txtJJ, mAdd.ActiveControl)
         Assert.False(mAdd.CmdClEnd.Enabled)
         Assert.Equal(3, Count("DEJZ"))
+
+        ' Materials short of the 材料费 650 are refused and nothing is saved; then a code the
+        ' library has: the materials stay and the code box is free for a correction.
+        mAdd.txtJJ.Text = "990"
+        PressEnter(mAdd.txtDw)
+        TypeMaterial(mAdd.cmdCl, "标准砖", "千块", "200", "3")
+        mAdd.CmdClEnd.PerformClick()
+        TypeMaterial(mAdd.cmdCl, "防水粉", "kg", "5", "10")
+        mAdd.CmdClEnd.PerformClick()
+        Assert.Equal({"输入数据错误", "输入数据错误", "Branelix", "错误"}, mMessages)
+        Assert.Equal(3, Count("DEJZ"))
+        Assert.True(mAdd.txtDebh.Enabled)
+        mAdd.txtDebh.Text = "1D0002"
+        mAdd.CmdClEnd.PerformClick()
+        Assert.Equal(2, Count("DATAJZ where debh='1D0002'"))
     End Sub
 
     <Fact>

@@ -1010,12 +1010,6 @@ ErrorHandler:
         Dim ms As C1.Win.C1FlexGrid.C1FlexGrid, jjje As Double, rJj As Double
         Dim inx As Integer
 
-        bReturn = AddNewDe()
-        If bReturn = False Then
-            MsgBox("定额添加失败！", MsgBoxStyle.Exclamation, "错误")
-            Exit Sub
-        End If
-
         Try
             '计价材料
             If gbAddJc Then
@@ -1033,6 +1027,12 @@ ErrorHandler:
                     MsgBox("您所输入的材料可能存在错误，请检查修改后单击结束按钮。", vbOKOnly, "输入数据错误")
                     Exit Sub
                 End If
+            End If
+            bReturn = AddNewDe()
+            If bReturn = False Then
+                MsgBox("定额添加失败！", MsgBoxStyle.Exclamation, "错误")
+                txtDe(mDE_Debh).Enabled = True
+                Exit Sub
             End If
 
             ' After this, AddFlag is the count of entered rows, so the trailing blank row is not
