@@ -90,6 +90,25 @@ Public Class CalcWindowTest
     End Sub
 
     <Fact>
+    Public Sub AnAdjustmentFactorReachesTheTotalsFeesAndMaterials()
+        OpenWithQuota("25")
+        mJs.msgDe.Select(3, 1)
+        Answer(Of frmTzxs)(Sub(f)
+                               f.txtFrg.Text = "1.1"
+                               f.cmdOK.PerformClick()
+                           End Sub)
+        ClickMenu("mnuDeTzxs")
+        ' 人工 × 1.1 adds 90 to the row, its 小计 and the 总计, so to the fees; of the materials only
+        ' 综合工日 takes it (30 工日 become 33), 标准砖 stays counted once.
+        With mJs.msgDe
+            Assert.Equal({4372.0, 4372.0, 4372.0}, {.Item(3, 9), .Item(4, 9), .Item(.Rows.Count - 1, 9)})
+        End With
+        Assert.Equal(4372.0, mJs.msgFy(2, 5), 6)
+        Assert.Equal(33.0, mJs.msgCl(2, 5), 6)
+        Assert.Equal(13.1, mJs.msgCl(3, 5), 6)
+    End Sub
+
+    <Fact>
     Public Sub TheFeeSheetFollowsTheRates()
         OpenWithQuota("25")
         With mJs.msgFy

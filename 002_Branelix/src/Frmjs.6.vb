@@ -187,27 +187,23 @@ Partial Public Class FrmJs
                     Else
                         Dim sTemp() As String
                         Dim iNum As Integer
-                        ' Four fields are expected and a fifth is optional. A missing fifth field
-                        ' clears column 13. Under On Error Resume Next, a shorter reply skips the
-                        ' failing assignments silently.
+                        ' Only the optional fifth field, the factors, is taken; a missing one clears
+                        ' column 13. As the quantity edit does, the row's share is taken out at
+                        ' quantity 0 and put back, so Calcs prices it with the factors and pushes
+                        ' the change into the totals, fees and materials.
                         sTemp = PublicFunc.Split(msData, "|", -1, CompareMethod.Binary)
                         iNum = UBound(sTemp)
-                        .Item(lRow, 9) = sTemp(0)
-                        .Item(lRow, 10) = sTemp(1)
-                        .Item(lRow, 11) = sTemp(2)
-                        .Item(lRow, 12) = sTemp(3)
+                        mdPrvValue = Val(.Item(lRow, "D"))
+                        .Item(lRow, "D") = 0
+                        Calcs(lRow)
                         If iNum = 4 Then
                             .Item(lRow, 13) = sTemp(4)
                         Else
                             .Item(lRow, 13) = ""
                         End If
-                        msgCl.Redraw = False
-                        CreateCLTC((lRow), "", 0)
-
-                        CalcFy(3)
-                        iNum = AddLSTXCl(0)
-                        If iNum = 1 Then CalcFy(3)
-                        msgCl.Redraw = True
+                        ' Calcs divides the quantity by the unit again.
+                        .Item(lRow, "D") = mdPrvValue * IIf(gbMsgDataAction Or Val(.Item(lRow, 3)) = 0, 1, Val(.Item(lRow, 3)))
+                        Calcs(lRow)
                         DeClDispChange(lRow)
                     End If
 
