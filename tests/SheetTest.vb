@@ -210,11 +210,12 @@ Public Class SheetTest
         ClickMenu("mnuFilePrintView")
         Assert.Contains("|市场价|差价|", sPreview)
 
-        ' Printed after the previews, the fee tab lands in the printer's folder with its pages.
+        ' Printed after the previews, landscape, the fee tab lands in the printer's folder with its pages.
         mJs.TabJs.SelectedIndex = 2
         Dim sDir As String = PrinterFolder()
         Directory.CreateDirectory(sDir)   ' cups-pdf makes it only at its first print
         Dim before As New HashSet(Of String)(Directory.GetFiles(sDir, "*.pdf"))
+        mJs.msgPageSetting.Landscape = True
         ClickMenu("mnuFilePrint")
         Dim iPages As Integer = mJs.msgPrint.PrintParameters.PageCount
         Assert.True(iPages > 0)
@@ -228,6 +229,9 @@ Public Class SheetTest
         Loop
         Assert.NotNull(sPdf)
         Assert.Equal(iPages, PdfPages(sPdf))
+        ' The page is drawn across its width: its ink (the page number at the right margin) reaches past
+        ' the share of it a portrait page's width would cover (827 of 1169).
+        Assert.InRange(InkRight(sPdf), 0.75, 1)
         File.Delete(sPdf)
     End Sub
 
@@ -254,6 +258,17 @@ Public Class SheetTest
             If f(0) = Environment.UserName Then Return Path.Combine(f(5), "PDF")
         Next
         Return Nothing
+    End Function
+
+    ''' <summary>How far right the ink of the PDF's first page reaches, as a share of the page's width.</summary>
+    Private Function InkRight(ByVal sPdf As String) As Double
+        Dim psi As New Diagnostics.ProcessStartInfo("sh", "-c ""pdftoppm -r 20 -png -singlefile '" & sPdf & "' | convert - -format '%@ %W' info:""") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p As Diagnostics.Process = Diagnostics.Process.Start(psi)
+            ' The ink's bounds WxH+X+Y, then the page's width, in pixels.
+            Dim f() As String = p.StandardOutput.ReadToEnd().Split("x"c, "+"c, " "c)
+            p.WaitForExit()
+            Return (CInt(f(0)) + CInt(f(2))) / CInt(f(4))
+        End Using
     End Function
 
     ''' <summary>The page count pdfinfo reads from the file, 0 while it is not a whole PDF.</summary>

@@ -51,6 +51,8 @@ Partial Public Class C1FlexGrid
         End If
         Const k = 2
         Dim pb = e.PageBounds
+        ' Mono leaves the page bounds of a landscape page portrait-shaped.
+        If e.PageSettings.Landscape AndAlso pb.Height > pb.Width Then pb = New Rectangle(pb.Y, pb.X, pb.Height, pb.Width)
         Using bmp As New Bitmap(pb.Width * k, pb.Height * k)
             bmp.SetResolution(100, 100)
             Using g = Graphics.FromImage(bmp)
