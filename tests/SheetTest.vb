@@ -266,13 +266,20 @@ Public Class SheetTest
 
     ''' <summary>How far right the ink of the PDF's first page reaches, as a share of the page's width.</summary>
     Private Function InkRight(ByVal sPdf As String) As Double
-        Dim psi As New Diagnostics.ProcessStartInfo("sh", "-c ""pdftoppm -r 20 -png -singlefile '" & sPdf & "' | convert - -format '%@ %W' info:""") With {.UseShellExecute = False, .RedirectStandardOutput = True}
-        Using p As Diagnostics.Process = Diagnostics.Process.Start(psi)
-            ' The ink's bounds WxH+X+Y, then the page's width, in pixels.
-            Dim f() As String = p.StandardOutput.ReadToEnd().Split("x"c, "+"c, " "c)
-            p.WaitForExit()
-            Return (CInt(f(0)) + CInt(f(2))) / CInt(f(4))
-        End Using
+        Dim sPng As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Diagnostics.Process.Start("pdftoppm", "-r 20 -png -singlefile """ & sPdf & """ " & sPng).WaitForExit()
+        Try
+            Using bmp As New Drawing.Bitmap(sPng & ".png")
+                For x As Integer = bmp.Width - 1 To 0 Step -1
+                    For y As Integer = 0 To bmp.Height - 1
+                        If bmp.GetPixel(x, y).GetBrightness() < 1 Then Return (x + 1) / bmp.Width
+                    Next
+                Next
+            End Using
+        Finally
+            File.Delete(sPng & ".png")
+        End Try
+        Return 0
     End Function
 
     ''' <summary>The page count pdfinfo reads from the file, 0 while it is not a whole PDF.</summary>
