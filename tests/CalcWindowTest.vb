@@ -60,6 +60,21 @@ Public Class CalcWindowTest
     End Sub
 
     <Fact>
+    Public Sub QuotasArePastedFromTheClipboard()
+        mJs = OpenNewProject()
+        mJs.ActiveControl = mJs.msgDe
+        ' Edit > Paste of two codes on the entry row: two quotas, one below the other.
+        Clipboard.SetText("1a1" & vbCrLf & "1a2")
+        mJs.msgDe.Select(2, 1)
+        ClickMenu("mnuEditPaste")
+        Assert.Equal({"1A0001", "1A0002"}, {mJs.msgDe(3, 1), mJs.msgDe(4, 1)})
+        ' 粘贴定额 of a row with its quantity (25 m3): the quota's total.
+        Clipboard.SetText("1D0001" & vbTab & "M5水泥砂浆砌砖基础" & vbTab & "10m3" & vbTab & "25")
+        mJs.ExecuteCommand("tbbPasteDe", mJs.msgDe)
+        Assert.Equal(4282.0, mJs.msgDe(mJs.msgDe.Rows.Count - 1, 9))
+    End Sub
+
+    <Fact>
     Public Sub AFormulaQuantityIsComputed()
         OpenWithQuota("25")
         TypeIn(mJs.msgDe, 3, 4, "=2*3.5")

@@ -114,6 +114,10 @@ Partial Public Class FrmJs
             Case "tbbDelDe"
                 Call DelDe()
             Case "tbbPasteDe"
+                ' Edit > Paste into the entry row's code cell: quotas are added there and go into
+                ' their sections (pasted over a quota's code they would replace it).
+                msgDe.Select(msgDe.Rows.Count - 2, 1)
+                frmM.EditCommand(S_mnuEditPaste)
             Case "tbbSetGJ"
                 ' The type codes do not follow the order of the cases: GJ = 1, JS = 2, MM = 3, and
                 ' 0 cancels.

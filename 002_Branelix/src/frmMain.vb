@@ -315,7 +315,7 @@ Public Class frmMain
     ''' clipboard's text into the editable cells from the cursor on, Cut copies and empties the
     ''' editable cells of the selection. In a calculation window they go through its editing (SetCell).
     ''' </summary>
-    Private Sub EditCommand(ByVal sCmd As String)
+    Friend Sub EditCommand(ByVal sCmd As String)
         Dim c As Control = FocusedControl()
         If TypeOf c Is TextBoxBase Then
             Select Case sCmd
@@ -340,11 +340,21 @@ Public Class frmMain
             Else
                 Dim sRows() As String = Split(Clipboard.GetText(), vbCrLf)
                 Dim sCells() As String
+                ' From the top-left cell. A calculation window takes a cell when it is left: a
+                ' looked-up quota moves into its section (the rest of its row follows it) and the
+                ' rows it adds push the next row down.
+                Dim bJs As Boolean = ActiveKind() = FormType.Js
+                Dim r0 As Integer = g.Row, k0 As Integer = g.Col, n, rr As Integer
                 For r = 0 To UBound(sRows)
                     sCells = Split(sRows(r), vbTab)
+                    n = g.Rows.Count
+                    rr = r0
                     For k = 0 To UBound(sCells)
-                        If CellEditable(g, g.Row + r, g.Col + k) Then SetCell(g, g.Row + r, g.Col + k, sCells(k))
+                        If bJs And CellEditable(g, rr, k0 + k) Then g.Select(rr, k0 + k) : rr = g.Row
+                        If CellEditable(g, rr, k0 + k) Then SetCell(g, rr, k0 + k, sCells(k))
                     Next
+                    If bJs Then g.Select(Math.Min(g.Row + 1, g.Rows.Count - 1), g.Col)
+                    r0 = r0 + Math.Max(g.Rows.Count - n, 1)
                 Next
             End If
         End If
