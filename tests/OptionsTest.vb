@@ -133,12 +133,7 @@ Public Class OptionsTest
         frm.cmdOk.PerformClick()
         ' 利润 of a 基价 project (直接费 fees) and of a 装饰工程 project (人工费 fees).
         For Each k As Integer In {0, 5}
-            Dim fNew As New frmNewWork With {.miType = 0}
-            fNew.Show()
-            fNew.txtName.Text = "p" & k
-            fNew.lstDE.SelectedIndex = 0
-            fNew.cboGCLX.SelectedIndex = k
-            fNew.cmdOK.PerformClick()
+            NewProject("p" & k, k)
             mJs = OpenProject(Prog1.Name & ".JZP")
             For r As Integer = 1 To mJs.msgFy.Rows.Count - 1
                 If CStr(mJs.msgFy(r, 2)) = "利润" Then Assert.Equal(If(k = 0, 7.0, 30.0), CDbl(mJs.msgFy(r, 4)))

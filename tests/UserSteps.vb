@@ -78,13 +78,14 @@ Module UserSteps
         Application.DoEvents()
     End Sub
 
-    ''' <summary>File > New as the user fills frmNewWork: a name and the sample library, the rest as offered.</summary>
-    Sub NewProject(ByVal sName As String)
+    ''' <summary>File > New as the user fills frmNewWork: a name and the sample library, the project type if given, the rest as offered.</summary>
+    Sub NewProject(ByVal sName As String, Optional ByVal iGCLX As Integer = -1)
         Dim frm As New frmNewWork
         frm.miType = 0
         frm.Show()
         frm.txtName.Text = sName
         frm.lstDE.SelectedIndex = 0
+        If iGCLX >= 0 Then frm.cboGCLX.SelectedIndex = iGCLX
         frm.cmdOK.PerformClick()
     End Sub
 
