@@ -141,6 +141,18 @@ Public Class CalcWindowTest
         Assert.Equal(4372.0, mJs.msgFy(2, 5), 6)
         Assert.Equal(33.0, mJs.msgCl(2, 5), 6)
         Assert.Equal(13.1, mJs.msgCl(3, 5), 6)
+        ' Applied again, the factor is not compounded; a new quantity (30 m3) empties it, and the
+        ' materials follow the row: 3 × 12 工日.
+        Answer(Of frmTzxs)(Sub(f)
+                               f.txtFrg.Text = "1.1"
+                               f.cmdOK.PerformClick()
+                           End Sub)
+        ClickMenu("mnuDeTzxs")
+        Assert.Equal(4372.0, mJs.msgDe(3, 9))
+        Assert.Equal(33.0, mJs.msgCl(2, 5), 6)
+        TypeIn(mJs.msgDe, 3, 4, "30")
+        Assert.Equal(4282.0 / 2.5 * 3, mJs.msgDe(3, 9), 6)
+        Assert.Equal(36.0, mJs.msgCl(2, 5), 6)
     End Sub
 
     <Fact>

@@ -374,11 +374,11 @@ Partial Public Class FrmJs
                                     s12 = ""
                                     For l = 0 To k
                                         If l = 3 Then
-                                            ' Field 3 is divided by mdPrvValue, so 12 / 4 = 3. A
-                                            ' zero leaves the field unchanged to avoid division by
-                                            ' zero.
+                                            ' Field 3 is divided by mdPrvValue and the row's factor
+                                            ' for the entry's type, so 13.2 / 4 / 1.1 = 3. A zero
+                                            ' leaves the field unchanged to avoid division by zero.
                                             If mdPrvValue <> 0 Then
-                                                arr(l) = Val(arr(l)) / mdPrvValue
+                                                arr(l) = Val(arr(l)) / CalcClData(mdPrvValue, 1, Val(GetSZ(sClDw, msTzxs(DataADO.IntCLType(arr(4)) + 1), 1, -1)))
                                             End If
                                         End If
                                         s12 = s12 & arr(l) & vbTab

@@ -447,7 +447,6 @@ ErrorHand:
                         .StyleNew.Font = New Drawing.Font(.Style.Font, FontStyle.Regular)
                     End With
                     .Item(lRow, "D") = 0
-                    .Item(lRow, 13) = Nothing
                 End If
 
                 ' Only the change from the row's previous costs, still in columns 9 to 12 here, is
@@ -492,6 +491,7 @@ ErrorHand:
 
                 msgDisp(1).Redraw = False
                 CreateCLTC(lRow, "", 0)
+                If dS = 0 Then .Item(lRow, 13) = Nothing
                 CalcFy(3)
                 ' A return of 1 means the temporary-facility material row changed, and the totals
                 ' need a second pass.
