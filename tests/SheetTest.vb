@@ -214,12 +214,19 @@ Public Class SheetTest
         ClickMenu("mnuFilePrintView")
         Assert.Contains("|市场价|差价|", sPreview)
 
-        ' Printed after the previews, landscape, the fee tab lands in the printer's folder with its pages.
+        ' Printed after the previews, A5 landscape with margins of 2 and 1.5 cm at the sides and 5 cm
+        ' above and below, the fee tab lands in the printer's folder with its pages.
         mJs.TabJs.SelectedIndex = 2
         Dim sDir As String = PrinterFolder()
         Directory.CreateDirectory(sDir)   ' cups-pdf makes it only at its first print
         Dim before As New HashSet(Of String)(Directory.GetFiles(sDir, "*.pdf"))
-        mJs.msgPageSetting.Landscape = True
+        With mJs.msgPageSetting
+            For Each ps As Drawing.Printing.PaperSize In mJs.msgPrintersetting.PaperSizes
+                If ps.PaperName = "A5" Then .PaperSize = ps
+            Next
+            .Landscape = True
+            .Margins = New Drawing.Printing.Margins(79, 59, 197, 197)
+        End With
         ClickMenu("mnuFilePrint")
         Dim iPages As Integer = mJs.msgPrint.PrintParameters.PageCount
         Assert.True(iPages > 0)
@@ -233,9 +240,14 @@ Public Class SheetTest
         Loop
         Assert.NotNull(sPdf)
         Assert.Equal(iPages, PdfPages(sPdf))
-        ' The page is drawn across its width: its ink (the page number at the right margin) reaches past
-        ' the share of it a portrait page's width would cover (827 of 1169).
-        Assert.InRange(InkRight(sPdf), 0.75, 1)
+        ' The first page is drawn across its width: its ink (the page number at the right margin) reaches
+        ' past the share of it a portrait page's width would cover (584 of 826), within the right margin.
+        ' Its rows break at the bottom margin, so the fee sheet takes two pages, and the footer's date
+        ' ends there, on the page (387 of 584).
+        Dim dInk() As Double = InkEdges(sPdf)
+        Assert.InRange(dInk(0), 0.75, 0.95)
+        Assert.True(iPages > 1)
+        Assert.InRange(dInk(1), 0.6, 0.7)
         File.Delete(sPdf)
     End Sub
 
@@ -264,22 +276,26 @@ Public Class SheetTest
         Return Nothing
     End Function
 
-    ''' <summary>How far right the ink of the PDF's first page reaches, as a share of the page's width.</summary>
-    Private Function InkRight(ByVal sPdf As String) As Double
+    ''' <summary>How far right and how far down the ink of the PDF's first page reaches, as shares of the page's width and height.</summary>
+    Private Function InkEdges(ByVal sPdf As String) As Double()
         Dim sPng As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
         Diagnostics.Process.Start("pdftoppm", "-r 20 -png -singlefile """ & sPdf & """ " & sPng).WaitForExit()
         Try
             Using bmp As New Drawing.Bitmap(sPng & ".png")
-                For x As Integer = bmp.Width - 1 To 0 Step -1
+                Dim dEdge() As Double = {0, 0}
+                For x As Integer = 0 To bmp.Width - 1
                     For y As Integer = 0 To bmp.Height - 1
-                        If bmp.GetPixel(x, y).GetBrightness() < 1 Then Return (x + 1) / bmp.Width
+                        If bmp.GetPixel(x, y).GetBrightness() < 0.9 Then
+                            dEdge(0) = Math.Max(dEdge(0), (x + 1) / bmp.Width)
+                            dEdge(1) = Math.Max(dEdge(1), (y + 1) / bmp.Height)
+                        End If
                     Next
                 Next
+                Return dEdge
             End Using
         Finally
             File.Delete(sPng & ".png")
         End Try
-        Return 0
     End Function
 
     ''' <summary>The page count pdfinfo reads from the file, 0 while it is not a whole PDF.</summary>

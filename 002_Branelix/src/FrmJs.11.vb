@@ -600,7 +600,8 @@ Partial Public Class FrmJs
 
         Dim mRec As Rectangle, mHeight As Integer, nh As Integer, ispo As Int32
 
-        mRec = msgPageSetting.Bounds
+        ' The page as it lies (under Mono, PageSettings.Bounds is already inset by the margins).
+        mRec = If(msgPageSetting.Landscape, New Rectangle(0, 0, msgPageSetting.PaperSize.Height, msgPageSetting.PaperSize.Width), New Rectangle(0, 0, msgPageSetting.PaperSize.Width, msgPageSetting.PaperSize.Height))
         mHeight = mRec.Bottom - msgPageSetting.Margins.Bottom - msgPageSetting.Margins.Top
 
         For i = 0 To maxr.Rows.Fixed - 1

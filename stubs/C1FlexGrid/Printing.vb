@@ -16,6 +16,7 @@ Partial Public Class C1FlexGrid
         doc.DocumentName = docName
         AddHandler doc.BeginPrint, AddressOf PrintStarting
         AddHandler doc.PrintPage, AddressOf PrintOnePage
+        AddHandler doc.QueryPageSettings, AddressOf TurnPreviewPaper
         Try
             If (flags And 16) <> 0 Then
                 ' Mono's preview leaves its own controller on the document; later prints need theirs back.
@@ -30,6 +31,7 @@ Partial Public Class C1FlexGrid
         Finally
             RemoveHandler doc.BeginPrint, AddressOf PrintStarting
             RemoveHandler doc.PrintPage, AddressOf PrintOnePage
+            RemoveHandler doc.QueryPageSettings, AddressOf TurnPreviewPaper
         End Try
         Return True
     End Function
@@ -39,27 +41,43 @@ Partial Public Class C1FlexGrid
         PrintParameters.mPageNumber = 0
     End Sub
 
+    ''' <summary>Mono's preview sizes a page's picture from its paper alone, so a landscape page gets its paper turned.</summary>
+    Private Sub TurnPreviewPaper(sender As Object, e As QueryPageSettingsEventArgs)
+        Dim ps = e.PageSettings.PaperSize
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso CType(sender, PrintDocument).PrintController.IsPreview AndAlso e.PageSettings.Landscape AndAlso ps.Height > ps.Width Then
+            e.PageSettings.PaperSize = New PaperSize(ps.PaperName, ps.Height, ps.Width)
+        End If
+    End Sub
+
     ''' <summary>
     ''' Mono's printer graphics place text in points but lines and clips in page units (1/100 inch), so
     ''' printed text lands 100/72 too far right and down, outside its cells' clips. On Mono a page
     ''' for the printer (not the preview) is drawn on a 200 dpi bitmap, which then fills the page.
     ''' </summary>
     Private Sub PrintOnePage(sender As Object, e As PrintPageEventArgs)
+        Dim pb = e.PageBounds, mb = e.MarginBounds
+        ' Mono leaves the page bounds of a landscape page portrait-shaped and applies its margins
+        ' crosswise; the margin bounds are taken from the page as it lies.
+        If e.PageSettings.Landscape Then
+            If pb.Height > pb.Width Then pb = New Rectangle(pb.Y, pb.X, pb.Height, pb.Width)
+            With e.PageSettings.Margins
+                mb = New Rectangle(.Left, .Top, pb.Width - .Left - .Right, pb.Height - .Top - .Bottom)
+            End With
+        End If
         If Type.GetType("Mono.Runtime") Is Nothing OrElse PrintParameters.PrintDocument.PrintController.IsPreview Then
-            DrawPage(e)
+            Dim pv As New PrintPageEventArgs(e.Graphics, mb, pb, e.PageSettings)
+            DrawPage(pv)
+            e.HasMorePages = pv.HasMorePages
             Return
         End If
         Const k = 2
-        Dim pb = e.PageBounds
-        ' Mono leaves the page bounds of a landscape page portrait-shaped.
-        If e.PageSettings.Landscape AndAlso pb.Height > pb.Width Then pb = New Rectangle(pb.Y, pb.X, pb.Height, pb.Width)
         Using bmp As New Bitmap(pb.Width * k, pb.Height * k)
             bmp.SetResolution(100, 100)
             Using g = Graphics.FromImage(bmp)
                 g.Clear(Color.White)
                 g.PageUnit = GraphicsUnit.Pixel
                 g.ScaleTransform(k, k)
-                Dim pe As New PrintPageEventArgs(g, e.MarginBounds, pb, e.PageSettings)
+                Dim pe As New PrintPageEventArgs(g, mb, pb, e.PageSettings)
                 DrawPage(pe)
                 e.HasMorePages = pe.HasMorePages
             End Using
