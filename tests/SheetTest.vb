@@ -42,6 +42,7 @@ Public Class SheetTest
             Application.DoEvents()
         Loop
         CloseMain()
+        gbPrintCellZoomPage = False ' Options turned it on; the next main window would keep it
         ' The settings and recent files it kept name this test's folder: other tests start without them.
         ForgetKept(ThisSet, ThisRecentFile)
         Directory.Delete(mDir, True)
@@ -249,6 +250,48 @@ Public Class SheetTest
         Assert.True(iPages > 1)
         Assert.InRange(dInk(1), 0.6, 0.7)
         File.Delete(sPdf)
+    End Sub
+
+    <Fact>
+    Public Sub WithCellsSizedToThePageThePreviewFillsThePageBetweenItsMargins()
+        mJs = OpenNewProject()
+        TypeIn(mJs.msgDe, 2, 1, "1d1")
+        TypeIn(mJs.msgDe, 3, 4, "25")
+        ' Tool > Options, 其它: 根据页面大小来设置单元格宽度.
+        Dim frm As New frmOptions
+        frm.Show()
+        Application.DoEvents()
+        frm.Check6.Checked = True
+        frm.cmdOk.PerformClick()
+        Dim dpi As Drawing.Graphics = mJs.msgPrint.CreateGraphics()
+        ' A4 (827 by 1169 hundredths of an inch), margins of 100: the quota sheet's visible columns fill
+        ' the width between the margins, portrait and landscape, each column 2 px wider than its share.
+        For Each bLandscape As Boolean In {False, True}
+            mJs.msgPageSetting.Landscape = bLandscape
+            Dim iWide As Integer = 0, iCols As Integer = 0
+            Answer(Of PrintPreviewDialog)(Sub(f)
+                                              For c As Integer = 1 To mJs.msgPrint.Cols.Count - 1
+                                                  If mJs.msgPrint.Cols(c).Visible Then iWide += mJs.msgPrint.Cols(c).Width : iCols += 1
+                                              Next
+                                              f.Close()
+                                          End Sub)
+            ClickMenu("mnuFilePrintView")
+            Dim dPage As Double = (If(bLandscape, 1169, 827) - 200) / 100 * dpi.DpiX
+            Assert.InRange(iWide, dPage + 1.5 * iCols, dPage + 2.5 * iCols)
+        Next
+        ' The summary tab's fixed layout (编制说明), landscape: its rows fill the height between the top
+        ' and bottom margins, which the printing widens by the caption and the footer.
+        mJs.TabJs.SelectedIndex = 3
+        Dim iHigh As Integer = 0, dHeight As Double
+        Answer(Of PrintPreviewDialog)(Sub(f)
+                                          For r As Integer = 0 To mJs.msgPrint.Rows.Count - 1
+                                              If mJs.msgPrint.Rows(r).Visible Then iHigh += mJs.msgPrint.Rows(r).Height
+                                          Next
+                                          dHeight = (827 - mJs.msgPageSetting.Margins.Top - mJs.msgPageSetting.Margins.Bottom) / 100 * dpi.DpiY
+                                          f.Close()
+                                      End Sub)
+        ClickMenu("mnuFilePrintView")
+        Assert.InRange(iHigh, dHeight - 2, dHeight + 2)
     End Sub
 
     ''' <summary>The grid's rows, each as "|cell|cell|...|" on a line.</summary>

@@ -546,8 +546,9 @@ Partial Public Class FrmJs
 
                 Dim grr As Rectangle, ZoomRate As Single, hPageWidth As Single
 
-                grr = msgPageSetting.Bounds
-                ' Margins and Bounds are in hundredths of an inch, so dividing by 100 and
+                ' The page as it lies (under Mono, PageSettings.Bounds is already inset by the margins).
+                grr = If(msgPageSetting.Landscape, New Rectangle(0, 0, msgPageSetting.PaperSize.Height, msgPageSetting.PaperSize.Width), New Rectangle(0, 0, msgPageSetting.PaperSize.Width, msgPageSetting.PaperSize.Height))
+                ' Margins and the paper are in hundredths of an inch, so dividing by 100 and
                 ' multiplying by DpiX gives pixels. For example, (827 - 100 - 100) / 100 * 96 is
                 ' about 602 px; with 800 px of columns, ZoomRate is about 0.75.
                 hPageWidth = (grr.Width - msgPageSetting.Margins.Left - msgPageSetting.Margins.Right) / 100.0F * msgPrint.CreateGraphics.DpiX
@@ -572,7 +573,6 @@ Partial Public Class FrmJs
                     Next
 
 
-                    grr = msgPageSetting.Bounds
                     hPageHeight = (grr.Height - msgPageSetting.Margins.Top - msgPageSetting.Margins.Bottom) / 100.0F * msgPrint.CreateGraphics.DpiY
 
                     ZoomRate = hPageHeight / hight
