@@ -67,7 +67,7 @@ Function TheMoney(ByVal sNum As String, Optional ByVal BITs As String = ",拾,�
         If Len(Trim(JuAnDate)) > 0 Then JuAnDate = JuAnDate & Yuan
         If InStr(1, Trim(sNum), ".") <> 0 Then
             Dim tmpv As String
-            tmpv = Right(sNum, Len(Trim(sNum)) - InStr(1, Trim(sNum), "."))
+            tmpv = Right(Trim(sNum), Len(Trim(sNum)) - InStr(1, Trim(sNum), "."))
             ' Only two decimals are read; further digits are dropped, not rounded.
             For m = 1 To Math.Min(Len(Trim(tmpv)), 2)
                 If Val(Mid(Trim(tmpv), m, 1)) <> 0 Then
@@ -76,7 +76,8 @@ Function TheMoney(ByVal sNum As String, Optional ByVal BITs As String = ",拾,�
                     JuAnDate = JuAnDate & IncalCu(2 - m)
                     If m >= 2 Then Exit For
                 Else
-                    If Len(Trim(JuAnDate)) > 0 Then JuAnDate = JuAnDate & "零"
+                    ' A zero jiao adds 零 only before a nonzero fen, as in the integer part.
+                    If Len(Trim(JuAnDate)) > 0 And m = 1 And Val(Mid(Trim(tmpv), 2, 1)) <> 0 Then JuAnDate = JuAnDate & "零"
                 End If
             Next
         Else
