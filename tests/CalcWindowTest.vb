@@ -196,6 +196,42 @@ Public Class CalcWindowTest
         Assert.True(File.Exists(Prog1.Name & ".dat.Auto"))
     End Sub
 
+    <Fact>
+    Public Sub FormworkFollowsItsAmortizationFee()
+        ' 模板摊销费 20000 added to a quota brings 1.8 t of 模板摊销钢模板 (0.9 per 10000), bought
+        ' at 4100 over 3960: a price difference of 252.
+        OpenWithQuota("25")
+        mJs.msgDe.Select(3, 1)
+        Answer(Of FrmAddCl)(Sub(f)
+                                f.txtName.Text = "模板摊销费"
+                                f.txtDw.Text = "元"
+                                f.txtDj.Text = "1"
+                                f.txtSl.Text = "20000"
+                                f.cmdOK.PerformClick()
+                            End Sub)
+        mJs.ExecuteCommand("tbbAddCl", Nothing)
+        Assert.Equal({"模板摊销钢模板", "模板摊销卡具和支撑钢材", "模板摊销园木"}, {mJs.msgCl(11, 2), mJs.msgCl(12, 2), mJs.msgCl(13, 2)})
+        mJs.TabJs.SelectedIndex = 1
+        TypeIn(mJs.msgCl, 11, 6, "4100")
+        Assert.Equal(252.0, mJs.msgCl(15, 8), 3)
+        ' Quantity 0 takes the quota's materials out, the fee and so the formwork with them, and
+        ' their price difference from the total, with no error message.
+        mJs.TabJs.SelectedIndex = 0
+        Dim sMsg As String = ""
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms
+                                    If f.Modal Then sMsg = f.Text : f.Close() : Exit Sub
+                                Next
+                            End Sub
+        tm.Start()
+        TypeIn(mJs.msgDe, 3, 4, "0")
+        tm.Stop()
+        Assert.Equal("", sMsg)
+        Assert.Equal(4, mJs.msgCl.Rows.Count)
+        Assert.Equal(0.0, mJs.msgCl(3, 8))
+    End Sub
+
     ''' <summary>Every cell of the four grids as text.</summary>
     Private Function GridTexts() As String()
         Dim s As New List(Of String)

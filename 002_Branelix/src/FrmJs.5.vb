@@ -44,6 +44,7 @@ Partial Public Class FrmJs
                 .Cols(i).Width = reg.GetValue("MSGColWidth" & i, -1)
             Next i
         End With
+        reg.Close()
         reg = Registry.CurrentUser.OpenSubKey("Software\Branelix\Cltc")
         If reg Is Nothing Then
             reg = Registry.CurrentUser.CreateSubKey("Software\Branelix\Cltc")
@@ -66,6 +67,7 @@ Partial Public Class FrmJs
             Next i
         End With
         If (iFlag And 1) = 1 Then
+            reg.Close()
             reg = Registry.CurrentUser.OpenSubKey("Software\Branelix\Fyqd")
             If reg Is Nothing Then
                 reg = Registry.CurrentUser.CreateSubKey("Software\Branelix\Fyqd")
@@ -80,6 +82,7 @@ Partial Public Class FrmJs
         End If
 
         If (iFlag And 1) = 1 Then
+            reg.Close()
             reg = Registry.CurrentUser.OpenSubKey("Software\Branelix\Zb")
             If reg Is Nothing Then
                 reg = Registry.CurrentUser.CreateSubKey("Software\Branelix\Zb")
@@ -92,6 +95,7 @@ Partial Public Class FrmJs
                 Next i
             End With
         End If
+        reg.Close()
 
     End Sub
     Private Sub DeClDispChange(ByVal Row As Integer)
@@ -110,10 +114,10 @@ Partial Public Class FrmJs
                 ' Column 15 holds the materials as one "|"-separated text. "A|B" gives UBound 1
                 ' and adds rows 1 and 2, numbered 1 and 2, above the blank row.
                 msCl = Split(sCl, "|")
+                ClearGrid(fgCl)
                 If msCl(0) <> "" Then
                     iCount = UBound(msCl)
                     With fgCl
-                        ClearGrid(fgCl)
                         For i = 1 To iCount + 1
                             .AddItem(i & vbTab & msCl(i - 1), i)
                         Next

@@ -422,12 +422,12 @@ Partial Public Class FrmJs
                                     ' formwork, 0.6 t clamps and supports, 6.79 m3 round timber.
                                     ' So 20000 gives 1.8, 1.2 and 13.58. The three rows must stay
                                     ' consecutive in this order.
-                                    dNum = dQty / 10000 * 0.9F   '钢模板量
+                                    dNum = dQty / 10000 * 0.9   '钢模板量
                                 Else
                                     If n = j + 1 Then   '卡具和支撑钢材
-                                        dNum = dQty / 10000 * 0.6F
+                                        dNum = dQty / 10000 * 0.6
                                     Else                '园木
-                                        dNum = dQty / 10000 * 6.79F
+                                        dNum = dQty / 10000 * 6.79
                                     End If
                                 End If
                                 .Item(n, 5) = dNum
@@ -441,18 +441,18 @@ Partial Public Class FrmJs
                             ' The three rows are added together so they stay adjacent for the
                             ' update above.
                             Call AddNewCl("模板摊销钢模板", "t", "3960.00")
-                            .Item(miClID, 5) = dQty / 10000 * 0.9F
+                            .Item(miClID, 5) = dQty / 10000 * 0.9
                             Call AddNewCl("模板摊销卡具和支撑钢材", "t", "3960.00")
-                            .Item(miClID, 5) = dQty / 10000 * 0.6F
+                            .Item(miClID, 5) = dQty / 10000 * 0.6
                             Call AddNewCl("模板摊销园木", "m3", "500.00")
-                            .Item(miClID, 5) = dQty / 10000 * 6.79F
+                            .Item(miClID, 5) = dQty / 10000 * 6.79
                         End If
                         Exit For
                     End If
                 Next
                 ' When the scan ends without finding the fee row, i has run past l and the
                 ' formwork rows are removed.
-                If i >= l Then      '删除钢模板材料
+                If i > l Then      '删除钢模板材料
                     For i = 1 To l
                         If CStr(.Item(i, 2)) = "模板摊销钢模板" Then
                             For j = 1 To 3
@@ -469,8 +469,9 @@ Partial Public Class FrmJs
 
                 dQty = 0
                 ' Sum the price differences into the total row; gdFy(4) passes this total to the
-                ' fee formulas.
-                For i = 1 To l
+                ' fee formulas. The rows are counted again, as formwork rows may have been added
+                ' or removed above.
+                For i = 1 To .Rows.Count - 2
                     dDj = Val(.Item(i, 8))
                     If dDj <> 0 Then dQty = dQty + dDj
                 Next

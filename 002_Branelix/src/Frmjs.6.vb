@@ -112,14 +112,14 @@ Partial Public Class FrmJs
                         End If
                     Else
 
-                        ' Found values are inlined, with strings re-quoted and anything else
-                        ' passed through Val. So "=A1+2" with 5 in A1 becomes "5+2" and evaluates
-                        ' to 7. When nothing is returned, sAvail is used.
+                        ' Found values are inlined, with strings re-quoted (a quote inside
+                        ' doubled) and anything else passed through Val. So "=A1+2" with 5 in A1
+                        ' becomes "5+2" and evaluates to 7. When nothing is returned, sAvail is used.
                         If IsNothing(vtyper) Then
                             sTemp1 = sAvail
                         Else
                             If TypeOf vtyper Is String Then
-                                sTemp1 = """" & CStr(vtyper) & """"
+                                sTemp1 = """" & Replace(CStr(vtyper), """", """""") & """"
                             Else
                                 sTemp1 = CStr(Val(vtyper))
                             End If
@@ -183,6 +183,7 @@ Partial Public Class FrmJs
                     myForm.msTzxsData = sTzxs
 
                     myForm.ShowDialog()
+                    myForm.Dispose()
                     If msData = "取消" Then
                     Else
                         Dim sTemp() As String
