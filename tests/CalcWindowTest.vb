@@ -196,6 +196,65 @@ Public Class CalcWindowTest
         Assert.True(File.Exists(Prog1.Name & ".dat.Auto"))
     End Sub
 
+    <Fact>
+    Public Sub ClosingTheWindowClosesTheDisplayWindowsAndLeavesTheOthers()
+        ' Beside it a display window, which leaves the windows as the program's do, and a sheet.
+        mJs = OpenNewProject()
+        Dim fDisp As New Form, fOther As New Form
+        AddHandler fDisp.Closed, Sub() UNForm(CStr(fDisp.Tag))
+        LoadNewD(fDisp, "", FormType.Display)
+        LoadNewD(fOther, "", FormType.Sheet)
+        CloseJs(mJs)
+        Dim iLeft As Integer = colForms.Count
+        ' The sheet let go; nothing in the program counts display windows down.
+        UNForm(CStr(fOther.Tag))
+        fOther.Dispose()
+        giSheetNum -= 1
+        giDisplayNum = 0
+        Assert.True(fDisp.IsDisposed)
+        Assert.Equal(1, iLeft)
+    End Sub
+
+    <Fact>
+    Public Sub AFailedSaveSaysSoAndKeepsTheAutosaveCopy()
+        OpenWithQuota("25")
+        Assert.Equal(0S, mJs.WriteData(2))
+        ' A folder holds the calculation's file name, so it can't be written.
+        Directory.CreateDirectory(Prog1.Name & ".dat")
+        Answer(Function(f) f.Modal, Sub(f) f.Close())
+        Assert.Equal(-1S, mJs.WriteData(1))
+        Assert.True(File.Exists(Prog1.Name & ".dat.Auto"))
+        Assert.Equal(1S, mJs.miWorkChange)
+    End Sub
+
+    <Fact>
+    Public Sub TheSummaryShowsTheSteelOfTheMaterials()
+        ' A saved calculation reopened: 说明 of the 指标 tab names the steel total, which its materials
+        ' (1D0001's, without 分类) are added up for.
+        gsSheetNo(5) = Path.Combine(mDir, "编制说明.sht")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sheet", "编制说明.sht"), gsSheetNo(5))
+        OpenWithQuota("25")
+        mJs.WriteData(1)
+        mJs.Close()
+        mJs = OpenProject(Prog1.Name & ".JZP")
+        mJs.TabJs.SelectedIndex = 3
+        TypeIn(mJs.msgZb, 6, 1, "钢材`c_gc`t", False)
+        Dim sPreview As String = ""
+        ' The preview, or a message instead of it.
+        Answer(Function(f) f.Modal, Sub(f)
+                                        If TypeOf f Is PrintPreviewDialog Then
+                                            For r As Integer = 0 To mJs.msgPrint.Rows.Count - 1
+                                                For c As Integer = 0 To mJs.msgPrint.Cols.Count - 1
+                                                    sPreview &= CStr(mJs.msgPrint(r, c)) & "|"
+                                                Next
+                                            Next
+                                        End If
+                                        f.Close()
+                                    End Sub)
+        ClickMenu("mnuFilePrintView")
+        Assert.Contains("钢材0t", sPreview)
+    End Sub
+
     ''' <summary>Every cell of the four grids as text.</summary>
     Private Function GridTexts() As String()
         Dim s As New List(Of String)

@@ -116,4 +116,12 @@ Public Class DataADOTest
         Dim seen As String() = mData.OpenQuery("select clid, dy, dj, lx from " & t.ClTable & " where xmname='钢筋'", "|")
         Assert.Equal({(mlClID + 1) & "|t|4100|1"}, seen)
     End Sub
+
+    <Fact>
+    Public Sub TableSetsAddedWithoutAKeyAreKeptByPosition()
+        Dim c As New DeTableNames, t As New DeTableName
+        c.Add(New DeTableName)
+        c.Add(t)
+        Assert.Same(t, c(2))
+    End Sub
 End Class

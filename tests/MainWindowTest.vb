@@ -72,4 +72,12 @@ Public Class MainWindowTest
         Assert.True(g.GetCellStyleDisplay(1, 1).Font.Bold)
         Assert.False(g.GetCellStyleDisplay(2, 1).Font.Bold)
     End Sub
+
+    <Fact>
+    Public Sub FormsAddedWithoutAKeyAreKeptByPosition()
+        Dim c As New CollForms, a As New Form, b As New Form
+        c.Add(a)
+        c.Add(b)
+        Assert.Same(b, c(2))
+    End Sub
 End Class

@@ -98,4 +98,13 @@ Public Class WorkFileTest
         Assert.Equal(2S, GetFileType("dek\sample.mdb"))
         Assert.Equal(1S, GetFileType("readme.txt"))
     End Sub
+
+    <Fact>
+    Public Sub ANewProjectWithNothingButItsNameIsWrittenAndReadBack()
+        Dim w As New JWork, r As New JWork
+        w.Name = mDir & "\work\新"
+        Assert.Equal(0, w.WriteWork(w.Name & ".JZP"))
+        Assert.Equal(0, r.LoadWork(w.Name & ".JZP"))
+        Assert.Equal({w.Name, "", ""}, {r.Name, r.CalcDate, r.TableName})
+    End Sub
 End Class

@@ -7,7 +7,7 @@ Option Explicit On
 Public Class CollForms
 	
 	Dim collForm As New Collection
-	Public Sub Add(ByVal Form As System.Windows.Forms.Form, Optional ByVal index As String = "")
+	Public Sub Add(ByVal Form As System.Windows.Forms.Form, Optional ByVal index As String = Nothing)
 		collForm.Add(Form, index)
 	End Sub
 	Public Sub Remove(ByVal index As Integer)

@@ -273,7 +273,7 @@ bp3:
             End Try
             ' Runs after a read error too, so the reader is not left open on the shared
             ' connection.
-            myReader.Close()
+            If Not myReader Is Nothing Then myReader.Close()
             Return sCo
         Catch
             ShowErrMsg()
@@ -541,6 +541,7 @@ bp3:
                     s = s & sT & vbTab
                     '材料类型
                     obj = .Rows(i)("type")
+                    If IsDBNull(obj) Then obj = 1
                     sT = StrCLType(obj)
                     If (objNeed And 1) <> 0 Then fgCl.Item(i + 1, 5) = sT
                     s = s & sT & vbTab
@@ -548,7 +549,7 @@ bp3:
                     If bP1 = False Then
                         Try
                             obj = .Rows(i)("CLjj")
-                            If CInt(obj) = 0 Then
+                            If IsDBNull(obj) OrElse CInt(obj) = 0 Then
                                 sT = "计价"
                             Else
                                 sT = "未计价"
@@ -691,7 +692,7 @@ End Class
 ''' </summary>
 Public Class DeTableNames
     Dim collDeTableName As New Collection
-    Public Sub Add(ByVal DeTableName As DeTableName, Optional ByVal index As String = "")
+    Public Sub Add(ByVal DeTableName As DeTableName, Optional ByVal index As String = Nothing)
         collDeTableName.Add(DeTableName, index)
     End Sub
     Public Sub Remove(ByVal index As Integer)

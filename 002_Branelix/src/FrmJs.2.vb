@@ -16,6 +16,7 @@ Partial Public Class FrmJs
     '窗体被卸载时
     Private Sub frmjs_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
         Dim iLoop As Integer
+        Dim bClosed As Boolean
         Try
             ' The layout is saved only when no Visual Basic error is pending. The Finally block
             ' below still hides the toolbar, writes the work file and releases shared resources
@@ -49,6 +50,7 @@ Partial Public Class FrmJs
                         key.SetValue("MSGColWidth" & CStr(iLoop), msgDe.Cols(iLoop).Width)
                     Next iLoop
                 End With
+                key.Close()
                 '材料框
                 key = Registry.CurrentUser.CreateSubKey("Software\Branelix\Cltc")
                 With msgCl
@@ -61,6 +63,7 @@ Partial Public Class FrmJs
                         key.SetValue("MSGColWidth" & CStr(iLoop), msgCl.Cols(iLoop).Width)
                     Next iLoop
                 End With
+                key.Close()
                 '费用框
                 key = Registry.CurrentUser.CreateSubKey("Software\Branelix\Fyqd")
                 With msgFy
@@ -71,6 +74,7 @@ Partial Public Class FrmJs
                         key.SetValue("MSGColWidth" & CStr(iLoop), msgFy.Cols(iLoop).Width)
                     Next iLoop
                 End With
+                key.Close()
                 '指标
                 key = Registry.CurrentUser.CreateSubKey("Software\Branelix\Zb")
                 With msgZb
@@ -81,6 +85,7 @@ Partial Public Class FrmJs
                         key.SetValue("MSGColWidth" & CStr(iLoop), msgZb.Cols(iLoop).Width)
                     Next iLoop
                 End With
+                key.Close()
             End If
         Finally
             frmM.DotNetBar1.Bars.Item("toolbarJs").Visible = False
@@ -92,20 +97,22 @@ Partial Public Class FrmJs
             '.form中是否有冻结窗体
             If giDisplayNum <> 0 Then
                 ' Each pass closes the first display form found and then restarts the scan,
-                ' because closing a form changes colForms. The loop repeats until colForms is
-                ' empty.
+                ' because closing a form changes colForms. The loop repeats until a pass finds
+                ' no display form.
                 Do
+                    bClosed = False
                     For iLoop = 1 To colForms.Count
                         If FState(CInt(colForms.Item(iLoop).Tag)).Type = FormType.Display Then
                             If Not colForms.Item(iLoop).Visible Then
                                 colForms.Item(iLoop).Visible = True
                             End If
                             colForms.Item(iLoop).Close()
+                            bClosed = True
                             Exit For
                         End If
 
                     Next
-                Loop While colForms.Count <> 0
+                Loop While bClosed
             End If
             ' The database is closed only when no add, calculation or display windows remain. This
             ' window has already been subtracted above, so it does not count itself.

@@ -42,6 +42,7 @@ Partial Public Class FrmJs
                     'modify by 2002.4.18
                     '增加arrayclid()=2时
                     If CInt(.Rows(xx).UserData) = 1 Or CInt(.Rows(xx).UserData) = 3 Then
+                        X1 = 0 ' kept when the conversion below fails, so no earlier row's value counts again
                         X1 = CDbl(.Item(xx, 9)) '2002.4.7
                         dxj = dxj + X1
                         xjH += CDbl(.Item(xx, 10)) '2002.4.7
@@ -144,7 +145,7 @@ Partial Public Class FrmJs
             Next
 
             For iRow = .Rows.Fixed To .Rows.Count - 1
-                SLDW = .Item(iRow, "J").ToString
+                SLDW = CStr(.Item(iRow, "J"))
                 If SLDW <> "" Then
                     dQ = CDbl(.Item(iRow, "E"))
 
@@ -615,28 +616,34 @@ Partial Public Class FrmJs
                         bw.Write(.PaperSize.Height)
                         bw.Write(.PaperSize.Width)
                     End With
-                    ' An automatic save to ".dat.Auto" leaves the unsaved-changes flag set.
-                    If iType <> 2 Then miWorkChange = 0
                     bw.Close()
                     fs.Close()
                     If Dir(sFile) <> "" Then Kill(sFile)
                     Rename(sTmp, sFile)
+                    ' An automatic save to ".dat.Auto" leaves the unsaved-changes flag set.
+                    If iType <> 2 Then miWorkChange = 0
                 Catch ex As ArgumentException
                     MsgBox(ex.Message)
+                    iRet = -1
                 Catch ex As System.IO.IOException
                     MsgBox(ex.Message)
+                    iRet = -1
                 Catch ex As System.IO.FileNotFoundException
                     MsgBox(ex.Message)
+                    iRet = -1
+                Finally
+                    If fs IsNot Nothing Then fs.Close()
                 End Try
             End If
-            ' After any save other than an automatic one, including a declined save, the autosave
-            ' copy is removed.
-            If iType <> 2 Then
+            ' After any save other than an automatic or a failed one, including a declined save,
+            ' the autosave copy is removed.
+            If iType <> 2 And iRet <> -1 Then
                 sData = sFile & ".Auto"
                 If Dir(sData) <> "" Then Kill(sData)
             End If
         End If
-        ' 0 after a save, 1 when declined, 2 on Cancel, -1 when no project name is given.
+        ' 0 after a save, 1 when declined, 2 on Cancel, -1 when no project name is given or the
+        ' save fails.
         Return iRet
     End Function
 End Class

@@ -290,6 +290,8 @@ Public Class JWork
             Catch
                 ShowErrMsg()
                 WriteWork = -1
+            Finally
+                If fsOut IsNot Nothing Then fsOut.Close()
             End Try
         Else
             WriteWork = -1
@@ -338,6 +340,8 @@ Public Class JWork
                 fsOut.Close()
             Catch
                 LoadWork = -1
+            Finally
+                If fsOut IsNot Nothing Then fsOut.Close()
             End Try
         Else
             LoadWork = -1
@@ -364,6 +368,7 @@ Public Class JWork
         mvarSGDW = ""
         mvarDQLB = ""
         mvarGCLX = ""
+        mvarCalcDate = ""
         mvarDZSV = 0
         mvarJZMJ = 0
     End Sub
