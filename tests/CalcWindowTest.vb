@@ -196,6 +196,45 @@ Public Class CalcWindowTest
         Assert.True(File.Exists(Prog1.Name & ".dat.Auto"))
     End Sub
 
+    <Fact>
+    Public Sub ALiteralRateAFindPastEmptyCellsAndAOneLetterCodeShowNoError()
+        ' The library's fee sheet shows the rate of 其它直接费 as the text 按实, which gives no amount.
+        Dim cn As New OleDb.OleDbConnection("Data Source=" & Path.Combine(mDir, "dek", "sample.mdb"))
+        cn.Open()
+        Dim cmd As New OleDb.OleDbCommand("UPDATE FL_Table_ZJ SET fl = ? WHERE xh = 2", cn)
+        cmd.Parameters.AddWithValue("fl", "`按实`")
+        cmd.ExecuteNonQuery()
+        cn.Close()
+        ' Message boxes are counted and closed: only the last step's not-found one is to show.
+        Dim iBoxes As Integer = 0
+        Answer(Function(f) f.Modal, Sub(f)
+                                       iBoxes += 1
+                                       f.Close()
+                                   End Sub)
+        ' Saved and reopened, the fees follow a new quantity (30 m3).
+        OpenWithQuota("25")
+        Assert.Equal(0S, mJs.WriteData(1))
+        mJs.Close()
+        Application.DoEvents()
+        mJs = OpenProject(Prog1.Name & ".JZP")
+        Assert.Equal(0, iBoxes)
+        TypeIn(mJs.msgDe, 3, 4, "30")
+        Assert.Equal(0.0, mJs.msgFy(3, 5), 6)
+        Assert.Equal((5138.4 + 102.768) * 1.04, mJs.msgFy(6, 5), 6)
+        ' 1A0001 comes in above, in its own section; 1D0001's quantity is taken from 1A0001's row,
+        ' which FIND looks for past the empty code cell of the section row: 1 × 25 m3.
+        TypeIn(mJs.msgDe, 5, 1, "1a1")
+        TypeIn(mJs.msgDe, 3, 4, "100")
+        TypeIn(mJs.msgDe, 6, 4, "=CELL(FIND(""1A0001"",1,""DE""),4,""DE"")*25")
+        Assert.Equal(2.5, mJs.msgDe(6, 4), 6)
+        ' A one-letter code is looked up as 100000, which the library has not: the grid stays.
+        Dim iRows As Integer = mJs.msgDe.Rows.Count
+        TypeIn(mJs.msgDe, iRows - 2, 1, "1")
+        Assert.Equal(1, iBoxes)
+        Assert.Equal(iRows, mJs.msgDe.Rows.Count)
+        Assert.Equal(600.0 + 4282.0, mJs.msgDe(iRows - 1, 9), 6)
+    End Sub
+
     ''' <summary>Every cell of the four grids as text.</summary>
     Private Function GridTexts() As String()
         Dim s As New List(Of String)

@@ -294,6 +294,21 @@ Public Class SheetTest
         Assert.InRange(iHigh, dHeight - 2, dHeight + 2)
     End Sub
 
+    <Fact>
+    Public Sub ATextInBackticksThatNamesNoFieldIsPrintedAsItIs()
+        ' The summary's 说明, which 编制说明 prints through `z_sm`, names a drawing in backticks.
+        mJs = OpenNewProject()
+        mJs.TabJs.SelectedIndex = 3
+        TypeIn(mJs.msgZb, 6, 1, "见图`JS-1`", False)
+        Dim sPreview As String = ""
+        Answer(Of PrintPreviewDialog)(Sub(f)
+                                          sPreview = GridText(mJs.msgPrint)
+                                          f.Close()
+                                      End Sub)
+        ClickMenu("mnuFilePrintView")
+        Assert.Contains("|见图`JS-1`|", sPreview)
+    End Sub
+
     ''' <summary>The grid's rows, each as "|cell|cell|...|" on a line.</summary>
     Private Function GridText(ByVal g As C1FlexGrid) As String
         Dim sb As New Text.StringBuilder

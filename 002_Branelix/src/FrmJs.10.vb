@@ -190,7 +190,7 @@ Partial Public Class FrmJs
                     If i < 6 Then
                         ' Codes shorter than six characters get zeros after their first two
                         ' characters, e.g. "AB12" becomes "AB" & "00" & "12" = "AB0012".
-                        p = VB.Left(p, 2) & New String("0", 6 - i) & VB.Right(p, i - 2)
+                        p = VB.Left(p, 2) & New String("0", 6 - i) & VB.Mid(p, 3)
                     End If
                     iRow = Display(p)
                     i = SetDeData(p, iRow, r)

@@ -43,7 +43,9 @@ Partial Public Class FrmJs
             iAlign = 1
         End If
         mformat.Alignment = iAlign
-        e.Graphics.DrawString(OutText(mrec.Text, Nothing), mrec.CellFont, New SolidBrush(mrec.CellColor), mrectf, mformat)
+        Using br As New SolidBrush(mrec.CellColor)
+            e.Graphics.DrawString(OutText(mrec.Text, Nothing), mrec.CellFont, br, mrectf, mformat)
+        End Using
         '方向
         my += mrec.CellFont.GetHeight + 10
         mrectf.Y = my
@@ -51,14 +53,18 @@ Partial Public Class FrmJs
         ' and right header texts.
         For i = 0 To 2
             mformat.Alignment = i
-            e.Graphics.DrawString(OutText(Me.mPrintSheet.cDir(i).Text, Nothing), Me.mPrintSheet.cDir(i).CellFont, New SolidBrush(Me.mPrintSheet.cDir(i).CellColor), mrectf, mformat)
+            Using br As New SolidBrush(Me.mPrintSheet.cDir(i).CellColor)
+                e.Graphics.DrawString(OutText(Me.mPrintSheet.cDir(i).Text, Nothing), Me.mPrintSheet.cDir(i).CellFont, br, mrectf, mformat)
+            End Using
         Next
         ' The footer starts at the bottom margin edge, below the table.
         my = e.MarginBounds.Bottom
         mrectf.Y = my
         For i = 0 To 2
             mformat.Alignment = i
-            e.Graphics.DrawString(OutText(Me.mPrintSheet.cEnd(i).Text, Nothing), Me.mPrintSheet.cEnd(i).CellFont, New SolidBrush(Me.mPrintSheet.cEnd(i).CellColor), mrectf, mformat)
+            Using br As New SolidBrush(Me.mPrintSheet.cEnd(i).CellColor)
+                e.Graphics.DrawString(OutText(Me.mPrintSheet.cEnd(i).Text, Nothing), Me.mPrintSheet.cEnd(i).CellFont, br, mrectf, mformat)
+            End Using
         Next
         '画边框线
         mRect1 = New Rectangle(e.MarginBounds.X, e.MarginBounds.Y, Me.mSheetWidths, Me.mPageHeight(Me.miThePage - 1))
@@ -73,7 +79,9 @@ Partial Public Class FrmJs
             End If
         End If
         ' The 0.5 offset puts a 1-pixel pen on whole pixels instead of spreading it across two.
-        e.Graphics.DrawRectangle(New Pen(gbColor, iType), e.MarginBounds.X + 0.5F, e.MarginBounds.Y + 0.5F, Me.mSheetWidths, Me.mPageHeight(Me.miThePage - 1))
+        Using pn As New Pen(gbColor, iType)
+            e.Graphics.DrawRectangle(pn, e.MarginBounds.X + 0.5F, e.MarginBounds.Y + 0.5F, Me.mSheetWidths, Me.mPageHeight(Me.miThePage - 1))
+        End Using
 
     End Sub
 #End Region
@@ -224,8 +232,8 @@ Partial Public Class FrmJs
                     ' Fixed rows are skipped. The match is a substring test, so "10" also finds
                     ' "210".
                     For miRow = msgDisp.Rows.Fixed To msgDisp.Rows.Count - 1
-                        ' An empty cell throws here and the search ends in ShowErrMsg.
-                        ic = InStr(msgDisp(miRow, miCol).ToString(), msValue)
+                        ' An empty cell reads as empty text and does not match.
+                        ic = InStr(CStr(msgDisp(miRow, miCol)), msValue)
                         If ic <> 0 Then Exit For
                     Next
                     ' If no row matches, the loop leaves miRow at Rows.Count, one past the last

@@ -157,13 +157,11 @@ Partial Public Class FrmJs
                     n = InStr(msGs(j), msFys(i))
                     If n <> 0 Then
                         If i <> 8 Then
-                            ' Splices the current total in place of the first match only, so a
-                            ' name that appears twice in one formula keeps its second copy. The
-                            ' right part is Len - n - Len(name) + 1 characters. For example,
-                            ' "总人工费*费率" with gdFy(1) = 1000 becomes "[1000]*费率".
-                            msGs(j) = Strings.Left(msGs(j), n - 1) & "[" & CStr(gdFy(i)) & "]" & Strings.Right(msGs(j), Len(msGs(j)) - n - Len(msFys(i)) + 1)
+                            ' Puts the current total in place of every copy of the name. For
+                            ' example, "总人工费*费率" with gdFy(1) = 1000 becomes "[1000]*费率".
+                            msGs(j) = Replace(msGs(j), msFys(i), "[" & CStr(gdFy(i)) & "]")
                         Else
-                            msGs(j) = Strings.Left(msGs(j), n - 1) & "[" & CStr(rValu2(j)) & "]" & Strings.Right(msGs(j), Len(msGs(j)) - n - Len(msFys(i)) + 1)
+                            msGs(j) = Replace(msGs(j), msFys(i), "[" & CStr(rValu2(j)) & "]")
                         End If
                     End If
                 Next j
@@ -178,8 +176,8 @@ Partial Public Class FrmJs
                 ReDim msGs(t) : ReDim msGs2(t) : ReDim rValu2(t) : ReDim msJe(t)
                 For j = iEnd To iEnd + t
                     msGs(j - iEnd) = .Item(j, 6)
-                    ' An empty rate cell leaves that row's rate at 0.
-                    If CStr(.Item(j, 4)) <> "" Then
+                    ' An empty or text rate cell (a literal rate) leaves that row's rate at 0.
+                    If IsNumeric(.Item(j, 4)) Then
                         rValu2(j - iEnd) = CSng(.Item(j, 4)) / 100
                     End If
                 Next j
@@ -190,9 +188,9 @@ Partial Public Class FrmJs
                     n = InStr(msGs(j), msFys(i))
                     If n <> 0 Then
                         If i <> 8 Then
-                            msGs(j) = Strings.Left(msGs(j), n - 1) & "[" & CStr(gdFy(i)) & "]" & Strings.Right(msGs(j), Len(msGs(j)) - n - Len(msFys(i)) + 1)
+                            msGs(j) = Replace(msGs(j), msFys(i), "[" & CStr(gdFy(i)) & "]")
                         Else
-                            msGs(j) = Strings.Left(msGs(j), n - 1) & "[" & CStr(rValu2(j)) & "]" & Strings.Right(msGs(j), Len(msGs(j)) - n - Len(msFys(i)) + 1)
+                            msGs(j) = Replace(msGs(j), msFys(i), "[" & CStr(rValu2(j)) & "]")
                         End If
                     End If
                 Next j
@@ -316,7 +314,8 @@ DO_LOOP:
                     sText = sText.Replace("`" & sData & "`", sTemp2)
                 End If
             End If
-            If sData <> "" Then GoTo DO_LOOP
+            ' An unknown placeholder is left as it is and ends the replacing.
+            If sData <> "" And s Then GoTo DO_LOOP
         End With
         OutText1 = sText
     End Function

@@ -54,7 +54,7 @@ Public Class frmTzxs
         Dim tmpData() As String
         tmpData = PublicFunc.Split(msTzxsData, "|", -1, CompareMethod.Binary)
         j = UBound(tmpData)
-        For i = 0 To j
+        For i = 0 To 3
             If j = 4 Then
                 ' Only a five-field string carries saved factors, in its fifth field, tagged by
                 ' msStr.
