@@ -45,8 +45,8 @@ Partial Public Class FrmJs
                     For m = 0 To 7
                         j = InStr(s1, msFys(m))
                         If j Then
-                            ' Only the first fee name found is substituted; the search then stops.
-                            s1 = Strings.Left(s1, j - 1) & "[" & gdFy(m) & "]" & Strings.Right(s1, Len(s1) - j - Len(msFys(m)) + 1)
+                            ' Only the first fee name found is substituted, at every copy; the search then stops.
+                            s1 = Replace(s1, msFys(m), "[" & gdFy(m) & "]")
                             Exit For
                         End If
                     Next
@@ -62,7 +62,7 @@ Partial Public Class FrmJs
                         s1 = .Item(k + lRow, 6)
                         j = InStr(s1, msFys(m))
                         If j Then
-                            s1 = Strings.Left(s1, j - 1) & "[" & gdFy(m) & "]" & Strings.Right(s1, Len(s1) - j - Len(msFys(m)) + 1)
+                            s1 = Replace(s1, msFys(m), "[" & gdFy(m) & "]")
                             j = InStr(s1, "费率")
                             If j Then
                                 s2 = Val(.Item(k + lRow, 4)) / 100
