@@ -294,6 +294,109 @@ Public Class SheetTest
         Assert.InRange(iHigh, dHeight - 2, dHeight + 2)
     End Sub
 
+    <Fact>
+    Public Sub AMergeDraggedUpwardKeepsItsTextAndACancelledSaveKeepsTheSheetOpen()
+        ClickMenu("mnuFileNewSheet")
+        Dim s As frmSheet = CType(frmM.ActiveMdiChild, frmSheet)
+        Dim g As C1FlexGrid = s.msgSheet
+        s.ActiveControl = g
+        ' 费用 at the top left, the merge dragged up to it from the bottom right: it spreads over the
+        ' four cells without asking for a text.
+        TypeIn(g, 1, 2, "费用", False)
+        Dim sAsked As String = Nothing
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms
+                                    If f.Modal Then sAsked = f.Text : f.Close() : Exit Sub
+                                Next
+                            End Sub
+        tm.Start()
+        Drag(g, 2, 3, 1, 2)
+        s.ExecuteCommand("tbbHB", g)
+        tm.Stop()
+        Assert.Null(sAsked)
+        Assert.Equal("费用|费用|费用|费用", g(1, 2) & "|" & g(1, 3) & "|" & g(2, 2) & "|" & g(2, 3))
+        ' Closed: save it? Yes; the file dialog is cancelled, so the sheet stays open.
+        Answer(Function(f) f.Modal, Sub(f)
+                                        Answer(Function(d) d.Modal AndAlso d IsNot f, Sub(d) CType(d.CancelButton, Button).PerformClick())
+                                        CType(f.AcceptButton, Button).PerformClick()
+                                    End Sub)
+        ClickMenu("mnuFileClose")
+        Assert.False(s.IsDisposed)
+        Assert.Same(s, frmM.ActiveMdiChild)
+    End Sub
+
+    <Fact>
+    Public Sub AFeeSheetFilledRowFirstLeavesItsUnmappedColumnsBlankAndPrintsWhileTheFileIsHeldOpen()
+        ' A fee sheet of two blocks side by side, filled row first: 序号, nothing, 名称, 金额, nothing.
+        ClickMenu("mnuFileNewSheet")
+        Dim s As frmSheet = CType(frmM.ActiveMdiChild, frmSheet)
+        s.cboType.SelectedIndex = 2
+        s.txtOneTwo.Text = "2"
+        s.Option2.Checked = True
+        Dim sMap() As String = {"A", "", "B", "E", ""}
+        For c As Integer = 1 To 5
+            s.msgText(1, c) = sMap(c - 1)
+        Next
+        Answer(Function(f) f.Modal, Sub(f) CType(f.AcceptButton, Button).PerformClick())
+        ClickMenu("mnuFileSave")
+        Dim sPath As String = s.Text.Replace("\", "/")
+        ' A project prints its fees through it; the fee formulas are made bold, the cursor left in them.
+        mJs = OpenNewProject()
+        Prog1.shtFyqd = sPath
+        mJs.TabJs.SelectedIndex = 2
+        mJs.ActiveControl = mJs.msgFy
+        Drag(mJs.msgFy, mJs.msgFy.Rows.Fixed, 3, mJs.msgFy.Rows.Count - 1, 3)
+        ClickToolbar("tbbH")
+        ' Previewed while another program holds the sheet open for reading.
+        Dim sShown As String = "", sStyled As String = ""
+        Using holder As New FileStream(sPath, FileMode.Open, FileAccess.Read, FileShare.Read)
+            Answer(Function(f) f.Modal, Sub(f)
+                                            sShown = f.GetType().Name
+                                            If TypeOf f Is PrintPreviewDialog Then
+                                                With mJs.msgPrint
+                                                    For r As Integer = .Rows.Fixed To .Rows.Count - 1
+                                                        For Each c As Integer In {2, 5, 7, 10}
+                                                            If .GetCellStyle(r, c) IsNot Nothing OrElse CStr(.Item(r, c)) <> "" Then sStyled &= r & "," & c & " "
+                                                        Next
+                                                    Next
+                                                End With
+                                            End If
+                                            f.Close()
+                                        End Sub)
+            ClickMenu("mnuFilePrintView")
+        End Using
+        Assert.Equal("PrintPreviewDialog", sShown)
+        Assert.Equal("", sStyled)
+    End Sub
+
+    <Fact>
+    Public Sub PageSetupKeepsACustomPaperTypedIn()
+        mJs = OpenNewProject()
+        ' The printer's custom paper, 20 by 25 cm typed in.
+        Answer(Of frmPageSettings)(Sub(f)
+                                       f.cboPaper.SelectedIndex = f.cboPaper.Items.IndexOf("Custom")
+                                       f.txtWidth.Text = "20"
+                                       f.txtHeight.Text = "25"
+                                       f.bttOK.PerformClick()
+                                   End Sub)
+        ClickMenu("mnuFilePageSetup")
+        Assert.Equal({787, 984}, {mJs.msgPageSetting.PaperSize.Width, mJs.msgPageSetting.PaperSize.Height})
+        ' A5, then landscape, which shows its width and height as the page lies: the paper is A5 upright.
+        Answer(Of frmPageSettings)(Sub(f)
+                                       f.cboPaper.SelectedIndex = f.cboPaper.Items.IndexOf("A5")
+                                       f.rbW.Checked = True
+                                       f.bttOK.PerformClick()
+                                   End Sub)
+        ClickMenu("mnuFilePageSetup")
+        With mJs.msgPageSetting
+            Assert.True(.Landscape)
+            Assert.Equal("A5", .PaperSize.PaperName)
+            Assert.InRange(.PaperSize.Width, 583, 584)
+            Assert.InRange(.PaperSize.Height, 826, 827)
+        End With
+    End Sub
+
     ''' <summary>The grid's rows, each as "|cell|cell|...|" on a line.</summary>
     Private Function GridText(ByVal g As C1FlexGrid) As String
         Dim sb As New Text.StringBuilder

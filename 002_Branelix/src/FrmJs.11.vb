@@ -91,14 +91,12 @@ Partial Public Class FrmJs
 
                         Next i
 
-                    Case 2 '大写
+                    Case 2, 3 '大写 全选
                         ' Every data row counts here, including rows whose UserData is 0.
                         nc = grid.Rows.Count - grid.Rows.Fixed
                         For i = sy To eg - 1
                             iSelect(i) = 1
                         Next i
-                    ' Nothing is chosen, so nc stays 0 and only the heading rows are printed.
-                    Case 3 '全选
 
                     Case 5 '子目
                         For i = sy To eg - 1
@@ -437,7 +435,7 @@ Partial Public Class FrmJs
 
                                                     End If
 
-                                                    mFormat.PutCell(msgPrint, n + 1 + ig, ir)
+                                                    mFormat.PutCell(msgPrint, n + 1 + ig, ir + i * mPrintSheet.miSheetCols)
 
                                                 End If
 
@@ -474,23 +472,25 @@ Partial Public Class FrmJs
                             If nLast = eg Then Exit For
 
                             For ir = 1 To mPrintSheet.miSheetCols
-                                mFormat.Clear()
-                                mFormat.GetCell(grid, nLast, nIndex(0, ir - 1))
-                                If nIndex(0, ir - 1) = 0 Then
+                                If nIndex(0, ir - 1) <> -1 Then
+                                    mFormat.Clear()
+                                    mFormat.GetCell(grid, nLast, nIndex(0, ir - 1))
+                                    If nIndex(0, ir - 1) = 0 Then
 
-                                    ' Here each print row is filled across all blocks before
-                                    ' moving down. With OneTwo = 2, body row 0 gets 1 and 2 and
-                                    ' body row 1 gets 3 and 4.
-                                    mFormat.Text = CStr((n - mPrintSheet.miSheetRows) * mPrintSheet.OneTwo + i)
+                                        ' Here each print row is filled across all blocks before
+                                        ' moving down. With OneTwo = 2, body row 0 gets 1 and 2 and
+                                        ' body row 1 gets 3 and 4.
+                                        mFormat.Text = CStr((n - mPrintSheet.miSheetRows) * mPrintSheet.OneTwo + i)
 
-                                ElseIf Len(mPrintSheet.msAry(0, ir - 1)) <> 1 Then
+                                    ElseIf Len(mPrintSheet.msAry(0, ir - 1)) <> 1 Then
 
-                                    sLabel = Lchange(grid, "=" & mPrintSheet.msAry(0, ir - 1), nLast, -1)
-                                    mFormat.Text = sLabel
+                                        sLabel = Lchange(grid, "=" & mPrintSheet.msAry(0, ir - 1), nLast, -1)
+                                        mFormat.Text = sLabel
 
+                                    End If
+
+                                    mFormat.PutCell(maxr, n, ir + (i - 1) * mPrintSheet.miSheetCols)
                                 End If
-
-                                mFormat.PutCell(maxr, n, ir + (i - 1) * mPrintSheet.miSheetCols)
 
                             Next
                             nLast = nLast + 1
@@ -551,7 +551,9 @@ Partial Public Class FrmJs
                 ' Margins and the paper are in hundredths of an inch, so dividing by 100 and
                 ' multiplying by DpiX gives pixels. For example, (827 - 100 - 100) / 100 * 96 is
                 ' about 602 px; with 800 px of columns, ZoomRate is about 0.75.
-                hPageWidth = (grr.Width - msgPageSetting.Margins.Left - msgPageSetting.Margins.Right) / 100.0F * msgPrint.CreateGraphics.DpiX
+                Using g As Graphics = msgPrint.CreateGraphics()
+                    hPageWidth = (grr.Width - msgPageSetting.Margins.Left - msgPageSetting.Margins.Right) / 100.0F * g.DpiX
+                End Using
                 ZoomRate = hPageWidth / wide
 
                 For ic = 1 To .Cols.Count - 1
@@ -573,7 +575,9 @@ Partial Public Class FrmJs
                     Next
 
 
-                    hPageHeight = (grr.Height - msgPageSetting.Margins.Top - msgPageSetting.Margins.Bottom) / 100.0F * msgPrint.CreateGraphics.DpiY
+                    Using g As Graphics = msgPrint.CreateGraphics()
+                        hPageHeight = (grr.Height - msgPageSetting.Margins.Top - msgPageSetting.Margins.Bottom) / 100.0F * g.DpiY
+                    End Using
 
                     ZoomRate = hPageHeight / hight
 

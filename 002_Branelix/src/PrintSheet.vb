@@ -279,7 +279,7 @@ Public Class PrintSheet
   Dim s As String, s1() As String
   Dim i As Integer, j As Integer, k As Integer
   Try
-   fl = New FileStream(sName, FileMode.Open)
+   fl = New FileStream(sName, FileMode.Open, FileAccess.Read)
    sr = New BinaryReader(fl)
    ' The first string is read and thrown away. Every read must stay in the writer's order, or all
    ' later fields are misread.

@@ -87,6 +87,12 @@ Public Class frmPageSettings
         If cboPaperSource.SelectedIndex <> -1 Then mPagesettings.PaperSource = mPrinterSettings.PaperSources(cboPaperSource.SelectedIndex)
         If cboPaper.SelectedIndex <> -1 Then
             mPagesettings.PaperSize = mPrinterSettings.PaperSizes(cboPaper.SelectedIndex)
+            ' A custom paper takes the width and height in the boxes, in centimetres. Landscape shows
+            ' them as the page lies, wider than high, so they are turned back to the paper.
+            If mPagesettings.PaperSize.Kind = PaperKind.Custom Then
+                Dim w As Integer = CInt(Val(txtWidth.Text) / 2.54F * 100), h As Integer = CInt(Val(txtHeight.Text) / 2.54F * 100)
+                If rbW.Checked And w > h Then mPagesettings.PaperSize = New PaperSize(mPagesettings.PaperSize.PaperName, h, w) Else mPagesettings.PaperSize = New PaperSize(mPagesettings.PaperSize.PaperName, w, h)
+            End If
         End If
         mPagesettings.Landscape = rbW.Checked
         ' This converts centimetres back to hundredths of an inch: 2.0 cm gives 78.74, which CInt

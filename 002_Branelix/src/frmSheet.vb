@@ -484,12 +484,12 @@ L0:
 		With msgSheet
 			' Takes the first non-empty cell, scanning row by row, as the merged text and asks for
 			' input only when every selected cell is empty.
-			For i = .Row To .RowSel
+			For i = Math.Min(.Row, .RowSel) To Math.Max(.Row, .RowSel)
 				If CInt(.Rows(i).UserData) = 1 Then
 					MsgBox("合并单元格中包含了引用，所以不能合并！", MsgBoxStyle.Critical)
 					Exit Sub
 				End If
-				For j = .Col To .ColSel
+				For j = Math.Min(.Col, .ColSel) To Math.Max(.Col, .ColSel)
 					s = .Item(i, j)
 					If s <> "" Then
 						Exit For
@@ -578,9 +578,9 @@ L0:
 	End Sub
 
 	''' <summary>
-	''' Returns 0 when saved, 1 when not saved (No, or no file name) and 2 on Cancel;
-	''' frmSheet_Closing cancels the close on 2. iMsg 0 asks first, any other value saves without
-	''' asking, and 2 always asks for a path.
+	''' Returns 0 when saved, 1 when not saved (No, or no file name) and 2 on Cancel, of the
+	''' question or of the file dialog; frmSheet_Closing cancels the close on 2. iMsg 0 asks first,
+	''' any other value saves without asking, and 2 always asks for a path.
 	''' </summary>
 	Public Function SaveSheet(Optional ByVal iMsg As Short = 0) As Short
 		Dim i As Integer
@@ -619,6 +619,7 @@ L0:
 						If ii = Windows.Forms.DialogResult.OK Then
 							sName = .FileName
 						Else
+							SaveSheet = 2
 							Exit Select
 						End If
 					End With
@@ -652,8 +653,8 @@ L0:
 					b.Write(obj.GetCell(Me.txtEnd3, -1, -1))
 					j = Me.cboType.SelectedIndex
 					b.Write(j)
-					' txtOneTwo_TextChanged keeps this text between 1 and 3.
-					b.Write(CInt(Me.txtOneTwo.Text))
+					' txtOneTwo_TextChanged keeps this text's Val between 1 and 3.
+					b.Write(CInt(Val(Me.txtOneTwo.Text)))
 					b.Write(Me.Option1.Checked)
 
 					With msgSheet

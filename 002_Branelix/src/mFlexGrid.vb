@@ -129,7 +129,9 @@ Module mFlexGrid
         Dim cCell As Single
         Dim cPx As Single
         ' Pixels per centimetre: at 96 dpi this is 37.8, so a 30-pixel row shows as about 0.79 cm.
-        cPx = MSG.CreateGraphics.DpiY / 2.54F
+        Using g As Graphics = MSG.CreateGraphics()
+            cPx = g.DpiY / 2.54F
+        End Using
         With MSG
             iRow = .Row
             cCell = If(.Rows.Item(iRow).Height = -1, .Rows.DefaultSize, .Rows.Item(iRow).Height) / cPx
@@ -140,6 +142,7 @@ Module mFlexGrid
             .Label1.Text = "行高 ＝"
             .Text1.Text = gsCellWorH
             .ShowDialog()
+            .Dispose()
         End With
         ' Val turns non-numeric input into 0, which sets the height to 0.
         If gsCellWorH <> "" Then '点取消则返回，该变量为""
@@ -152,7 +155,9 @@ Module mFlexGrid
         Dim cCell As Single
         Dim cPx As Single
         ' Widths are horizontal, so DpiX is used here rather than DpiY.
-        cPx = MSG.CreateGraphics.DpiX / 2.54F
+        Using g As Graphics = MSG.CreateGraphics()
+            cPx = g.DpiX / 2.54F
+        End Using
 
         With MSG
             iCol = .Col
@@ -164,6 +169,7 @@ Module mFlexGrid
             .Label1.Text = "列宽 ＝"
             .Text1.Text = gsCellWorH
             .ShowDialog()
+            .Dispose()
         End With
         If gsCellWorH <> "" Then
             MSG.Cols.Item(iCol).Width = CInt(Val(gsCellWorH) * cPx)
