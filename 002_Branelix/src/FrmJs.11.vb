@@ -472,25 +472,25 @@ Partial Public Class FrmJs
                             If nLast = eg Then Exit For
 
                             For ir = 1 To mPrintSheet.miSheetCols
-                                If nIndex(0, ir - 1) <> -1 Then
-                                    mFormat.Clear()
-                                    mFormat.GetCell(grid, nLast, nIndex(0, ir - 1))
-                                    If nIndex(0, ir - 1) = 0 Then
+                                ' A column with no mapping (-1) is left blank, as left to right.
+                                If nIndex(0, ir - 1) = -1 Then Continue For
+                                mFormat.Clear()
+                                mFormat.GetCell(grid, nLast, nIndex(0, ir - 1))
+                                If nIndex(0, ir - 1) = 0 Then
 
-                                        ' Here each print row is filled across all blocks before
-                                        ' moving down. With OneTwo = 2, body row 0 gets 1 and 2 and
-                                        ' body row 1 gets 3 and 4.
-                                        mFormat.Text = CStr((n - mPrintSheet.miSheetRows) * mPrintSheet.OneTwo + i)
+                                    ' Here each print row is filled across all blocks before
+                                    ' moving down. With OneTwo = 2, body row 0 gets 1 and 2 and
+                                    ' body row 1 gets 3 and 4.
+                                    mFormat.Text = CStr((n - mPrintSheet.miSheetRows) * mPrintSheet.OneTwo + i)
 
-                                    ElseIf Len(mPrintSheet.msAry(0, ir - 1)) <> 1 Then
+                                ElseIf Len(mPrintSheet.msAry(0, ir - 1)) <> 1 Then
 
-                                        sLabel = Lchange(grid, "=" & mPrintSheet.msAry(0, ir - 1), nLast, -1)
-                                        mFormat.Text = sLabel
+                                    sLabel = Lchange(grid, "=" & mPrintSheet.msAry(0, ir - 1), nLast, -1)
+                                    mFormat.Text = sLabel
 
-                                    End If
-
-                                    mFormat.PutCell(maxr, n, ir + (i - 1) * mPrintSheet.miSheetCols)
                                 End If
+
+                                mFormat.PutCell(maxr, n, ir + (i - 1) * mPrintSheet.miSheetCols)
 
                             Next
                             nLast = nLast + 1
