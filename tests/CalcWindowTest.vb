@@ -217,17 +217,7 @@ Public Class CalcWindowTest
         ' Quantity 0 takes the quota's materials out, the fee and so the formwork with them, and
         ' their price difference from the total, with no error message.
         mJs.TabJs.SelectedIndex = 0
-        Dim sMsg As String = ""
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                For Each f As Form In Application.OpenForms
-                                    If f.Modal Then sMsg = f.Text : f.Close() : Exit Sub
-                                Next
-                            End Sub
-        tm.Start()
-        TypeIn(mJs.msgDe, 3, 4, "0")
-        tm.Stop()
-        Assert.Equal("", sMsg)
+        Assert.Equal("", BoxesDuring(Sub() TypeIn(mJs.msgDe, 3, 4, "0")))
         Assert.Equal(4, mJs.msgCl.Rows.Count)
         Assert.Equal(0.0, mJs.msgCl(3, 8))
     End Sub

@@ -318,18 +318,10 @@ Public Class SheetTest
         ' 费用 at the top left, the merge dragged up to it from the bottom right: it spreads over the
         ' four cells without asking for a text.
         TypeIn(g, 1, 2, "费用", False)
-        Dim sAsked As String = Nothing
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                For Each f As Form In Application.OpenForms
-                                    If f.Modal Then sAsked = f.Text : f.Close() : Exit Sub
-                                Next
-                            End Sub
-        tm.Start()
-        Drag(g, 2, 3, 1, 2)
-        s.ExecuteCommand("tbbHB", g)
-        tm.Stop()
-        Assert.Null(sAsked)
+        Assert.Equal("", BoxesDuring(Sub()
+                                         Drag(g, 2, 3, 1, 2)
+                                         s.ExecuteCommand("tbbHB", g)
+                                     End Sub))
         Assert.Equal("费用|费用|费用|费用", g(1, 2) & "|" & g(1, 3) & "|" & g(2, 2) & "|" & g(2, 3))
         ' Closed: save it? Yes; the file dialog is cancelled, so the sheet stays open.
         Answer(Function(f) f.Modal, Sub(f)
@@ -342,7 +334,7 @@ Public Class SheetTest
     End Sub
 
     <Fact>
-    Public Sub AFeeSheetFilledRowFirstLeavesItsUnmappedColumnsBlankAndPrintsWhileTheFileIsHeldOpen()
+    Public Sub AFeeSheetFilledRowFirstLeavesItsUnmappedColumnsBlankAndPrintsAndOpensWhileTheFileIsHeldOpen()
         ' A fee sheet of two blocks side by side, filled row first: 序号, nothing, 名称, 金额, nothing.
         ClickMenu("mnuFileNewSheet")
         Dim s As frmSheet = CType(frmM.ActiveMdiChild, frmSheet)
@@ -380,6 +372,8 @@ Public Class SheetTest
                                             f.Close()
                                         End Sub)
             ClickMenu("mnuFilePrintView")
+            ' The sheet editor opens it too, with no message.
+            Assert.Equal("", BoxesDuring(Sub() frmM.OpenFile(sPath)))
         End Using
         Assert.Equal("PrintPreviewDialog", sShown)
         Assert.Equal("", sStyled)

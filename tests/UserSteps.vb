@@ -130,6 +130,21 @@ Module UserSteps
         tm.Start()
     End Sub
 
+    ''' <summary>Runs a step, closing each modal box it shows; gives their titles, "" when none showed.</summary>
+    Function BoxesDuring(ByVal act As Action) As String
+        Dim sBoxes As String = ""
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms
+                                    If f.Modal Then sBoxes &= f.Text : f.Close() : Exit Sub
+                                Next
+                            End Sub
+        tm.Start()
+        act()
+        tm.Stop()
+        Return sBoxes
+    End Function
+
     ''' <summary>Answers the next modal dialog of type T.</summary>
     Sub Answer(Of T As Form)(ByVal act As Action(Of T))
         Answer(Function(f) TypeOf f Is T, Sub(f) act(CType(f, T)))

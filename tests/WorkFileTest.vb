@@ -77,6 +77,10 @@ Public Class WorkFileTest
             Assert.Equal(w.shtBzsm, .shtBzsm)
             Assert.Equal("", .TableName)
         End With
+        ' Read again while another program holds it open for reading.
+        Using holder As New FileStream(s, FileMode.Open, FileAccess.Read, FileShare.Read)
+            Assert.Equal(0, New JWork().LoadWork(s))
+        End Using
     End Sub
 
     <Fact>

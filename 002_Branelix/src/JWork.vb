@@ -306,7 +306,7 @@ Public Class JWork
         Dim fsOut As FileStream, binOut As BinaryReader
         If FilePathName <> "" Then
             Try
-                fsOut = New FileStream(FilePathName, FileMode.Open)
+                fsOut = New FileStream(FilePathName, FileMode.Open, FileAccess.Read)
                 binOut = New BinaryReader(fsOut)
                 mvarName = binOut.ReadString
                 ' The file-name part is derived from Name rather than stored.

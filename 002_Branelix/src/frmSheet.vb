@@ -734,7 +734,7 @@ L0:
 		Dim b As System.IO.BinaryReader
 
 		Try
-			h = New System.IO.FileStream(sSht, IO.FileMode.Open)
+			h = New System.IO.FileStream(sSht, IO.FileMode.Open, IO.FileAccess.Read)
 			b = New System.IO.BinaryReader(h)
 
 			Dim i, ii, ij, j, k As Integer
