@@ -37,11 +37,12 @@ Public Class QuotaEditorTest
         Directory.Delete(mDir, True)
     End Sub
 
-    ''' <summary>Opens the sample library as File > Open on a .mdb does, from behind the library's check.</summary>
-    Private Sub OpenLibrary()
+    ''' <summary>Opens the sample library as File > Open on a .mdb does, from behind the library's check, after sChange if given.</summary>
+    Private Sub OpenLibrary(Optional ByVal sChange As String = Nothing)
         gData = New DataADO
         gData.DataBaseName = Path.Combine(mDir, "dek", "sample.mdb")
         Assert.Equal(2, gData.OpenDE(gData.DataBaseName))
+        If sChange IsNot Nothing Then gData.OpenQuery(sChange)
         frmM.OpenAdd()
         mAdd = CType(colForms(colForms.Count), frmAdd)
         Application.DoEvents()
@@ -225,5 +226,29 @@ Public Class QuotaEditorTest
         Assert.Equal(1, mMessages.Count)
         Assert.Same(library, gData)
         Assert.Equal(1, colForms.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ALibraryWithNoQuotaOpensAndTakesItsFirst()
+        CloseMessageBoxes()
+        OpenLibrary("delete from DEJZ")
+        Assert.False(mAdd.IsDisposed)
+        Assert.Equal(0, CType(mAdd.dgTheCl.DataSource, DataTable).Rows.Count)
+        TypeQuota("1d0002", "砖墙 防水", "1000", "300", "650", "50", "10m3")
+        TypeMaterial(mAdd.cmdCl, "标准砖", "千块", "200", "3")
+        mAdd.CmdClEnd.PerformClick()
+        Assert.Empty(mMessages)
+        Assert.Equal(1, Count("DATAJZ where debh='1D0002'"))
+    End Sub
+
+    <Fact>
+    Public Sub RepeatModeOffersEachMaterialWithItsClass()
+        giAddMode = 1
+        OpenLibrary("update CLJZ set lx=4 where clid=3")
+        TypeQuota("1D0002", "M5水泥砂浆砌砖基础 二", "1712.8", "360", "1333.3", "19.5", "10m3")
+        ' 1D0001's materials in turn: Enter takes the one offered, the third has a reference and a class.
+        PressEnter(mAdd.txtClData)
+        PressEnter(mAdd.txtClData)
+        Assert.Equal({"M5水泥砂浆", "FL0001", "水泥"}, {mAdd.txtClName.Text, mAdd.txtClYY.Text, mAdd.cboClLx.Text})
     End Sub
 End Class

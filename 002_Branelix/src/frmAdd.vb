@@ -245,6 +245,10 @@ ErrorHandler:
 
         '为使定额记录集指向第一条记录
         dgDe.CurrentCell = New DataGridCell(mDataSet.Tables("DE").Rows.Count - 1, 0)
+        ' A single quota, current already, or none raises no cell change: the one is shown here; for
+        ' none the materials of a blank code, an empty list, are bound.
+        If mrsClData Is Nothing And mDataSet.Tables("DE").Rows.Count > 0 Then dgDe_CurrentCellChanged(dgDe, New System.EventArgs)
+        If mrsClData Is Nothing Then BindCl(" ") : msgDisp.DataSource = mrsClData
         mbMoveFlag = True
         For i = mDE_Debh To DeFieldNum
             sDe(i) = txtDe(i).Text
@@ -488,7 +492,8 @@ ErrorHandler:
                 End If
                 CheckCljj.Checked = CBool(Val(iText))
                 txtCl(4).Text = msCl1(CldispSp - 1, 6)
-                cboClLx.Text = msCl1(CldispSp - 1, 6)
+                ' The class is stored as an index into cboClLx's items, with 0 the empty entry.
+                cboClLx.SelectedIndex = CInt(Val(msCl1(CldispSp - 1, 7)))
             End If
         End If
     End Sub
@@ -516,6 +521,8 @@ ErrorHandler:
         Dim rowSp As Integer
 
         rowSp = dgDe.CurrentCell.RowNumber
+        ' The grid's row for a new entry holds no quota.
+        If rowSp >= mDataSet.Tables("DE").Rows.Count Then Exit Sub
         sTempDebh = CStr(dgDe.Item(rowSp, 0))
         BindCl(sTempDebh)
 
