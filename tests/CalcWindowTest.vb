@@ -208,4 +208,60 @@ Public Class CalcWindowTest
         Next
         Return s.ToArray()
     End Function
+
+    <Fact>
+    Public Sub FilesBrowsedToForANewProjectKeepTheirFolders()
+        ' A sheet and a library in another folder are browsed to; then the list's library is clicked.
+        Dim sOther As String = Path.Combine(mDir, "other")
+        Directory.CreateDirectory(sOther)
+        File.Copy(Path.Combine(mDir, "dek", "sample.mdb"), Path.Combine(sOther, "other.mdb"))
+        File.WriteAllText(Path.Combine(sOther, "表.sht"), "")
+        Dim frm As New frmNewWork
+        frm.Show()
+        frm.txtName.Text = "p1"
+        ChooseFile(Path.Combine(sOther, "表.sht"))
+        frm.cmdListSheet.PerformClick()
+        ChooseFile(Path.Combine(sOther, "other.mdb"))
+        frm.cmdListDEK.PerformClick()
+        frm.lstDE.SelectedIndex = 0
+        frm.cmdOK.PerformClick()
+        Assert.Equal(0, Prog1.LoadWork(Path.Combine(mDir, "work", "p1.JZP")))
+        Assert.Equal(Path.Combine(sOther, "表.sht"), Prog1.shtBranelix)
+        Assert.Equal(mDir & "\dek\sample.mdb", Prog1.DEKpathName)
+    End Sub
+
+    <Fact>
+    Public Sub ANewProjectThatCannotBeSavedIsToldAndTheDialogStays()
+        ' A program folder that takes no work folder (/sys, even from root); the library is browsed to
+        ' (from the desktop, where Mono's file dialog goes for the missing sys\dek).
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
+        gsPathName = "/sys"
+        Dim frm As New frmNewWork
+        frm.Show()
+        frm.txtName.Text = "p1"
+        ChooseFile(Path.Combine(mDir, "dek", "sample.mdb"))
+        frm.cmdListDEK.PerformClick()
+        Dim sCaption As String = Nothing
+        Answer(Function(f) f.Modal AndAlso f.Visible,
+               Sub(f)
+                   sCaption = f.Text
+                   f.Close()
+               End Sub)
+        frm.cmdOK.PerformClick()
+        gsPathName = mDir
+        Assert.Equal("Branelix", sCaption)
+        Assert.False(frm.IsDisposed)
+        frm.Close()
+    End Sub
+
+    ''' <summary>Answers the next file dialog with this file, as the user types its path and clicks Open.</summary>
+    Private Shared Sub ChooseFile(ByVal sFile As String)
+        Answer(Function(f) f.Modal AndAlso f.Visible AndAlso TypeOf f.AcceptButton Is Button,
+               Sub(f)
+                   For Each c As Control In f.Controls
+                       If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = sFile
+                   Next
+                   f.AcceptButton.PerformClick()
+               End Sub)
+    End Sub
 End Class

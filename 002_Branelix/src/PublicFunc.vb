@@ -239,7 +239,7 @@ Module PublicFunc
             End If
         Next
         If i > lLenB Then
-            GetLetter = sData
+            GetLetter = sData.Substring(lStartA)
         End If
     End Function
 

@@ -48,8 +48,8 @@ Public Class frmNewWork
 	End Sub
 	
     ''' <summary>
-    ''' Only the file name goes into the box. cmdOK_Click later prefixes msSheetPath, so a file
-    ''' picked from another folder is stored under the sheet folder.
+    ''' The whole path goes into the box; cmdOK_Click puts msSheetPath only before a bare name, as
+    ''' the sheet list gives.
     ''' </summary>
     Private Sub cmdListSheet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdListSheet.Click
         Dim I As Integer
@@ -64,7 +64,7 @@ Public Class frmNewWork
 
             I = .ShowDialog()
             If I = DialogResult.OK Then
-                SelectTxtSHT(IO.Path.GetFileName(.FileName))
+                SelectTxtSHT(.FileName)
             Else
                 Exit Sub
             End If
@@ -72,8 +72,8 @@ Public Class frmNewWork
 	End Sub
 	
 	Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
-		' Any error skips the remaining steps and closes the dialog without a message.
-		On Error GoTo L0
+		' Any error skips the remaining steps and is shown; the dialog stays open for a correction.
+		On Error GoTo ErrorHandler
         Dim s, L As String
         Dim frm As FrmJs
 
@@ -149,22 +149,22 @@ Public Class frmNewWork
             End If
 
             If txtSheetBranelix.Text <> "" Then
-                .shtBranelix = msSheetPath & txtSheetBranelix.Text
+                .shtBranelix = IO.Path.Combine(msSheetPath, txtSheetBranelix.Text)
             Else
                 .shtBranelix = gsSheetNo(0)
             End If
             If txtSheetClhz.Text <> "" Then
-                .shtClhz = msSheetPath & txtSheetClhz.Text
+                .shtClhz = IO.Path.Combine(msSheetPath, txtSheetClhz.Text)
             Else
                 .shtClhz = gsSheetNo(1)
             End If
             If txtSheetCltc.Text <> "" Then
-                .shtCltc = msSheetPath & txtSheetCltc.Text
+                .shtCltc = IO.Path.Combine(msSheetPath, txtSheetCltc.Text)
             Else
                 .shtCltc = gsSheetNo(2)
             End If
             If txtSheetFyqd.Text <> "" Then
-                .shtFyqd = msSheetPath & txtSheetFyqd.Text
+                .shtFyqd = IO.Path.Combine(msSheetPath, txtSheetFyqd.Text)
             Else
                 If .GCLX2 = 1 Then
                     .shtFyqd = gsSheetNo(3)
@@ -173,7 +173,7 @@ Public Class frmNewWork
                 End If
             End If
             If txtSheetBzsm.Text <> "" Then
-                .shtBzsm = msSheetPath & txtSheetBzsm.Text
+                .shtBzsm = IO.Path.Combine(msSheetPath, txtSheetBzsm.Text)
             Else
                 .shtBzsm = gsSheetNo(5)
             End If
@@ -205,6 +205,9 @@ Public Class frmNewWork
         End With
 L0:
         Me.Close()
+        Exit Sub
+ErrorHandler:
+        ShowErrMsg()
     End Sub
 	
 	Private Sub frmNewWork_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -383,6 +386,8 @@ L0:
 	
 	Private Sub lstDE_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstDE.SelectedIndexChanged
 		msDEKName = lstDE.Text
+        ' The list holds the libraries of the dek folder, whatever folder was browsed to before.
+        msDEKPath = gsPathName + "\dek\"
 	End Sub
 	
     Private Sub txtSheet_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSheetBzsm.Leave, txtSheetFyqd.Leave, txtSheetCltc.Leave, txtSheetClhz.Leave, txtSheetBranelix.Leave
