@@ -352,6 +352,11 @@ Public Class CalcWindowTest
         Assert.Equal(0, Prog1.LoadWork(Path.Combine(mDir, "work", "p1.JZP")))
         Assert.Equal(Path.Combine(sOther, "表.sht"), Prog1.shtBranelix)
         Assert.Equal(mDir & "\dek\sample.mdb", Prog1.DEKpathName)
+        ' The project's properties taken as they are keep the sheet's folder too.
+        mJs = OpenProject(Path.Combine(mDir, "work", "p1.JZP"))
+        Answer(Of frmNewWork)(Sub(f) f.cmdOK.PerformClick())
+        ClickMenu("mnuDeGcxx")
+        Assert.Equal(Path.Combine(sOther, "表.sht"), Prog1.shtBranelix)
     End Sub
 
     <Fact>

@@ -372,11 +372,11 @@ ErrorHandler:
 
             txtSGDW.Text = .SGDW
             txtDate.Text = .CalcDate
-            txtSheetBranelix.Text = IO.Path.GetFileName(.shtBranelix)
-            txtSheetClhz.Text = IO.Path.GetFileName(.shtClhz)
-            txtSheetCltc.Text = IO.Path.GetFileName(.shtCltc)
-            txtSheetFyqd.Text = IO.Path.GetFileName(.shtFyqd)
-            txtSheetBzsm.Text = IO.Path.GetFileName(.shtBzsm)
+            txtSheetBranelix.Text = .shtBranelix
+            txtSheetClhz.Text = .shtClhz
+            txtSheetCltc.Text = .shtCltc
+            txtSheetFyqd.Text = .shtFyqd
+            txtSheetBzsm.Text = .shtBzsm
         End With
     End Sub
 	
