@@ -69,9 +69,10 @@ Public Class QuotaEditorTest
     End Sub
 
     ''' <summary>A material of the quota: its type button, its boxes, Enter on the quantity.</summary>
-    Private Sub TypeMaterial(ByVal cmdType As Button, ByVal sName As String, ByVal sDw As String, ByVal sDj As String, ByVal sData As String)
+    Private Sub TypeMaterial(ByVal cmdType As Button, ByVal sName As String, ByVal sDw As String, ByVal sDj As String, ByVal sData As String, Optional ByVal iClass As Integer = 0)
         With mAdd
             cmdType.PerformClick()
+            If iClass > 0 Then .cboClLx.SelectedIndex = iClass
             .txtClName.Text = sName
             .txtClDw.Text = sDw
             .txtClDj.Text = sDj
@@ -131,11 +132,13 @@ Public Class QuotaEditorTest
         TypeQuota("1d0002", "砖墙 防水", "1000", "300", "650", "50", "10m3")
         Assert.True(mAdd.CmdClEnd.Enabled)
         TypeMaterial(mAdd.cmdCl, "标准砖", "千块", "200", "3")
-        TypeMaterial(mAdd.cmdCl, "防水粉", "kg", "1", "50")
+        TypeMaterial(mAdd.cmdCl, "防水粉", "kg", "1", "50", 2)
         mAdd.CmdClEnd.PerformClick()
         Application.DoEvents()
         Assert.False(mAdd.CmdClEnd.Enabled)
         Assert.Equal(7, Count("CLJZ"))
+        ' The class box's third class is kept as 木材 (2).
+        Assert.Equal(1, Count("CLJZ where xmname='防水粉' and lx=2"))
 
         ' The calculation finds it by its code: the quota's prices, and both materials by the quantity.
         Dim de As C1FlexGrid = mJs.msgDe

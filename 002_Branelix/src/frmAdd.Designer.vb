@@ -730,7 +730,7 @@ Partial Class frmAdd
         '
         Me.cboClLx.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboClLx.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.cboClLx.Items.AddRange(New Object() {"", "钢材", "锯材", "圆木", "水泥"})
+        Me.cboClLx.Items.AddRange(New Object() {"", "钢材", "木材", "圆木", "水泥"})
         Me.cboClLx.Location = New System.Drawing.Point(200, 180)
         Me.cboClLx.Name = "cboClLx"
         Me.cboClLx.Size = New System.Drawing.Size(104, 20)
