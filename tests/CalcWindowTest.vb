@@ -25,6 +25,19 @@ Public Class CalcWindowTest
         Directory.Delete(mDir, True)
     End Sub
 
+    ''' <summary>添加材料 on the quota of row 3, FrmAddCl filled as the user does.</summary>
+    Private Sub AddMaterial(ByVal sName As String, ByVal sDw As String, ByVal sDj As String, ByVal sSl As String)
+        mJs.msgDe.Select(3, 1)
+        Answer(Of FrmAddCl)(Sub(f)
+                                f.txtName.Text = sName
+                                f.txtDw.Text = sDw
+                                f.txtDj.Text = sDj
+                                f.txtSl.Text = sSl
+                                f.cmdOK.PerformClick()
+                            End Sub)
+        mJs.ExecuteCommand("tbbAddCl", Nothing)
+    End Sub
+
     ''' <summary>A new project opened on the sample library with quota 1D0001 (unit 10m3) typed in.</summary>
     Private Sub OpenWithQuota(ByVal sQuantity As String)
         mJs = OpenNewProject()
@@ -99,15 +112,7 @@ Public Class CalcWindowTest
     <Fact>
     Public Sub AMaterialAddedToAQuotaJoinsTheMaterials()
         OpenWithQuota("25")
-        mJs.msgDe.Select(3, 1)
-        Answer(Of FrmAddCl)(Sub(f)
-                                f.txtName.Text = "防水粉"
-                                f.txtDw.Text = "kg"
-                                f.txtDj.Text = "4"
-                                f.txtSl.Text = "10"
-                                f.cmdOK.PerformClick()
-                            End Sub)
-        mJs.ExecuteCommand("tbbAddCl", Nothing)
+        AddMaterial("防水粉", "kg", "4", "10")
         Dim r As Integer
         For r = 2 To mJs.msgCl.Rows.Count - 1
             If mJs.msgCl(r, 2) = "防水粉" Then Exit For
@@ -201,15 +206,7 @@ Public Class CalcWindowTest
         ' 模板摊销费 20000 added to a quota brings 1.8 t of 模板摊销钢模板 (0.9 per 10000), bought
         ' at 4100 over 3960: a price difference of 252.
         OpenWithQuota("25")
-        mJs.msgDe.Select(3, 1)
-        Answer(Of FrmAddCl)(Sub(f)
-                                f.txtName.Text = "模板摊销费"
-                                f.txtDw.Text = "元"
-                                f.txtDj.Text = "1"
-                                f.txtSl.Text = "20000"
-                                f.cmdOK.PerformClick()
-                            End Sub)
-        mJs.ExecuteCommand("tbbAddCl", Nothing)
+        AddMaterial("模板摊销费", "元", "1", "20000")
         Assert.Equal({"模板摊销钢模板", "模板摊销卡具和支撑钢材", "模板摊销园木"}, {mJs.msgCl(11, 2), mJs.msgCl(12, 2), mJs.msgCl(13, 2)})
         mJs.TabJs.SelectedIndex = 1
         TypeIn(mJs.msgCl, 11, 6, "4100")

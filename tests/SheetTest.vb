@@ -194,12 +194,7 @@ Public Class SheetTest
         TypeIn(mJs.msgDe, 2, 1, "1d1")
         TypeIn(mJs.msgDe, 3, 4, "25")
         ' The quota tab's preview shows the project's rows in the quota sheet's columns.
-        Dim sPreview As String = ""
-        Answer(Of PrintPreviewDialog)(Sub(f)
-                                          sPreview = GridText(mJs.msgPrint)
-                                          f.Close()
-                                      End Sub)
-        ClickMenu("mnuFilePrintView")
+        Dim sPreview As String = PreviewText()
         Assert.Contains("|序号|定额编号|项目名称|", sPreview)
         Assert.Contains("|1D0001|M5水泥砂浆砌砖基础|10m3|2.5|1712.8|4282|900|", sPreview)
         ' The materials tab asks which sheet: 调差 prints the price-difference sheet.
@@ -208,11 +203,7 @@ Public Class SheetTest
                                       f.Option2.Checked = True
                                       f.cmdOK.PerformClick()
                                   End Sub)
-        Answer(Of PrintPreviewDialog)(Sub(f)
-                                          sPreview = GridText(mJs.msgPrint)
-                                          f.Close()
-                                      End Sub)
-        ClickMenu("mnuFilePrintView")
+        sPreview = PreviewText()
         Assert.Contains("|市场价|差价|", sPreview)
 
         ' Printed after the previews, A5 landscape with margins of 2 and 1.5 cm at the sides and 5 cm
@@ -300,13 +291,7 @@ Public Class SheetTest
         mJs = OpenNewProject()
         mJs.TabJs.SelectedIndex = 3
         TypeIn(mJs.msgZb, 6, 1, "见图`JS-1`", False)
-        Dim sPreview As String = ""
-        Answer(Of PrintPreviewDialog)(Sub(f)
-                                          sPreview = GridText(mJs.msgPrint)
-                                          f.Close()
-                                      End Sub)
-        ClickMenu("mnuFilePrintView")
-        Assert.Contains("|见图`JS-1`|", sPreview)
+        Assert.Contains("|见图`JS-1`|", PreviewText())
     End Sub
 
     <Fact>
@@ -405,6 +390,17 @@ Public Class SheetTest
             Assert.InRange(.PaperSize.Height, 826, 827)
         End With
     End Sub
+
+    ''' <summary>File > Print preview of the current tab; gives the previewed grid as GridText.</summary>
+    Private Function PreviewText() As String
+        Dim sPreview As String = ""
+        Answer(Of PrintPreviewDialog)(Sub(f)
+                                          sPreview = GridText(mJs.msgPrint)
+                                          f.Close()
+                                      End Sub)
+        ClickMenu("mnuFilePrintView")
+        Return sPreview
+    End Function
 
     ''' <summary>The grid's rows, each as "|cell|cell|...|" on a line.</summary>
     Private Function GridText(ByVal g As C1FlexGrid) As String

@@ -107,7 +107,9 @@ Public Class WorkFileTest
     Public Sub ANewProjectWithNothingButItsNameIsWrittenAndReadBack()
         Dim w As New JWork, r As New JWork
         w.Name = mDir & "\work\新"
-        Assert.Equal(0, w.WriteWork(w.Name & ".JZP"))
+        Dim iWritten As Integer
+        Assert.Equal("", BoxesDuring(Sub() iWritten = w.WriteWork(w.Name & ".JZP")))
+        Assert.Equal(0, iWritten)
         Assert.Equal(0, r.LoadWork(w.Name & ".JZP"))
         Assert.Equal({w.Name, "", ""}, {r.Name, r.CalcDate, r.TableName})
     End Sub
