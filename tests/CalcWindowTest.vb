@@ -335,6 +335,8 @@ Public Class CalcWindowTest
         ' A sheet and a library in another folder are browsed to; then the list's library is clicked.
         Dim sOther As String = Path.Combine(mDir, "other")
         Directory.CreateDirectory(sOther)
+        ' The sheet folder, where the sheet's file dialog starts (Mono's turns to a desktop that may not be there).
+        Directory.CreateDirectory(Path.Combine(mDir, "sheet"))
         File.Copy(Path.Combine(mDir, "dek", "sample.mdb"), Path.Combine(sOther, "other.mdb"))
         File.WriteAllText(Path.Combine(sOther, "表.sht"), "")
         Dim frm As New frmNewWork
