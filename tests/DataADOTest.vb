@@ -56,7 +56,7 @@ Public Class DataADOTest
     <Fact>
     Public Sub FindCLandDataFillsTheMaterialsOfAQuotaCode()
         Dim t As DeTableName = TableSet()
-        ' The query FrmJs builds when a quota code is typed in (FrmJs.10.vb).
+        ' The query FrmJs builds when a quota code is typed in (FrmJs.GridEvents.vb).
         Dim s As String = "SELECT " & t.ClTable & ".xmname, " & t.ClTable & ".dy, " & t.ClTable & ".dj, " & t.DataTable & ".data, " & t.DataTable & ".type, " & t.DataTable & ".CLjj, " & t.ClTable & ".Lx FROM " & t.ClTable & "," & t.DataTable & " WHERE(" & t.ClTable & ".clID=" & t.DataTable & ".clID AND " & t.DataTable & ".debh='1D0001')"
         Dim fgCl As New C1FlexGrid
         fgCl.Rows.Count = 2
@@ -84,7 +84,7 @@ Public Class DataADOTest
     <Fact>
     Public Sub OpenQueryTReadsTheFeeRatesOfANewProject()
         TableSet()
-        ' FrmJs.4.vb's query for the new-project defaults 建筑工程, 三类.
+        ' FrmJs.ReadFees.vb's query for the new-project defaults 建筑工程, 三类.
         Dim rs As DataTable = mData.OpenQueryT("SELECT * From FL_GCLB_ZJ WHERE FL_GCLB_ZJ.GCLX='建筑工程三类';")
         Assert.Equal(1, rs.Rows.Count)
         Assert.Equal(3.0, rs.Rows(0).Item("qtzjf1"))

@@ -10,7 +10,7 @@ Public Class PriceFileTest
 
     Public Sub New()
         Directory.CreateDirectory(Path.Combine(mDir, "dek"))
-        mScj = mDir & "\dek\New.scj" ' as FrmJs.2.vb builds msScjName
+        mScj = mDir & "\dek\New.scj" ' as FrmJs.LoadAndClose.vb builds msScjName
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
