@@ -53,13 +53,13 @@ Public Class FrmAddCl
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        CType(Module1.colForms(Module1.giFormNum), FrmJs).msData = Trim(txtName.Text) & vbTab & Trim(txtDw.Text) & vbTab & Val(txtDj.Text) & vbTab & _
+        CType(MainModule.colForms(MainModule.giFormNum), FrmJs).msData = Trim(txtName.Text) & vbTab & Trim(txtDw.Text) & vbTab & Val(txtDj.Text) & vbTab & _
             Val(txtSl.Text) & vbTab & cboLx.Text & vbTab & cboJj.Text & vbTab & cboFl.Text
         mbOK = True
         Me.Close()
     End Sub
 
     Private Sub FrmAddCl_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Closed
-        If Not mbOK Then CType(Module1.colForms(Module1.giFormNum), FrmJs).msData = "取消"
+        If Not mbOK Then CType(MainModule.colForms(MainModule.giFormNum), FrmJs).msData = "取消"
     End Sub
 End Class

@@ -56,7 +56,7 @@ Partial Public Class FrmJs
 
             ElseIf iType = 3 Then   '重新整理所有费用公式
                 ' Eight fee bases are used when GCLX2 is 1, otherwise only the first five.
-                i = IIf(Prog1.GCLX2 = 1, 7, 4)
+                i = IIf(gWork.GCLX2 = 1, 7, 4)
                 For m = 0 To i
                     For k = 0 To iMax
                         s1 = .Item(k + lRow, 6)

@@ -362,7 +362,7 @@ Partial Public Class FrmJs
         Dim j As Integer
         Dim c As Integer
         If sName = "" Then
-            With Prog1
+            With gWork
                 If miSSTab = 0 Then
                     sName = .shtBranelix
                 ElseIf miSSTab = 1 Then
@@ -391,7 +391,7 @@ Partial Public Class FrmJs
             .PrintParameters.PrintDocument.DefaultPageSettings = msgPageSetting
             ' A nonzero ViewOut passes 16 to PrintGrid. Otherwise 0 is passed.
             If ViewOut Then ShowFlag = 16
-            .PrintGrid(Prog1.NoPathName, ShowFlag, "", "")
+            .PrintGrid(gWork.NoPathName, ShowFlag, "", "")
         End With
         PrintOutEnd(msgDisp(c), j, r)
     End Function

@@ -90,7 +90,7 @@ Partial Public Class FrmJs
         Finally
             frmM.DotNetBar1.Bars.Item("toolbarJs").Visible = False
             frmM.DotNetBar1.Items.Item("mnuFileNew").Enabled = True
-            Prog1.WriteWork(Prog1.Name & ".JZP")
+            gWork.WriteWork(gWork.Name & ".JZP")
             UNForm(Me.Tag)
             ' The guard keeps the open-calculation counter from going below zero.
             If giJsNum > 0 Then giJsNum -= 1
@@ -154,7 +154,7 @@ Partial Public Class FrmJs
             ' The caption ends with 8 characters plus the program name without its path. Stripping
             ' both leaves the project category used as the table key. For example, a 20-character
             ' caption with a 5-character name gives the first 7 characters.
-            sGCLB = Microsoft.VisualBasic.Left$(sCaption, Len(sCaption) - 8 - Len(Prog1.NoPathName))
+            sGCLB = Microsoft.VisualBasic.Left$(sCaption, Len(sCaption) - 8 - Len(gWork.NoPathName))
             mTableName = gData.Tables(sGCLB)
             msScjName = gsPathName & "\dek\New.scj"
             ' gdFy must already hold at least 8 elements, and msClDws, msTzxs and msgDisp at least
@@ -167,7 +167,7 @@ Partial Public Class FrmJs
             msClDws(2) = "M3"
             msClDws(3) = "T"
             mbAddOrDelCl = False
-            sName = Prog1.Name & ".JZP"
+            sName = gWork.Name & ".JZP"
             '重新赋值汉字符号
             msTzxs(0) = "基*"
             msTzxs(1) = "人*"

@@ -5,18 +5,18 @@ Partial Public Class FrmJs
 
     '读入计算结果：WriteData 的逆过程
     ''' <summary>
-    ''' Reads the saved calculation Prog1.Name & ".dat" in exactly the order WriteData writes it.
+    ''' Reads the saved calculation gWork.Name & ".dat" in exactly the order WriteData writes it.
     ''' With no file it answers 1, so the openers in Load build fresh grids, and builds the fee
     ''' grid itself with ReadFy(1); after reading it answers 0.
     ''' </summary>
     Private Function ReadData(Optional ByVal iType As Short = 0) As Short
-        Dim sFile As String = Prog1.Name & ".dat"
+        Dim sFile As String = gWork.Name & ".dat"
         Dim fs As System.IO.FileStream
         Dim br As System.IO.BinaryReader
         Dim I, J, K, iRows, iCols, iGrid As Integer
         Dim sFont, sData As String
         Dim sCell(), sDir() As String
-        If Prog1.Name = "" OrElse Dir(sFile) = "" Then
+        If gWork.Name = "" OrElse Dir(sFile) = "" Then
             ReadFy(1)
             Return 1
         End If

@@ -15,7 +15,7 @@ Partial Public Class FrmJs
         msFys(5) = "钢筋砼" : msFys(6) = "金属构件" : msFys(7) = "木门窗" : msFys(8) = "费率"
         If iType <> 0 Then ClearGrid(msgFy)
         If iType = 1 Then
-            If Prog1.GCLX2 = 1 Then
+            If gWork.GCLX2 = 1 Then
                 sFylbTable = "FL_QFJB_ZJ"
                 sFyTable = "FL_GCLB_ZJ"
                 sZjTable = "FL_Table_ZJ"
@@ -36,9 +36,9 @@ Partial Public Class FrmJs
             sTemp = "select * from FL_GZLB" : rs2 = gData.OpenQueryT(sTemp)
             ' The key is GCLX and GCLB joined together. Apostrophes are doubled to keep the SQL
             ' string literal intact.
-            sTemp = "SELECT * From " & sFyTable & " WHERE " & sFyTable & ".GCLX='" & Replace(Prog1.GCLX & Prog1.GCLB, "'", "''") & "';"
+            sTemp = "SELECT * From " & sFyTable & " WHERE " & sFyTable & ".GCLX='" & Replace(gWork.GCLX & gWork.GCLB, "'", "''") & "';"
             rs = gData.OpenQueryT(sTemp)
-            sTemp = "SELECT * From " & sFylbTable & " WHERE " & sFylbTable & ".QFJB='" & Replace(Prog1.QFJB, "'", "''") & "';"
+            sTemp = "SELECT * From " & sFylbTable & " WHERE " & sFylbTable & ".QFJB='" & Replace(gWork.QFJB, "'", "''") & "';"
             rs3 = gData.OpenQueryT(sTemp)
             With rsName
                 n = .Rows.Count
@@ -53,7 +53,7 @@ Partial Public Class FrmJs
                                 Case "其它直接费"
                                     ' qtzjf2 is used only when GCLX2 is 1 and SGCD is off. Every
                                     ' other case takes qtzjf1.
-                                    If Prog1.GCLX2 = 1 And Not Prog1.SGCD Then
+                                    If gWork.GCLX2 = 1 And Not gWork.SGCD Then
                                         rValu(j) = rs.Rows(0).Item("qtzjf2")
                                     Else
                                         rValu(j) = rs.Rows(0).Item("qtzjf1")
@@ -74,23 +74,23 @@ Partial Public Class FrmJs
                                 Case "财务费用"
                                     ' A QFJB of "-1" takes the rates from gsUser instead of the
                                     ' grade table. If gsUser is Nothing, the rate stays 0.
-                                    If Prog1.QFJB = "-1" Then
+                                    If gWork.QFJB = "-1" Then
                                         If Not gsUser Is Nothing Then rValu(j) = gsUser(5 + i)
                                     Else
                                         rValu(j) = rs3.Rows(0).Item("cwf")
                                     End If
                                 Case "劳动保险费"
-                                    If Prog1.QFJB = "-1" Then
+                                    If gWork.QFJB = "-1" Then
                                         If Not gsUser Is Nothing Then rValu(j) = gsUser(6 + i)
                                     Else
                                         rValu(j) = rs3.Rows(0).Item("ldbxf")
                                     End If
                                 Case "利润"
-                                    If Prog1.QFJB = "-1" Then
+                                    If gWork.QFJB = "-1" Then
                                         If Not gsUser Is Nothing Then rValu(j) = gsUser(7 + i)
                                     Else
                                         ' A QFJB2 outside 1 to 3 leaves the profit rate at 0.
-                                        Select Case Prog1.QFJB2
+                                        Select Case gWork.QFJB2
                                             Case 1
                                                 rValu(j) = rs3.Rows(0).Item("jhlr1")
                                             Case 2
@@ -243,7 +243,7 @@ DO_LOOP2:
         If msg Is Nothing Then msg = msgDisp(miSSTab)
         Dim s As Boolean
         Dim sData As String, sTemp As String, sTemp2 As String
-        With Prog1
+        With gWork
 DO_LOOP:
             sData = PublicFunc.GetIncludeText(sText, "`", 1)
             If sData <> "" Then

@@ -493,7 +493,7 @@ Partial Public Class FrmJs
                     iRet = 1
                     ' sFile is set here only so that the autosave file below is still deleted when
                     ' the user declines to save.
-                    sFile = Prog1.Name & ".dat"
+                    sFile = gWork.Name & ".dat"
                     bSave = False
                 ElseIf J = MsgBoxResult.Cancel Then
                     Return 2
@@ -507,16 +507,16 @@ Partial Public Class FrmJs
                 Dim bw As System.IO.BinaryWriter
                 Dim sStyle, sText As String
                 Try
-                    If Prog1.Name = "" Then
+                    If gWork.Name = "" Then
                         Dim frm As New frmNewWork
                         frm.ShowDialog()
-                        If Prog1.Name = "" Then
+                        If gWork.Name = "" Then
                             Return -1
                         End If
                     End If
-                    sFile = Prog1.Name & ".dat"
+                    sFile = gWork.Name & ".dat"
                     If iType = 2 Then sFile &= ".Auto"
-                    sTmp = Prog1.Name & ".tmp"
+                    sTmp = gWork.Name & ".tmp"
                     If Dir(sTmp) <> "" Then Kill(sTmp)
                     ' The data is written to a .tmp file and only renamed over the target at the
                     ' end, so a failed write leaves the previous project file in place.

@@ -348,7 +348,7 @@ Public Class JWork
         End If
     End Function
 
-    Public Sub Reset_Renamed()
+    Public Sub Reset()
         ' Empties the text fields listed here and zeroes QFJB2, DZSV and JZMJ.
         mvarName = ""
         mvarDEKpathName = ""
@@ -373,6 +373,6 @@ Public Class JWork
         mvarJZMJ = 0
     End Sub
     Public Sub New()
-        Reset_Renamed()
+        Reset()
     End Sub
 End Class

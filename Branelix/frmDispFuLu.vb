@@ -20,7 +20,7 @@ Public Class frmDispFuLu
     Private Sub frmDispFuLu_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim i As Integer, sDebh As String
         IsXP(Me)
-        sDebh = CType(Module1.colForms(Module1.giFormNum), FrmJs).msData
+        sDebh = CType(MainModule.colForms(MainModule.giFormNum), FrmJs).msData
         mdtDe = gData.OpenQueryT("SELECT debh, xmmc, dy, jj FROM " & msDeTable & " ORDER BY debh ASC")
         If mdtDe Is Nothing Then Exit Sub
         For i = 0 To mdtDe.Rows.Count - 1
@@ -34,13 +34,13 @@ Public Class frmDispFuLu
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         If lstFuLu.SelectedIndex < 0 Then Exit Sub
         With mdtDe.Rows(lstFuLu.SelectedIndex)
-            CType(Module1.colForms(Module1.giFormNum), FrmJs).msData = .Item(0) & vbTab & .Item(1) & vbTab & .Item(2) & vbTab & .Item(3)
+            CType(MainModule.colForms(MainModule.giFormNum), FrmJs).msData = .Item(0) & vbTab & .Item(1) & vbTab & .Item(2) & vbTab & .Item(3)
         End With
         mbOK = True
         Me.Close()
     End Sub
 
     Private Sub frmDispFuLu_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Closed
-        If Not mbOK Then CType(Module1.colForms(Module1.giFormNum), FrmJs).msData = ""
+        If Not mbOK Then CType(MainModule.colForms(MainModule.giFormNum), FrmJs).msData = ""
     End Sub
 End Class

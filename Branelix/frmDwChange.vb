@@ -18,14 +18,14 @@ Public Class frmDwChange
 
     Private Sub frmDwChange_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         IsXP(Me)
-        CType(Module1.colForms(Module1.giFormNum), FrmJs).msData = ""
+        CType(MainModule.colForms(MainModule.giFormNum), FrmJs).msData = ""
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         If Option1.Checked Then
-            CType(Module1.colForms(Module1.giFormNum), FrmJs).msData = txtNum.Text & "*" & txtDw.Text
+            CType(MainModule.colForms(MainModule.giFormNum), FrmJs).msData = txtNum.Text & "*" & txtDw.Text
         Else
-            CType(Module1.colForms(Module1.giFormNum), FrmJs).msData = txtNum.Text & "/" & txtDw.Text
+            CType(MainModule.colForms(MainModule.giFormNum), FrmJs).msData = txtNum.Text & "/" & txtDw.Text
         End If
         Me.Close()
     End Sub

@@ -8,8 +8,8 @@ Imports Microsoft.Win32
 ''' The main window: the MDI parent of all windows. DotNetBar1 holds the menu bar mnuMain, the
 ''' toolbars toolbarMain and toolbarJs and the context menus contDe, contCl, contDeCl and contSheet
 ''' that the windows pop up; every click comes to DotNetBar1_ItemClick, which calls the code for
-''' it. stBarMain (panel 0 the message) and ProgressBar1 are written by Module1.MsgBar and
-''' ShowProgressBar. The settings globals of Module1 are read at load and saved at close.
+''' it. stBarMain (panel 0 the message) and ProgressBar1 are written by MainModule.MsgBar and
+''' ShowProgressBar. The settings globals of MainModule are read at load and saved at close.
 ''' </summary>
 Public Class frmMain
     Inherits System.Windows.Forms.Form
@@ -85,11 +85,11 @@ Public Class frmMain
         End If
         Select Case item.Name
             Case S_mnuFileNew
-                ' frmNewWork writes the project file; Cancel leaves Prog1 without a name.
+                ' frmNewWork writes the project file; Cancel leaves gWork without a name.
                 Dim frmNew As New frmNewWork
                 frmNew.miType = 0
                 frmNew.ShowDialog()
-                If Prog1.Name <> "" Then OpenFile(Prog1.Name & ".JZP")
+                If gWork.Name <> "" Then OpenFile(gWork.Name & ".JZP")
             Case S_mnuFileNewSheet
                 ' An untitled sheet ("表" & slot): its first save asks for a path.
                 LoadNewD(New frmSheet, "", FormType.Sheet)
@@ -200,19 +200,19 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Opens a file by its kind (Module1.GetFileType). Each kind, once opened, goes first among the
+    ''' Opens a file by its kind (MainModule.GetFileType). Each kind, once opened, goes first among the
     ''' recent files (AddMRU).
     ''' </summary>
     Public Sub OpenFile(ByVal sPath As String)
         Select Case GetFileType(sPath)
             Case 3
-                ' One project at a time: Prog1 is a single global.
+                ' One project at a time: gWork is a single global.
                 If giJsNum > 0 Then
                     MsgBox("请先关闭当前工程！", MsgBoxStyle.Exclamation)
                     Exit Sub
                 End If
-                If Prog1.LoadWork(sPath) <> 0 Then Exit Sub
-                If Not OpenLibrary(Prog1.DEKpathName) Then Exit Sub
+                If gWork.LoadWork(sPath) <> 0 Then Exit Sub
+                If Not OpenLibrary(gWork.DEKpathName) Then Exit Sub
                 OpenJs()
             Case 4
                 ' The sheet's path is its caption, which SaveSheet writes back to. OpenSheet comes
@@ -249,11 +249,11 @@ Public Class frmMain
 
     ''' <summary>
     ''' What follows the library's check for a project: the library's table sets, then the
-    ''' calculation window on the project's set (Prog1.TableName, else the first set, kept in the
+    ''' calculation window on the project's set (gWork.TableName, else the first set, kept in the
     ''' project), which takes the set's key from its caption.
     ''' </summary>
     Public Sub OpenJs()
-        Dim sKey As String = Prog1.TableName
+        Dim sKey As String = gWork.TableName
         Dim tn As DeTableName = Nothing
         gData.LoadTables()
         Try
@@ -262,14 +262,14 @@ Public Class frmMain
         End Try
         If tn Is Nothing Then
             sKey = Mid(gData.Tables(1).DeTable, 3)
-            Prog1.TableName = sKey
+            gWork.TableName = sKey
         End If
         If LoadNewD(New FrmJs, sKey, FormType.Js) = 0 Then Exit Sub
-        Prog1.JsFormIndex = colForms.Count
+        gWork.JsFormIndex = colForms.Count
         toolbarJs.Visible = True
         mnuFileNew.Enabled = False
         contDeCl.SubItems(S_tbbClZH).Enabled = gData.FuLuTableFlag
-        AddMRU(Prog1.Name & ".JZP")
+        AddMRU(gWork.Name & ".JZP")
     End Sub
 
     ''' <summary>
@@ -280,7 +280,7 @@ Public Class frmMain
     Public Sub OpenAdd()
         Dim sKey As String = ""
         gData.LoadTables()
-        If giJsNum > 0 Then sKey = Prog1.TableName
+        If giJsNum > 0 Then sKey = gWork.TableName
         If sKey = "" Then sKey = Mid(gData.Tables(1).DeTable, 3)
         LoadNewD(New frmAdd, sKey, FormType.Add)
     End Sub
@@ -573,7 +573,7 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Reads the settings globals of Module1 from HKCU\Software\Branelix\Settings, each under its
+    ''' Reads the settings globals of MainModule from HKCU\Software\Branelix\Settings, each under its
     ''' own name; a value not there keeps its default. The sheets default to the gsSheet* files in
     ''' the program's sheet folder, and gsUser is the line of user.ini as frmOptions writes it
     ''' (Nothing without the file).

@@ -18,7 +18,7 @@ Public Class frmNewWork
 	
 	Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
 		If miType = 0 Then
-			Prog1.Reset_Renamed()
+			gWork.Reset()
 		End If
 		Me.Close()
 	End Sub
@@ -108,7 +108,7 @@ Public Class frmNewWork
             msSheetPath = msSheetPath + "\"
         End If
 
-        With Prog1
+        With gWork
             .Name = L & txtName.Text
             .DEKpathName = msDEKPath & msDEKName
             .Explain = txtExplain.Text
@@ -283,7 +283,7 @@ ErrorHandler:
         txtSheetFyqd.Tag = 3
         txtSheetBzsm.Tag = 4
 
-        ' miType 0 creates a new project. Any other value edits the loaded Prog1.
+        ' miType 0 creates a new project. Any other value edits the loaded gWork.
         If miType = 0 Then
             If gsUser IsNot Nothing Then
                 ' gsUser(1) decides whether gsUser(0) is the builder or the contractor. gsUser(3)
@@ -322,12 +322,12 @@ ErrorHandler:
         Else
             OpenProg()
 
-            lstDE.Items.Add(IO.Path.GetFileName(Prog1.DEKpathName))
+            lstDE.Items.Add(IO.Path.GetFileName(gWork.DEKpathName))
             ' Selecting here raises lstDE_SelectedIndexChanged. That sets msDEKName, which the
             ' check in cmdOK_Click needs.
             lstDE.SelectedIndex = 0
 
-            msDEKPath = IO.Path.GetDirectoryName(Prog1.DEKpathName)
+            msDEKPath = IO.Path.GetDirectoryName(gWork.DEKpathName)
         End If
         '记录表格文件路径
         msSheetPath = gsPathName + "\sheet\"
@@ -343,7 +343,7 @@ ErrorHandler:
     Private Sub OpenProg()
         Text = "工程属性"
 
-        With Prog1
+        With gWork
             lblDE.Enabled = False
             cmdListDEK.Enabled = False
 

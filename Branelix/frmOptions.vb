@@ -68,7 +68,7 @@ Friend Class frmOptions
         ' The grids are only restyled when a calculation form is open; otherwise only the globals
         ' change.
         If giJsNum <> 0 Then
-            With CType(colForms(Prog1.JsFormIndex), FrmJs)
+            With CType(colForms(gWork.JsFormIndex), FrmJs)
                 For I = 0 To 3
                     .msgDisp(I).Styles.Normal.WordWrap = gbMsgAutoCR
                     ' Rows are resized after WordWrap changes so their heights follow the new

@@ -9,14 +9,14 @@ Public Class frmSelectSheet
 
     Private Sub frmSelectSheet_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Cancel leaves "", which prints 材料汇总表 as the caller reads it.
-        CType(Module1.colForms(Module1.giFormNum), FrmJs).msData = ""
+        CType(MainModule.colForms(MainModule.giFormNum), FrmJs).msData = ""
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         If Option2.Checked Then
-            CType(Module1.colForms(Module1.giFormNum), FrmJs).msData = "1"
+            CType(MainModule.colForms(MainModule.giFormNum), FrmJs).msData = "1"
         Else
-            CType(Module1.colForms(Module1.giFormNum), FrmJs).msData = "0"
+            CType(MainModule.colForms(MainModule.giFormNum), FrmJs).msData = "0"
         End If
         Me.Close()
     End Sub

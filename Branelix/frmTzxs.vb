@@ -27,11 +27,11 @@ Public Class frmTzxs
                 mvTemp = mvTemp & msStr(3) & txtFjx.Text
             End If
         End If
-        CType(Module1.colForms(Module1.giFormNum), FrmJs).msData = mvTemp
+        CType(MainModule.colForms(MainModule.giFormNum), FrmJs).msData = mvTemp
         Me.Close()
     End Sub
     Private Sub cmdC_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdC.Click
-        CType(Module1.colForms(Module1.giFormNum), FrmJs).msData = "取消"
+        CType(MainModule.colForms(MainModule.giFormNum), FrmJs).msData = "取消"
         Me.Close()
     End Sub
 
@@ -81,7 +81,7 @@ Public Class frmTzxs
 
     Private Sub frmTzxs_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
         ' Empty data means neither button ran, so closing the window reports a cancel.
-        If CType(Module1.colForms(Module1.giFormNum), FrmJs).msData = "" Then
+        If CType(MainModule.colForms(MainModule.giFormNum), FrmJs).msData = "" Then
             Call cmdC_Click(cmdC, New System.EventArgs())
         End If
     End Sub

@@ -51,7 +51,7 @@ Public Class CalcWindowTest
         Assert.True(File.Exists(Path.Combine(mDir, "work", "p1.JZP")))
         mJs = OpenProject(Path.Combine(mDir, "work", "p1.JZP"))
         Assert.Equal("JZ (计算) - p1", mJs.Text)
-        Assert.Equal("JZ", Prog1.TableName)
+        Assert.Equal("JZ", gWork.TableName)
         Assert.True(frmM.DotNetBar1.Bars("toolbarJs").Visible)
         Assert.False(frmM.DotNetBar1.Items("mnuFileNew").Enabled)
         Assert.True(frmM.DotNetBar1.ContextMenus("contDeCl").SubItems("tbbClZH").Enabled)
@@ -184,7 +184,7 @@ Public Class CalcWindowTest
         mJs.Close()
         Application.DoEvents()
         Assert.Equal(0, colForms.Count)
-        mJs = OpenProject(Prog1.Name & ".JZP")
+        mJs = OpenProject(gWork.Name & ".JZP")
         Assert.Equal(sBefore, GridTexts())
     End Sub
 
@@ -198,7 +198,7 @@ Public Class CalcWindowTest
             GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(mJs.timerAutoSave, {EventArgs.Empty})
         Next
         giAutoSaveTimer = 0
-        Assert.True(File.Exists(Prog1.Name & ".dat.Auto"))
+        Assert.True(File.Exists(gWork.Name & ".dat.Auto"))
     End Sub
 
     <Fact>
@@ -243,10 +243,10 @@ Public Class CalcWindowTest
         OpenWithQuota("25")
         Assert.Equal(0S, mJs.WriteData(2))
         ' A folder holds the calculation's file name, so it can't be written.
-        Directory.CreateDirectory(Prog1.Name & ".dat")
+        Directory.CreateDirectory(gWork.Name & ".dat")
         Answer(Function(f) f.Modal, Sub(f) f.Close())
         Assert.Equal(-1S, mJs.WriteData(1))
-        Assert.True(File.Exists(Prog1.Name & ".dat.Auto"))
+        Assert.True(File.Exists(gWork.Name & ".dat.Auto"))
         Assert.Equal(1S, mJs.miWorkChange)
     End Sub
 
@@ -259,7 +259,7 @@ Public Class CalcWindowTest
         OpenWithQuota("25")
         mJs.WriteData(1)
         mJs.Close()
-        mJs = OpenProject(Prog1.Name & ".JZP")
+        mJs = OpenProject(gWork.Name & ".JZP")
         mJs.TabJs.SelectedIndex = 3
         TypeIn(mJs.msgZb, 6, 1, "钢材`c_gc`t", False)
         Dim sPreview As String = ""
@@ -298,7 +298,7 @@ Public Class CalcWindowTest
         Assert.Equal(0S, mJs.WriteData(1))
         mJs.Close()
         Application.DoEvents()
-        mJs = OpenProject(Prog1.Name & ".JZP")
+        mJs = OpenProject(gWork.Name & ".JZP")
         Assert.Equal(0, iBoxes)
         TypeIn(mJs.msgDe, 3, 4, "30")
         Assert.Equal(0.0, mJs.msgFy(3, 5), 6)
@@ -348,14 +348,14 @@ Public Class CalcWindowTest
         frm.cmdListDEK.PerformClick()
         frm.lstDE.SelectedIndex = 0
         frm.cmdOK.PerformClick()
-        Assert.Equal(0, Prog1.LoadWork(Path.Combine(mDir, "work", "p1.JZP")))
-        Assert.Equal(Path.Combine(sOther, "表.sht"), Prog1.shtBranelix)
-        Assert.Equal(mDir & "\dek\sample.mdb", Prog1.DEKpathName)
+        Assert.Equal(0, gWork.LoadWork(Path.Combine(mDir, "work", "p1.JZP")))
+        Assert.Equal(Path.Combine(sOther, "表.sht"), gWork.shtBranelix)
+        Assert.Equal(mDir & "\dek\sample.mdb", gWork.DEKpathName)
         ' The project's properties taken as they are keep the sheet's folder too.
         mJs = OpenProject(Path.Combine(mDir, "work", "p1.JZP"))
         Answer(Of frmNewWork)(Sub(f) f.cmdOK.PerformClick())
         ClickMenu("mnuDeGcxx")
-        Assert.Equal(Path.Combine(sOther, "表.sht"), Prog1.shtBranelix)
+        Assert.Equal(Path.Combine(sOther, "表.sht"), gWork.shtBranelix)
     End Sub
 
     <Fact>

@@ -134,7 +134,7 @@ Public Class OptionsTest
         ' 利润 of a 基价 project (直接费 fees) and of a 装饰工程 project (人工费 fees).
         For Each k As Integer In {0, 5}
             NewProject("p" & k, k)
-            mJs = OpenProject(Prog1.Name & ".JZP")
+            mJs = OpenProject(gWork.Name & ".JZP")
             For r As Integer = 1 To mJs.msgFy.Rows.Count - 1
                 If CStr(mJs.msgFy(r, 2)) = "利润" Then Assert.Equal(If(k = 0, 7.0, 30.0), CDbl(mJs.msgFy(r, 4)))
             Next
@@ -170,10 +170,10 @@ Public Class OptionsTest
             Assert.Equal(3, giMsgCellBKWidth)
             Assert.Equal(Color.Blue.ToArgb(), gMsgCellBKColor.ToArgb())
             NewProject("p" & pass)
-            Assert.Equal(sSheet, Prog1.shtClhz)
-            Assert.Equal("某建筑公司", Prog1.SGDW)
-            Assert.Equal("二级取费", Prog1.QFJB)
-            Assert.Equal(3, Prog1.QFJB2)
+            Assert.Equal(sSheet, gWork.shtClhz)
+            Assert.Equal("某建筑公司", gWork.SGDW)
+            Assert.Equal("二级取费", gWork.QFJB)
+            Assert.Equal(3, gWork.QFJB2)
             ' File > Exit, then the program started anew.
             frmM.Close()
             ResetSettings()

@@ -335,7 +335,7 @@ Public Class SheetTest
         Dim sPath As String = s.Text.Replace("\", "/")
         ' A project prints its fees through it; the fee formulas are made bold, the cursor left in them.
         mJs = OpenNewProject()
-        Prog1.shtFyqd = sPath
+        gWork.shtFyqd = sPath
         mJs.TabJs.SelectedIndex = 2
         mJs.ActiveControl = mJs.msgFy
         Drag(mJs.msgFy, mJs.msgFy.Rows.Fixed, 3, mJs.msgFy.Rows.Count - 1, 3)

@@ -91,18 +91,18 @@ Module UserSteps
 
     ''' <summary>Opens the project as File > Open does, from behind the library's check; gives its calculation window.</summary>
     Function OpenProject(ByVal sJzp As String) As FrmJs
-        Assert.Equal(0, Prog1.LoadWork(sJzp))
+        Assert.Equal(0, gWork.LoadWork(sJzp))
         gData = New DataADO
-        Assert.Equal(2, gData.OpenDE(Prog1.DEKpathName))
+        Assert.Equal(2, gData.OpenDE(gWork.DEKpathName))
         frmM.OpenJs()
-        OpenProject = CType(colForms(Prog1.JsFormIndex), FrmJs)
+        OpenProject = CType(colForms(gWork.JsFormIndex), FrmJs)
         Application.DoEvents()
     End Function
 
     ''' <summary>A new project p1 on the sample library, opened.</summary>
     Function OpenNewProject() As FrmJs
         NewProject("p1")
-        Return OpenProject(Prog1.Name & ".JZP")
+        Return OpenProject(gWork.Name & ".JZP")
     End Function
 
     ''' <summary>Types into a cell as the user does: the editor, then Enter, which in a calculation commits and moves down.</summary>

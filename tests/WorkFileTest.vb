@@ -50,9 +50,9 @@ Public Class WorkFileTest
         Dim s As String = NewWork(w)
         Assert.Equal(0, w.WriteWork(s))
 
-        Prog1.Reset_Renamed()
-        Assert.Equal(0, Prog1.LoadWork(s))
-        With Prog1
+        gWork.Reset()
+        Assert.Equal(0, gWork.LoadWork(s))
+        With gWork
             Assert.Equal(w.Name, .Name)
             Assert.Equal(w.DEKpathName, .DEKpathName)
             Assert.Equal("说明", .Explain)

@@ -1,10 +1,10 @@
 Option Strict Off
 Option Explicit On
 ''' <summary>
-''' The other part of Module1: the kinds of window, the window slots and the switch of the main
+''' The other part of MainModule: the kinds of window, the window slots and the switch of the main
 ''' window's commands that LoadNewD and UNForm call.
 ''' </summary>
-Partial Module Module1
+Partial Module MainModule
     ''' <summary>
     ''' The kinds of window by LoadNewD's iType: 2 a calculation, 3 adding quota, 4 a sheet; any
     ''' other value opens a display window. A freed slot has type 0 (UNForm).

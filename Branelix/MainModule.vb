@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports C1.Win.C1FlexGrid
 Imports System.Windows.Forms
-Partial Module Module1
+Partial Module MainModule
     
     Public frmM As frmMain
     Public frmSp As Form
@@ -46,8 +46,8 @@ Partial Module Module1
     Public gsCellWorH As String ' MSF的行高,列宽
     Public bClosing As Boolean
     Public giRecentFile As Integer = 8
-    Private Const MSG1 As String = "，请等待..."
-    Public Prog1 As New JWork
+    Private Const MSG_WAIT As String = "，请等待..."
+    Public gWork As New JWork
     ''' <summary>
     ''' Opens frmD as an MDI child of frmM and returns its slot index. That index is also its
     ''' collection key, its Tag and its FState entry. iType 2 is a calculation, 3 adds quota, 4 is a
@@ -61,7 +61,7 @@ Partial Module Module1
             iA = FindFreeIndex()
             If iType = 2 Then
                 giJsNum = giJsNum + 1
-                sA = sStr & " (计算) - " & Prog1.NoPathName
+                sA = sStr & " (计算) - " & gWork.NoPathName
             ElseIf iType = 3 Then
                 giAddNum = giAddNum + 1
                 sA = sStr & " (添加定额)"
@@ -86,7 +86,7 @@ Partial Module Module1
             colForms.Add(frmD, iA)
             ' FState must already reach index iA, or this assignment throws and the window is not
             ' shown.
-            Module1.FState(iA).Type = iType
+            MainModule.FState(iA).Type = iType
             frmD.MdiParent = frmM
             frmD.Text = sA
             frmD.Tag = iA
@@ -149,11 +149,11 @@ L0:     ShowErrMsg()
         frmSp.Cursor = Cursors.WaitCursor
         frmSp.Show()
         frmSp.Refresh()
-        If Len(Module1.gsDataPass) < 13 Then Module1.gsDataPass = "Pd"
-        Module1.gsPathName = Application.StartupPath
+        If Len(MainModule.gsDataPass) < 13 Then MainModule.gsDataPass = "Pd"
+        MainModule.gsPathName = Application.StartupPath
         ChDir(gsPathName)
         frmM = New frmMain()
-        Call Module1.MsgBar("")
+        Call MainModule.MsgBar("")
         System.Windows.Forms.Application.Run(frmM)
     End Sub
     ''' <summary>
@@ -166,7 +166,7 @@ L0:     ShowErrMsg()
             frmM.stBarMain.Panels(0).Text = "就绪"
         Else
             If rPauseFlag Then
-                frmM.stBarMain.Panels(0).Text = rsMsg & MSG1
+                frmM.stBarMain.Panels(0).Text = rsMsg & MSG_WAIT
             Else
                 frmM.stBarMain.Panels(0).Text = rsMsg
             End If
@@ -197,8 +197,8 @@ L0:     ShowErrMsg()
     ''' </summary>
     Public Sub UNForm(ByVal sA As String)
         If sA = "" Then Exit Sub
-        Module1.FState(CInt(sA)).Deleted = True
-        Module1.FState(CInt(sA)).Type = 0
+        MainModule.FState(CInt(sA)).Deleted = True
+        MainModule.FState(CInt(sA)).Type = 0
         colForms.Remove(sA)
         If colForms.Count = 0 Then HideAll(False)
     End Sub
