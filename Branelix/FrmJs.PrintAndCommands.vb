@@ -1,6 +1,5 @@
 Imports System.Drawing.Printing
 Imports System.Threading
-Imports FunctionClass
 Imports Microsoft.Win32
 
 Imports Calc

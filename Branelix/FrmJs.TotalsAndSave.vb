@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports Calc.frmPBar
 Partial Public Class FrmJs
     Inherits System.Windows.Forms.Form
     '计算文件

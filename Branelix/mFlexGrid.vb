@@ -1,5 +1,4 @@
 Imports C1.Win.C1FlexGrid
-Imports Calc.CalcExp
 Imports System.Windows.Forms
 Module mFlexGrid
     ''' <summary>
