@@ -197,13 +197,13 @@ ErrHandle:
                                     ByVal NewRow As Integer, _
                                     ByVal NewCol As Integer)
         ''定额行\列改变
-        Dim sT, sText As String
+        Dim sDebh, sText As String
         ' A nonzero miChange stops all four row/column handlers from touching detail grids and
         ' toolbars.
         If miChange <> 0 Then Exit Sub
         With msgDe
-            sT = .Item(NewRow, 1)
-            sText = sT & "  " & .Item(NewRow, 2)
+            sDebh = .Item(NewRow, 1)
+            sText = sDebh & "  " & .Item(NewRow, 2)
         End With
         If OldRow <> NewRow Then DeClDispChange(NewRow)
         ShowToolBar(msgDe, OldRow, OldCol, NewRow, NewCol, sText)
@@ -215,32 +215,32 @@ ErrHandle:
         '清单行\列改变
         If miChange <> 0 Then Exit Sub
         Dim i, iCount As Integer
-        Dim sT, sText, sTemp As String
+        Dim sLy, sText, sClmc As String
         With msgCl
             sText = .Item(NewRow, 2) & "  " & .Item(NewRow, 3)
-            sT = .Item(NewRow, 11)
-            sTemp = .Item(NewRow, 2)
+            sLy = .Item(NewRow, 11)
+            sClmc = .Item(NewRow, 2)
             ' fgLy is refilled only when the row changes. Moving between columns only updates the
             ' toolbar.
             If OldRow <> NewRow Then
                 fgLy.Redraw = False
-                Dim ArrTemp() As String
-                ArrTemp = Split(sT, "|")
+                Dim sLys() As String
+                sLys = Split(sLy, "|")
                 ' An empty first entry clears the grid instead of filling it. The tooltip is still
                 ' set below.
-                If ArrTemp(0) <> "" Then
-                    iCount = UBound(ArrTemp)
+                If sLys(0) <> "" Then
+                    iCount = UBound(sLys)
                     With fgLy
                         ClearGrid(fgLy)
                         For i = 1 To iCount + 1
-                            .AddItem(i & vbTab & ArrTemp(i - 1), i)
+                            .AddItem(i & vbTab & sLys(i - 1), i)
                         Next
                         If gbMsgAutoCR Then .AutoSizeRows()
                     End With
                 Else
                     If fgLy.Rows.Count > 2 Then ClearGrid(fgLy)
                 End If
-                Me.ToolTip1.SetToolTip(Me.fgLy, .Item(NewRow, 0) & "  " & sTemp & "的相关来源")
+                Me.ToolTip1.SetToolTip(Me.fgLy, .Item(NewRow, 0) & "  " & sClmc & "的相关来源")
             End If
             fgLy.Redraw = True
         End With
@@ -271,7 +271,7 @@ ErrHandle:
             Else
                 frmM.DotNetBar1.Bars("toolbarJs").Items("cboText").Enabled = True
             End If
-            Dim sT As String = LetLocateText(msg)
+            Dim sLocate As String = LetLocateText(msg)
             Dim oCellStyle As C1.Win.C1FlexGrid.CellStyle
             ' The cell's own style comes first. Otherwise the style the cell actually shows is
             ' used, as inherited from its row, column or grid.
@@ -283,7 +283,7 @@ ErrHandle:
             With frmM.DotNetBar1.Bars("toolbarMain")
                 CType(.Items("cboSize"), DevComponents.DotNetBar.ComboBoxItem).ControlText = oCellStyle.Font.Size
                 CType(.Items("cboFont"), DevComponents.DotNetBar.ComboBoxItem).ControlText = oCellStyle.Font.Name
-                CType(frmM.DotNetBar1.Bars("toolbarJs").Items("cboLocate"), DevComponents.DotNetBar.ComboBoxItem).ControlText = sT
+                CType(frmM.DotNetBar1.Bars("toolbarJs").Items("cboLocate"), DevComponents.DotNetBar.ComboBoxItem).ControlText = sLocate
                 ' The text comes from the grid's current cell, not from the Row and Col arguments.
                 CType(frmM.DotNetBar1.Bars("toolbarJs").Items("cboText"), DevComponents.DotNetBar.ComboBoxItem).ControlText = msg.Item(msg.Row, msg.Col)
                 CType(.Items("tbbH"), DevComponents.DotNetBar.ButtonItem).Checked = IIf(oCellStyle.Font.Bold, True, False)
@@ -349,16 +349,16 @@ ErrHandle:
     End Sub
     ''' <summary>
     ''' Resolves an address to a grid cell and returns that cell's value. lCol and lRow are both 0
-    ''' when the address cannot be resolved. Tostring is set only for an empty cell.
+    ''' when the address cannot be resolved. sEmptyText is set only for an empty cell.
     ''' </summary>
     Private Function PlyLocate(ByVal sLoc As String, _
                                 ByRef lCol As Integer, ByRef lRow As Integer, _
                                 Optional ByVal Col As Integer = -1, _
                                 Optional ByVal Row As Integer = -1, _
                                 Optional ByVal msg As C1.Win.C1FlexGrid.C1FlexGrid = Nothing, _
-                                Optional ByRef Tostring As String = "") As Object
+                                Optional ByRef sEmptyText As String = "") As Object
         '找到符号条件的定额或者清单及其第一个子行
-        Tostring = ""
+        sEmptyText = ""
         Dim i As Integer
         Dim iLen As Integer
         Dim sLeft As String
@@ -405,22 +405,22 @@ ErrHandle:
                     End Select
                     sLoc = sLoc.Substring(i)
                 End If
-                Dim sStCL As String
-                sStCL = FindASC(sLoc)
+                Dim sColName As String
+                sColName = FindASC(sLoc)
                 If Col = -1 Then
-                    lCol = msg.Cols(sStCL).Index
+                    lCol = msg.Cols(sColName).Index
                 Else
                     lCol = Col
                 End If
                 If Row = -1 Then           '行标
                     ' The text left after the column part is the row number, so a column part "B"
                     ' of "B12" gives row 12. With nothing left, the current row is used.
-                    If sStCL = sLoc Then
+                    If sColName = sLoc Then
                         lRow = msg.Row
                     Else
                         ' Under Option Strict Off the text is converted to Integer. Non-numeric
                         ' text throws and ends in the Catch below.
-                        lRow = sLoc.Substring(sStCL.Length)
+                        lRow = sLoc.Substring(sColName.Length)
                     End If
                 Else
                     lRow = Row
@@ -434,9 +434,9 @@ ErrHandle:
             ' for others.
             If IsNothing(vValue) Then
                 If msg.Cols(lCol).DataType Is GetType(String) Then
-                    Tostring = """"""
+                    sEmptyText = """"""
                 Else
-                    Tostring = "0"
+                    sEmptyText = "0"
                 End If
             End If
         Catch ex As Exception

@@ -133,7 +133,7 @@ Partial Public Class FrmJs
     ''' </summary>
     Private Sub frmjs_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim iCol As Short
-        Dim ioRow As Integer
+        Dim ioCol As Integer
         Dim sGCLB As String
         Dim sName As String
         Dim bHaveJSC As Boolean
@@ -222,16 +222,16 @@ Partial Public Class FrmJs
             ' column, with 65 being "A". Past 26 columns the names continue beyond Z with
             ' non-letter characters.
             For iCol = 0 To 3
-                Dim mskChar As Integer
-                mskChar = 65
+                Dim iLetterCode As Integer
+                iLetterCode = 65
                 With msgDisp(iCol)
 
-                    For ioRow = .Cols.Fixed To .Cols.Count - 1
+                    For ioCol = .Cols.Fixed To .Cols.Count - 1
 
-                        .Cols(ioRow).Name = Chr(mskChar)
-                        mskChar = mskChar + 1
+                        .Cols(ioCol).Name = Chr(iLetterCode)
+                        iLetterCode = iLetterCode + 1
 
-                    Next ioRow
+                    Next ioCol
                 End With
             Next iCol
             Me.msgPrint.AllowMerging = C1.Win.C1FlexGrid.AllowMergingEnum.FixedOnly
@@ -298,10 +298,10 @@ Partial Public Class FrmJs
                 ' row, and row 3 is the total row marked with UserData 4.
                 .Rows.Count = 4
                 .Rows.Fixed = 2
-                Dim mskChar As Integer = 65
+                Dim iLetterCode As Integer = 65
                 For iFzCol = 1 To .Cols.Count - 1
-                    msgDe.Item(0, iFzCol) = Chr(mskChar)
-                    mskChar += 1
+                    msgDe.Item(0, iFzCol) = Chr(iLetterCode)
+                    iLetterCode += 1
                 Next iFzCol
                 With .GetCellRange(0, 1, .Rows.Fixed - 1, 14)
                     .StyleNew.TextAlign = TextAlignEnum.CenterCenter
@@ -354,14 +354,14 @@ Partial Public Class FrmJs
                 .Cols(10).AllowEditing = False
                 .Cols(11).AllowEditing = False
                 .Cols(12).AllowEditing = False
-                Dim ioRow1 As Integer
-                ioRow1 = .Rows.Count - 1
-                msgDe.Item(ioRow1, 2) = "总  计"
+                Dim iTotalRow As Integer
+                iTotalRow = .Rows.Count - 1
+                msgDe.Item(iTotalRow, 2) = "总  计"
                 Dim Rng As CellRange
-                Rng = .GetCellRange(ioRow1, 0)
+                Rng = .GetCellRange(iTotalRow, 0)
                 Rng.StyleNew.ForeColor = Color.Yellow
                 Rng.StyleNew.Font = New System.Drawing.Font(Me.Font, FontStyle.Bold)
-                .Rows(ioRow1).UserData = 4
+                .Rows(iTotalRow).UserData = 4
             End With
 
             CreateNum(msgDe, 1)

@@ -8,7 +8,7 @@ Partial Public Class FrmJs
 	Private Sub OpenMsgCltc(Optional ByRef iFlag As Short = 0)
 		Dim rgCl As C1.Win.C1FlexGrid.CellRange
 		Dim iCol As Integer
-        Dim slBh As Integer
+        Dim iLetterCode As Integer
         Dim fClSl As Single
         Dim sCLMC As String
         Dim sDW As String
@@ -26,10 +26,10 @@ Partial Public Class FrmJs
                 .Cols(12).Visible = False
                 ' Column letters run from "A" (code 65), so columns 1 to 12 get A to L, including
                 ' the two hidden ones.
-                slBh = 65
+                iLetterCode = 65
                 For iCol = 1 To .Cols.Count - 1
-                    .Item(0, iCol) = Chr(slBh)
-                    slBh = slBh + 1
+                    .Item(0, iCol) = Chr(iLetterCode)
+                    iLetterCode = iLetterCode + 1
                 Next
                 ' Centres only the visible header area, columns 1 to 11 across both header rows.
                 rgCl = .GetCellRange(0, 1, 1, 11)
@@ -108,7 +108,7 @@ Partial Public Class FrmJs
     Private Sub OpenMsgFyqd(Optional ByRef iFlag As Short = 0)
         Dim rgCl As C1.Win.C1FlexGrid.CellRange
         Dim iCol As Integer
-        Dim slBh As Integer
+        Dim iLetterCode As Integer
 
         ' Bit 2 of iFlag rebuilds the fee list; it is independent of bit 1.
         If iFlag And &H2 Then
@@ -119,11 +119,11 @@ Partial Public Class FrmJs
                 .Cols.Count = 7
                 ' Column 6 is hidden but still gets the letter F from the loop.
                 .Cols(6).Visible = False
-                slBh = 65
+                iLetterCode = 65
                 For iCol = 1 To .Cols.Count - 1
-                    .Item(0, iCol) = Chr(slBh)
+                    .Item(0, iCol) = Chr(iLetterCode)
                     If iCol < 4 Then .Cols(iCol).TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
-                    slBh = slBh + 1
+                    iLetterCode = iLetterCode + 1
                 Next
                 rgCl = .GetCellRange(0, 1, 1, 5)
                 rgCl.StyleNew.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
@@ -150,18 +150,18 @@ Partial Public Class FrmJs
 
     Private Sub OpenMsgZB(Optional ByRef iFlag As Short = 0)
 
-        Dim iRow As Integer
         Dim iCol As Integer
+        Dim iLetterCode As Integer
 
         ' Uses the same bit 1 as the material grid, so both are rebuilt together.
         If iFlag And &H1 Then
             With msgZb
                 .Rows.Count = 7
                 .Cols.Count = 2
-                iCol = 65
-                iRow = .Cols.Count - 1
-                .Item(0, iRow) = Chr(iCol)
-                .Cols(iRow).TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
+                iLetterCode = 65
+                iCol = .Cols.Count - 1
+                .Item(0, iCol) = Chr(iLetterCode)
+                .Cols(iCol).TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
                 msgZb.Item(1, 0) = "施工图号"
                 msgZb.Item(2, 0) = "合    同"
                 msgZb.Item(3, 0) = "使用定额"
@@ -179,31 +179,31 @@ Partial Public Class FrmJs
     Private Sub ReadLSTX()
         Dim tSub As Integer
         Dim tCol As Integer
-        Dim tStr() As String
-        Dim tStrA() As String
+        Dim sFields() As String
+        Dim sDekNames() As String
         Dim tCount As Integer
-        tStrA = gData.OpenQuery("select Sub.DekName from Sub", "|")
+        sDekNames = gData.OpenQuery("select Sub.DekName from Sub", "|")
         ' Starts at index 1, so element 0 of the query result is never read.
-        For tSub = 1 To tStrA.Length - 1
-            tStr = PublicFunc.Split(tStrA(tSub), ",", -1, CompareMethod.Binary)
-            If tStr.Length > 0 Then
+        For tSub = 1 To sDekNames.Length - 1
+            sFields = PublicFunc.Split(sDekNames(tSub), ",", -1, CompareMethod.Binary)
+            If sFields.Length > 0 Then
                 ' Each matched record fills a fixed slot of msLSTX: 0 for steel, 1 for fir logs, 2
                 ' for cement. It needs at least four comma-separated fields and a msLSTX of at
                 ' least 3 by 4.
-                Select Case tStr(0)
+                Select Case sFields(0)
                     Case "临时设施摊销钢材"
                         For tCol = 0 To 3
-                            msLSTX(0, tCol) = tStr(tCol)
+                            msLSTX(0, tCol) = sFields(tCol)
                         Next
                         tCount = tCount + 1
                     Case "临时设施摊销杉原木"
                         For tCol = 0 To 3
-                            msLSTX(1, tCol) = tStr(tCol)
+                            msLSTX(1, tCol) = sFields(tCol)
                         Next
                         tCount = tCount + 1
                     Case "临时设施摊销水泥"
                         For tCol = 0 To 3
-                            msLSTX(2, tCol) = tStr(tCol)
+                            msLSTX(2, tCol) = sFields(tCol)
                         Next
                         tCount = tCount + 1
                 End Select

@@ -5,7 +5,7 @@ Partial Public Class FrmJs
 
     Public Sub ReadFy(Optional ByVal iType As Short = 0)
         Dim i As Integer, j As Integer, n As Integer, iEnd As Integer
-        Dim rs As DataTable, rs2 As DataTable, rs3 As DataTable, rsName As DataTable, rsFylb As DataTable
+        Dim rsGclb As DataTable, rsGzlb As DataTable, rsQfjb As DataTable, rsName As DataTable, rsFylb As DataTable
         Dim sTemp As String, sName As String, sFyTable As String, sZjTable As String, sFylbTable As String
         Dim s() As String, rValu() As Single, rValu2() As Single, drs() As DataRow
         Dim t As Integer
@@ -33,13 +33,13 @@ Partial Public Class FrmJs
             On Error Resume Next
             sTemp = "select * from FL_Name" : rsName = gData.OpenQueryT(sTemp)
             sTemp = "select * from " & sZjTable : rsFylb = gData.OpenQueryT(sTemp)
-            sTemp = "select * from FL_GZLB" : rs2 = gData.OpenQueryT(sTemp)
+            sTemp = "select * from FL_GZLB" : rsGzlb = gData.OpenQueryT(sTemp)
             ' The key is GCLX and GCLB joined together. Apostrophes are doubled to keep the SQL
             ' string literal intact.
             sTemp = "SELECT * From " & sFyTable & " WHERE " & sFyTable & ".GCLX='" & Replace(gWork.GCLX & gWork.GCLB, "'", "''") & "';"
-            rs = gData.OpenQueryT(sTemp)
+            rsGclb = gData.OpenQueryT(sTemp)
             sTemp = "SELECT * From " & sFylbTable & " WHERE " & sFylbTable & ".QFJB='" & Replace(gWork.QFJB, "'", "''") & "';"
-            rs3 = gData.OpenQueryT(sTemp)
+            rsQfjb = gData.OpenQueryT(sTemp)
             With rsName
                 n = .Rows.Count
                 ' rValu is indexed by FL_Name row order.
@@ -54,20 +54,20 @@ Partial Public Class FrmJs
                                     ' qtzjf2 is used only when GCLX2 is 1 and SGCD is off. Every
                                     ' other case takes qtzjf1.
                                     If gWork.GCLX2 = 1 And Not gWork.SGCD Then
-                                        rValu(j) = rs.Rows(0).Item("qtzjf2")
+                                        rValu(j) = rsGclb.Rows(0).Item("qtzjf2")
                                     Else
-                                        rValu(j) = rs.Rows(0).Item("qtzjf1")
+                                        rValu(j) = rsGclb.Rows(0).Item("qtzjf1")
                                     End If
                                 Case "临时设施费"
-                                    rValu(j) = rs.Rows(0).Item("lsssf")
+                                    rValu(j) = rsGclb.Rows(0).Item("lsssf")
                                 Case "现场管理费"
-                                    rValu(j) = rs.Rows(0).Item("xcglf")
+                                    rValu(j) = rsGclb.Rows(0).Item("xcglf")
                                 Case "企业管理费"
-                                    rValu(j) = rs.Rows(0).Item("qgf")
+                                    rValu(j) = rsGclb.Rows(0).Item("qgf")
                                 Case "远地施工增加费"
-                                    rValu(j) = rs.Rows(0).Item("ydsgf")
+                                    rValu(j) = rsGclb.Rows(0).Item("ydsgf")
                                 Case "施工队伍迁移费"
-                                    rValu(j) = rs.Rows(0).Item("dwqyf")
+                                    rValu(j) = rsGclb.Rows(0).Item("dwqyf")
                             End Select
                         Case "-2"
                             Select Case sName
@@ -77,13 +77,13 @@ Partial Public Class FrmJs
                                     If gWork.QFJB = "-1" Then
                                         If Not gsUser Is Nothing Then rValu(j) = gsUser(5 + i)
                                     Else
-                                        rValu(j) = rs3.Rows(0).Item("cwf")
+                                        rValu(j) = rsQfjb.Rows(0).Item("cwf")
                                     End If
                                 Case "劳动保险费"
                                     If gWork.QFJB = "-1" Then
                                         If Not gsUser Is Nothing Then rValu(j) = gsUser(6 + i)
                                     Else
-                                        rValu(j) = rs3.Rows(0).Item("ldbxf")
+                                        rValu(j) = rsQfjb.Rows(0).Item("ldbxf")
                                     End If
                                 Case "利润"
                                     If gWork.QFJB = "-1" Then
@@ -92,17 +92,17 @@ Partial Public Class FrmJs
                                         ' A QFJB2 outside 1 to 3 leaves the profit rate at 0.
                                         Select Case gWork.QFJB2
                                             Case 1
-                                                rValu(j) = rs3.Rows(0).Item("jhlr1")
+                                                rValu(j) = rsQfjb.Rows(0).Item("jhlr1")
                                             Case 2
-                                                rValu(j) = rs3.Rows(0).Item("jhlr2")
+                                                rValu(j) = rsQfjb.Rows(0).Item("jhlr2")
                                             Case 3
-                                                rValu(j) = rs3.Rows(0).Item("jhlr3")
+                                                rValu(j) = rsQfjb.Rows(0).Item("jhlr3")
                                         End Select
                                     End If
                             End Select
                         Case Else
                             sTemp = "xmmc='" & OutText(sTemp) & "'"
-                            drs = rs2.Select(sTemp)
+                            drs = rsGzlb.Select(sTemp)
                             If drs.Length > 0 Then
                                 rValu(j) = drs(0).Item("Data")
                                 ' The stored value is a multiplier that is shown as a percent
@@ -201,13 +201,13 @@ Partial Public Class FrmJs
 
     '输出换%数据到检查窗口
     Private Function OutText(ByVal sData As String, Optional ByVal msg As C1FlexGrid = Nothing) As String
-        Dim s As Boolean
-        Dim n As Integer, i As Integer, sRead As String, sTemp As String, sTemp2 As String
+        Dim bFound As Boolean
+        Dim n As Integer, i As Integer, sRead As String, sSegment As String, sResult As String
         sRead = ""
 DO_LOOP2:
         ' Only the first backtick is examined. If it does not open a complete "`=...=`" segment,
         ' the loop ends and the rest is left to OutText1.
-        s = False : n = sData.IndexOf("`")
+        bFound = False : n = sData.IndexOf("`")
         If n <> -1 Then
             If n + 1 < sData.Length Then
                 If sData.Chars(n + 1) = "=" Then
@@ -215,107 +215,107 @@ DO_LOOP2:
                     If i <> -1 Then
                         If i + 1 < sData.Length Then
                             If sData.Chars(i + 1) = "`" Then
-                                ' For "`=a+b=`", n = 0 and i = 5, so sTemp is the whole segment
+                                ' For "`=a+b=`", n = 0 and i = 5, so sSegment is the whole segment
                                 ' and sRead is "=a+b": the leading "=" is kept and the closing one
                                 ' dropped.
-                                sTemp = sData.Substring(n, i - n + 2)
+                                sSegment = sData.Substring(n, i - n + 2)
                                 sRead = sData.Substring(n + 1, i - n - 1)
-                                sTemp2 = OutText1(sRead, msg)
-                                sTemp2 = Lchange(msg, sTemp2, -1, -1)
+                                sResult = OutText1(sRead, msg)
+                                sResult = Lchange(msg, sResult, -1, -1)
                                 ' Replace changes every identical copy of the segment, not just
                                 ' the first.
-                                sData = sData.Replace(sTemp, sTemp2)
-                                s = True
+                                sData = sData.Replace(sSegment, sResult)
+                                bFound = True
                             End If
                         End If
                     End If
                 End If
             End If
         End If
-        If s Then GoTo DO_LOOP2
-        sTemp2 = OutText1(sData, msg)
-        OutText = sTemp2
+        If bFound Then GoTo DO_LOOP2
+        sResult = OutText1(sData, msg)
+        OutText = sResult
     End Function
 
     '输出换%数据到检查窗口
     Private Function OutText1(ByVal sText As String, Optional ByVal msg As C1FlexGrid = Nothing) As String
         ' Without an explicit grid, the grid of the current tab is used.
         If msg Is Nothing Then msg = msgDisp(miSSTab)
-        Dim s As Boolean
-        Dim sData As String, sTemp As String, sTemp2 As String
+        Dim bFound As Boolean
+        Dim sData As String, sTemp As String, sValue As String
         With gWork
 DO_LOOP:
             sData = PublicFunc.GetIncludeText(sText, "`", 1)
             If sData <> "" Then
-                s = True : sTemp = LCase(sData)
+                bFound = True : sTemp = LCase(sData)
                 Select Case sTemp
-                    Case "name" : sTemp2 = .NoPathName
-                    Case "gcdz" : sTemp2 = .Address
-                    Case "dqlb" : sTemp2 = .DQLB
-                    Case "date" : sTemp2 = .CalcDate
-                    Case "pages" : sTemp2 = giPages
-                    Case "page" : sTemp2 = miThePage
-                    Case "gclx" : sTemp2 = .GCLX
-                    Case "gclb" : sTemp2 = .GCLB
-                    Case "gclx2" : sTemp2 = .GCLX2
-                    Case "jglx" : sTemp2 = .JGLX
-                    Case "qfjb" : sTemp2 = .QFJB
+                    Case "name" : sValue = .NoPathName
+                    Case "gcdz" : sValue = .Address
+                    Case "dqlb" : sValue = .DQLB
+                    Case "date" : sValue = .CalcDate
+                    Case "pages" : sValue = giPages
+                    Case "page" : sValue = miThePage
+                    Case "gclx" : sValue = .GCLX
+                    Case "gclb" : sValue = .GCLB
+                    Case "gclx2" : sValue = .GCLX2
+                    Case "jglx" : sValue = .JGLX
+                    Case "qfjb" : sValue = .QFJB
                     Case "qfjb1"
                         If .QFJB2 = 1 Then
                             ' QFJB2 of 1 or 2 gives the Roman numerals Ⅰ or Ⅱ. Any other value
                             ' gives Ⅲ.
-                            sTemp2 = ChrW(&H2160)
+                            sValue = ChrW(&H2160)
                         ElseIf .QFJB2 = 2 Then
-                            sTemp2 = ChrW(&H2161)
+                            sValue = ChrW(&H2161)
                         Else
-                            sTemp2 = ChrW(&H2162)
+                            sValue = ChrW(&H2162)
                         End If
-                    Case "qfjb2" : sTemp2 = .QFJB2
-                    Case "jsdw" : sTemp2 = .JSDW
-                    Case "sgdw" : sTemp2 = .SGDW
-                    Case "jzmj" : sTemp2 = .JZMJ
-                    Case "y_rg" : sTemp2 = gdFy(1)
-                    Case "y_cl" : sTemp2 = gdFy(2)
-                    Case "y_jx" : sTemp2 = gdFy(3)
-                    Case "y_jj" : sTemp2 = gdFy(0)
-                    Case "y_gjt" : sTemp2 = gdFy(5)
-                    Case "y_mm" : sTemp2 = gdFy(7)
-                    Case "y_js" : sTemp2 = gdFy(6)
-                    Case "c_hj" : sTemp2 = gdFy(4)
+                    Case "qfjb2" : sValue = .QFJB2
+                    Case "jsdw" : sValue = .JSDW
+                    Case "sgdw" : sValue = .SGDW
+                    Case "jzmj" : sValue = .JZMJ
+                    Case "y_rg" : sValue = gdFy(1)
+                    Case "y_cl" : sValue = gdFy(2)
+                    Case "y_jx" : sValue = gdFy(3)
+                    Case "y_jj" : sValue = gdFy(0)
+                    Case "y_gjt" : sValue = gdFy(5)
+                    Case "y_mm" : sValue = gdFy(7)
+                    Case "y_js" : sValue = gdFy(6)
+                    Case "c_hj" : sValue = gdFy(4)
                     Case "c_gc"
                         ' The material figures are recomputed on each use unless mbAddOrDelCl is
                         ' set.
                         If Not mbAddOrDelCl Then Call CalcClDatas()
-                        sTemp2 = mdClDatas(0)
+                        sValue = mdClDatas(0)
                     Case "c_mc"
                         If Not mbAddOrDelCl Then Call CalcClDatas()
-                        sTemp2 = mdClDatas(1)
+                        sValue = mdClDatas(1)
                     Case "c_ym"
                         If Not mbAddOrDelCl Then Call CalcClDatas()
-                        sTemp2 = mdClDatas(2)
+                        sValue = mdClDatas(2)
                     Case "c_sn"
                         If Not mbAddOrDelCl Then Call CalcClDatas()
-                        sTemp2 = mdClDatas(3)
-                    Case "z_sgth" : sTemp2 = msgZb(1, 1)
-                    Case "z_ht" : sTemp2 = msgZb(2, 1)
-                    Case "z_syde" : sTemp2 = msgZb(3, 1)
-                    Case "z_cljg" : sTemp2 = msgZb(4, 1)
-                    Case "z_qt" : sTemp2 = msgZb(5, 1)
-                    Case "z_sm" : sTemp2 = msgZb(6, 1)
+                        sValue = mdClDatas(3)
+                    Case "z_sgth" : sValue = msgZb(1, 1)
+                    Case "z_ht" : sValue = msgZb(2, 1)
+                    Case "z_syde" : sValue = msgZb(3, 1)
+                    Case "z_cljg" : sValue = msgZb(4, 1)
+                    Case "z_qt" : sValue = msgZb(5, 1)
+                    Case "z_sm" : sValue = msgZb(6, 1)
                     ' Reads column 5 of the last row of the fee grid.
-                    Case "f_cj" : sTemp2 = msgFy.Item(msgFy.Rows.Count - 1, 5)
-                    Case "f_lstxf" : sTemp2 = FindLSTXData(0)
+                    Case "f_cj" : sValue = msgFy.Item(msgFy.Rows.Count - 1, 5)
+                    Case "f_lstxf" : sValue = FindLSTXData(0)
                     Case Else
-                        s = False
+                        bFound = False
                 End Select
-                If s Then
+                If bFound Then
                     ' The placeholder is replaced together with its backticks, at every place it
                     ' appears.
-                    sText = sText.Replace("`" & sData & "`", sTemp2)
+                    sText = sText.Replace("`" & sData & "`", sValue)
                 End If
             End If
             ' An unknown placeholder is left as it is and ends the replacing.
-            If sData <> "" And s Then GoTo DO_LOOP
+            If sData <> "" And bFound Then GoTo DO_LOOP
         End With
         OutText1 = sText
     End Function
