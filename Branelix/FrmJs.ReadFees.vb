@@ -206,7 +206,7 @@ Partial Public Class FrmJs
         sRead = ""
 DO_LOOP2:
         ' Only the first backtick is examined. If it does not open a complete "`=...=`" segment,
-        ' the loop ends and the rest is left to OutText1.
+        ' the loop ends and the rest is left to OutFieldText.
         bFound = False : n = sData.IndexOf("`")
         If n <> -1 Then
             If n + 1 < sData.Length Then
@@ -220,7 +220,7 @@ DO_LOOP2:
                                 ' dropped.
                                 sSegment = sData.Substring(n, i - n + 2)
                                 sRead = sData.Substring(n + 1, i - n - 1)
-                                sResult = OutText1(sRead, msg)
+                                sResult = OutFieldText(sRead, msg)
                                 sResult = Lchange(msg, sResult, -1, -1)
                                 ' Replace changes every identical copy of the segment, not just
                                 ' the first.
@@ -233,12 +233,12 @@ DO_LOOP2:
             End If
         End If
         If bFound Then GoTo DO_LOOP2
-        sResult = OutText1(sData, msg)
+        sResult = OutFieldText(sData, msg)
         OutText = sResult
     End Function
 
     '输出换%数据到检查窗口
-    Private Function OutText1(ByVal sText As String, Optional ByVal msg As C1FlexGrid = Nothing) As String
+    Private Function OutFieldText(ByVal sText As String, Optional ByVal msg As C1FlexGrid = Nothing) As String
         ' Without an explicit grid, the grid of the current tab is used.
         If msg Is Nothing Then msg = msgDisp(miSSTab)
         Dim bFound As Boolean
@@ -317,6 +317,6 @@ DO_LOOP:
             ' An unknown placeholder is left as it is and ends the replacing.
             If sData <> "" And bFound Then GoTo DO_LOOP
         End With
-        OutText1 = sText
+        OutFieldText = sText
     End Function
 End Class
