@@ -334,13 +334,11 @@ Partial Public Class FrmJs
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents timerAutoSave As System.Windows.Forms.Timer
     Private Sub FrmJs_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        Dim r As Short
         ' 窗体关闭时询问是否要更新数据
         If Err.Number <> 0 Then
             '进入错误处理陷阱后不作判别
         Else
-            r = WriteData(0)
-            If r = 2 Then
+            If WriteData(0) = 2 Then
                 'cancel表示不更新资料要求关闭窗口,e.cancel=true ,则不关闭窗口,返回用户窗口
                 e.Cancel = True
             End If

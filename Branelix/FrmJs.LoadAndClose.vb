@@ -264,17 +264,15 @@ Partial Public Class FrmJs
         Dim dtzc As DataTable
         Dim dtDir As DataTable
         Dim fg As C1FlexGrid
-        Dim sField As String
 
         Dim sqlText As String = "select * from FL_GZLB"
         MsgBar("正在打开", True)
         Dim iNum As Integer
         Dim oData As Object
         dtzc = gData.OpenQueryT(sqlText)
-        sField = "xmmc='Dir'"
         ' The directory work column comes from the FL_GZLB row whose xmmc is 'Dir'. It defaults to
         ' 2 when that row is absent.
-        dRow = dtzc.Select(sField)
+        dRow = dtzc.Select("xmmc='Dir'")
         If Not dRow Is Nothing AndAlso dRow.Length > 0 Then
             miDirLoc = dRow(0).Item("Data")
         Else

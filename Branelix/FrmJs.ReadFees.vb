@@ -242,13 +242,13 @@ DO_LOOP2:
         ' Without an explicit grid, the grid of the current tab is used.
         If msg Is Nothing Then msg = msgDisp(miSSTab)
         Dim bFound As Boolean
-        Dim sData As String, sTemp As String, sValue As String
+        Dim sData As String, sValue As String
         With gWork
 DO_LOOP:
             sData = PublicFunc.GetIncludeText(sText, "`", 1)
             If sData <> "" Then
-                bFound = True : sTemp = LCase(sData)
-                Select Case sTemp
+                bFound = True
+                Select Case LCase(sData)
                     Case "name" : sValue = .NoPathName
                     Case "gcdz" : sValue = .Address
                     Case "dqlb" : sValue = .DQLB
