@@ -155,25 +155,25 @@ ErrHandle:
         ' msgDisp is indexed by this value, so its order has to follow the tab order.
         miSSTab = TabJs.SelectedIndex
         With frmM
-            If miSSTab = 0 Then
+            If miSSTab = i_De Then
                 .DotNetBar1.Items("mnuDeTzxs").Enabled = True
             Else
                 .DotNetBar1.Items("mnuDeTzxs").Enabled = False
             End If
         End With
         Select Case miSSTab
-            Case 0
+            Case i_De
                 msgDe.Focus()
                 ' Passing 0 as the old row makes it differ from any data row, so the detail grid
                 ' is refilled for the current row.
                 De_AfterRowColChange(0, 0, msgDe.Row, msgDe.Col)
-            Case 1
+            Case i_Cl
                 msgCl.Focus()
                 Cl_AfterRowColChange(0, 0, msgCl.Row, msgCl.Col)
-            Case 2
+            Case i_Fy
                 msgFy.Focus()
                 Fy_AfterRowColChange(0, 0, msgFy.Row, msgFy.Col)
-            Case 3
+            Case i_Zb
                 msgZb.Focus()
                 Zb_AfterRowColChange(0, 0, msgZb.Row, msgZb.Col)
         End Select

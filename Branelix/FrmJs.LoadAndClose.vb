@@ -174,10 +174,10 @@ Partial Public Class FrmJs
             msTzxs(2) = "材*"
             msTzxs(3) = "机*"
 
-            msgDisp(0) = msgDe
-            msgDisp(1) = msgCl
-            msgDisp(2) = msgFy
-            msgDisp(3) = msgZb
+            msgDisp(i_De) = msgDe
+            msgDisp(i_Cl) = msgCl
+            msgDisp(i_Fy) = msgFy
+            msgDisp(i_Zb) = msgZb
             iCol = 0
             ' ReadData returns a flag value that is passed to every opener. iCol is reused to hold
             ' it.
@@ -223,7 +223,7 @@ Partial Public Class FrmJs
             ' non-letter characters.
             For iCol = 0 To 3
                 Dim iLetterCode As Integer
-                iLetterCode = 65
+                iLetterCode = giASC_A
                 With msgDisp(iCol)
 
                     For ioCol = .Cols.Fixed To .Cols.Count - 1
@@ -296,7 +296,7 @@ Partial Public Class FrmJs
                 ' row, and row 3 is the total row marked with UserData 4.
                 .Rows.Count = 4
                 .Rows.Fixed = 2
-                Dim iLetterCode As Integer = 65
+                Dim iLetterCode As Integer = giASC_A
                 For iFzCol = 1 To .Cols.Count - 1
                     msgDe.Item(0, iFzCol) = Chr(iLetterCode)
                     iLetterCode += 1

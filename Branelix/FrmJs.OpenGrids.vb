@@ -26,7 +26,7 @@ Partial Public Class FrmJs
                 .Cols(12).Visible = False
                 ' Column letters run from "A" (code 65), so columns 1 to 12 get A to L, including
                 ' the two hidden ones.
-                iLetterCode = 65
+                iLetterCode = giASC_A
                 For iCol = 1 To .Cols.Count - 1
                     .Item(0, iCol) = Chr(iLetterCode)
                     iLetterCode = iLetterCode + 1
@@ -119,7 +119,7 @@ Partial Public Class FrmJs
                 .Cols.Count = 7
                 ' Column 6 is hidden but still gets the letter F from the loop.
                 .Cols(6).Visible = False
-                iLetterCode = 65
+                iLetterCode = giASC_A
                 For iCol = 1 To .Cols.Count - 1
                     .Item(0, iCol) = Chr(iLetterCode)
                     If iCol < 4 Then .Cols(iCol).TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
@@ -158,7 +158,7 @@ Partial Public Class FrmJs
             With msgZb
                 .Rows.Count = 7
                 .Cols.Count = 2
-                iLetterCode = 65
+                iLetterCode = giASC_A
                 iCol = .Cols.Count - 1
                 .Item(0, iCol) = Chr(iLetterCode)
                 .Cols(iCol).TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
