@@ -108,8 +108,8 @@ Partial Public Class FrmJs
 
         fgCl.Redraw = False
         With msgDe
-            sId = .Item(Row, 1)
-            sCl = .Item(Row, 15)
+            sId = .Item(Row, iDE_Debh)
+            sCl = .Item(Row, iDE_Cl)
             If sCl <> "" And sCl <> "|" Then
                 ' Column 15 holds the materials as one "|"-separated text. "A|B" gives UBound 1
                 ' and adds rows 1 and 2, numbered 1 and 2, above the blank row.
@@ -202,8 +202,8 @@ ErrHandle:
         ' toolbars.
         If miChange <> 0 Then Exit Sub
         With msgDe
-            sDebh = .Item(NewRow, 1)
-            sText = sDebh & "  " & .Item(NewRow, 2)
+            sDebh = .Item(NewRow, iDE_Debh)
+            sText = sDebh & "  " & .Item(NewRow, iDE_Xmmc)
         End With
         If OldRow <> NewRow Then DeClDispChange(NewRow)
         ShowToolBar(msgDe, OldRow, OldCol, NewRow, NewCol, sText)
@@ -217,9 +217,9 @@ ErrHandle:
         Dim i, iCount As Integer
         Dim sLy, sText, sClmc As String
         With msgCl
-            sText = .Item(NewRow, 2) & "  " & .Item(NewRow, 3)
-            sLy = .Item(NewRow, 11)
-            sClmc = .Item(NewRow, 2)
+            sText = .Item(NewRow, iCL_Xmname) & "  " & .Item(NewRow, iCL_Dw)
+            sLy = .Item(NewRow, iCL_Ly)
+            sClmc = .Item(NewRow, iCL_Xmname)
             ' fgLy is refilled only when the row changes. Moving between columns only updates the
             ' toolbar.
             If OldRow <> NewRow Then

@@ -290,7 +290,7 @@ Partial Public Class FrmJs
                 ' Column 0 is the row-number column, 1 to 14 are visible, and 15 and 16 are
                 ' hidden.
                 .Cols.Count = 17
-                .Cols(15).Visible = False
+                .Cols(iDE_Cl).Visible = False
                 .Cols(16).Visible = False
                 ' Rows 0 and 1 are fixed headers (letters, then captions), row 2 is the first item
                 ' row, and row 3 is the total row marked with UserData 4.
@@ -304,57 +304,57 @@ Partial Public Class FrmJs
                 With .GetCellRange(0, 1, .Rows.Fixed - 1, 14)
                     .StyleNew.TextAlign = TextAlignEnum.CenterCenter
                 End With
-                msgDe.Item(1, 1) = "定额编号"
-                .Cols(1).DataType = GetType(System.String)
-                msgDe.Item(1, 2) = "项目名称"
-                .Cols(2).DataType = GetType(System.String)
-                msgDe.Item(1, 3) = "主单位"
-                .Cols(3).DataType = GetType(System.String)
+                msgDe.Item(1, iDE_Debh) = "定额编号"
+                .Cols(iDE_Debh).DataType = GetType(System.String)
+                msgDe.Item(1, iDE_Xmmc) = "项目名称"
+                .Cols(iDE_Xmmc).DataType = GetType(System.String)
+                msgDe.Item(1, iDE_Dw) = "主单位"
+                .Cols(iDE_Dw).DataType = GetType(System.String)
                 msgDe.Item(1, 4) = "工程量"
                 .Cols(4).DataType = GetType(System.Double)
                 .Cols(4).Format = "0.000"
-                msgDe.Item(1, 5) = "基价"
-                .Cols(5).DataType = GetType(System.Double)
-                .Cols(5).Format = "0.00"
-                msgDe.Item(1, 6) = "人工费"
-                .Cols(6).DataType = GetType(System.Double)
-                .Cols(6).Format = "0.00"
-                msgDe.Item(1, 7) = "材料费"
-                .Cols(7).DataType = GetType(System.Double)
-                .Cols(7).Format = "0.00"
-                msgDe.Item(1, 8) = "机械费"
-                .Cols(8).DataType = GetType(System.Double)
-                .Cols(8).Format = "0.00"
-                msgDe.Item(1, 9) = "总基价"
-                .Cols(9).DataType = GetType(System.Double)
-                .Cols(9).Format = "0.00"
-                msgDe.Item(1, 10) = "总人工费"
-                .Cols(10).DataType = GetType(System.Double)
-                .Cols(10).Format = "0.00"
-                msgDe.Item(1, 11) = "总材料费"
-                .Cols(11).DataType = GetType(System.Double)
-                .Cols(11).Format = "0.00"
-                msgDe.Item(1, 12) = "总机械费"
-                .Cols(12).DataType = GetType(System.Double)
-                .Cols(12).Format = "0.00"
-                msgDe.Item(1, 13) = "调整系数"
-                .Cols(13).DataType = GetType(System.String)
-                msgDe.Item(1, 14) = "备注"
-                .Cols(14).DataType = GetType(System.String)
+                msgDe.Item(1, iDE_Jj) = "基价"
+                .Cols(iDE_Jj).DataType = GetType(System.Double)
+                .Cols(iDE_Jj).Format = "0.00"
+                msgDe.Item(1, iDE_Frg) = "人工费"
+                .Cols(iDE_Frg).DataType = GetType(System.Double)
+                .Cols(iDE_Frg).Format = "0.00"
+                msgDe.Item(1, iDE_Fcl) = "材料费"
+                .Cols(iDE_Fcl).DataType = GetType(System.Double)
+                .Cols(iDE_Fcl).Format = "0.00"
+                msgDe.Item(1, iDE_Fjx) = "机械费"
+                .Cols(iDE_Fjx).DataType = GetType(System.Double)
+                .Cols(iDE_Fjx).Format = "0.00"
+                msgDe.Item(1, iDE_Zjj) = "总基价"
+                .Cols(iDE_Zjj).DataType = GetType(System.Double)
+                .Cols(iDE_Zjj).Format = "0.00"
+                msgDe.Item(1, iDE_Zrg) = "总人工费"
+                .Cols(iDE_Zrg).DataType = GetType(System.Double)
+                .Cols(iDE_Zrg).Format = "0.00"
+                msgDe.Item(1, iDE_Zcl) = "总材料费"
+                .Cols(iDE_Zcl).DataType = GetType(System.Double)
+                .Cols(iDE_Zcl).Format = "0.00"
+                msgDe.Item(1, iDE_Zjx) = "总机械费"
+                .Cols(iDE_Zjx).DataType = GetType(System.Double)
+                .Cols(iDE_Zjx).Format = "0.00"
+                msgDe.Item(1, iDE_Tzxs) = "调整系数"
+                .Cols(iDE_Tzxs).DataType = GetType(System.String)
+                msgDe.Item(1, iDE_Demo) = "备注"
+                .Cols(iDE_Demo).DataType = GetType(System.String)
                 ' The unit, the unit prices and the totals are derived values, so they are
                 ' read-only.
-                .Cols(5).AllowEditing = False
-                .Cols(6).AllowEditing = False
-                .Cols(7).AllowEditing = False
-                .Cols(8).AllowEditing = False
-                .Cols(3).AllowEditing = False
-                .Cols(9).AllowEditing = False
-                .Cols(10).AllowEditing = False
-                .Cols(11).AllowEditing = False
-                .Cols(12).AllowEditing = False
+                .Cols(iDE_Jj).AllowEditing = False
+                .Cols(iDE_Frg).AllowEditing = False
+                .Cols(iDE_Fcl).AllowEditing = False
+                .Cols(iDE_Fjx).AllowEditing = False
+                .Cols(iDE_Dw).AllowEditing = False
+                .Cols(iDE_Zjj).AllowEditing = False
+                .Cols(iDE_Zrg).AllowEditing = False
+                .Cols(iDE_Zcl).AllowEditing = False
+                .Cols(iDE_Zjx).AllowEditing = False
                 Dim iTotalRow As Integer
                 iTotalRow = .Rows.Count - 1
-                msgDe.Item(iTotalRow, 2) = "总  计"
+                msgDe.Item(iTotalRow, iDE_Xmmc) = "总  计"
                 Dim Rng As CellRange
                 Rng = .GetCellRange(iTotalRow, 0)
                 Rng.StyleNew.ForeColor = Color.Yellow

@@ -22,8 +22,8 @@ Partial Public Class FrmJs
                 '构造标题
                 .Rows.Fixed = 2
                 .Cols.Count = 13
-                .Cols(11).Visible = False
-                .Cols(12).Visible = False
+                .Cols(iCL_Ly).Visible = False
+                .Cols(iCL_Ly1).Visible = False
                 ' Column letters run from "A" (code 65), so columns 1 to 12 get A to L, including
                 ' the two hidden ones.
                 iLetterCode = giASC_A
@@ -34,45 +34,45 @@ Partial Public Class FrmJs
                 ' Centres only the visible header area, columns 1 to 11 across both header rows.
                 rgCl = .GetCellRange(0, 1, 1, 11)
                 rgCl.StyleNew.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
-                .Cols(1).ComboList = " |汇总|调差|汇总调差"
-                msgCl.Item(1, 1) = "状态"
-                .Cols(1).DataType = GetType(System.String)
-                msgCl.Item(1, 2) = "材料名称"
-                .Cols(2).DataType = GetType(System.String)
-                msgCl.Item(1, 3) = "单位"
-                .Cols(3).DataType = GetType(System.String)
-                msgCl.Item(1, 4) = "单价"
-                .Cols(4).DataType = GetType(System.Double)
-                .Cols(4).Format = "0.00"
-                msgCl.Item(1, 5) = "数量"
-                .Cols(5).DataType = GetType(System.Double)
-                .Cols(5).Format = "0.000"
-                msgCl.Item(1, 6) = "市场价"
-                .Cols(6).DataType = GetType(System.Double)
-                .Cols(6).Format = "0.00"
-                msgCl.Item(1, 7) = "差价"
-                .Cols(7).DataType = GetType(System.Double)
-                .Cols(7).Format = "0.00"
-                msgCl.Item(1, 8) = "合计"
-                .Cols(8).DataType = GetType(System.Double)
-                .Cols(8).Format = "0.00"
-                msgCl.Item(1, 9) = "备注"
-                .Cols(9).DataType = GetType(System.String)
-                msgCl.Item(1, 10) = "分类"
-                .Cols(10).DataType = GetType(System.String)
+                .Cols(iCL_Type).ComboList = " |汇总|调差|汇总调差"
+                msgCl.Item(1, iCL_Type) = "状态"
+                .Cols(iCL_Type).DataType = GetType(System.String)
+                msgCl.Item(1, iCL_Xmname) = "材料名称"
+                .Cols(iCL_Xmname).DataType = GetType(System.String)
+                msgCl.Item(1, iCL_Dw) = "单位"
+                .Cols(iCL_Dw).DataType = GetType(System.String)
+                msgCl.Item(1, iCL_Dj) = "单价"
+                .Cols(iCL_Dj).DataType = GetType(System.Double)
+                .Cols(iCL_Dj).Format = "0.00"
+                msgCl.Item(1, iCL_Data) = "数量"
+                .Cols(iCL_Data).DataType = GetType(System.Double)
+                .Cols(iCL_Data).Format = "0.000"
+                msgCl.Item(1, iCL_Scj) = "市场价"
+                .Cols(iCL_Scj).DataType = GetType(System.Double)
+                .Cols(iCL_Scj).Format = "0.00"
+                msgCl.Item(1, iCL_Zjj) = "差价"
+                .Cols(iCL_Zjj).DataType = GetType(System.Double)
+                .Cols(iCL_Zjj).Format = "0.00"
+                msgCl.Item(1, iCL_Hj) = "合计"
+                .Cols(iCL_Hj).DataType = GetType(System.Double)
+                .Cols(iCL_Hj).Format = "0.00"
+                msgCl.Item(1, iCL_Demo) = "备注"
+                .Cols(iCL_Demo).DataType = GetType(System.String)
+                msgCl.Item(1, iCL_Fn) = "分类"
+                .Cols(iCL_Fn).DataType = GetType(System.String)
                 '总计行
-                msgCl.Item(3, 2) = "  总  计"
+                msgCl.Item(3, iCL_Xmname) = "  总  计"
                 ' UserData 2 tags row 3 as the total row.
                 .Rows(3).UserData = 2
                 ' Only status, market price and notes (columns 1, 6 and 9) are left editable; the
                 ' other values are filled in or derived.
-                .Cols(2).AllowEditing = False
-                .Cols(3).AllowEditing = False
-                .Cols(4).AllowEditing = False
-                .Cols(5).AllowEditing = False
-                .Cols(7).AllowEditing = False
-                .Cols(8).AllowEditing = False
-                .Cols(10).AllowEditing = False
+                .Cols(iCL_Xmname).AllowEditing = False
+                .Cols(iCL_Dw).AllowEditing = False
+                .Cols(iCL_Dj).AllowEditing = False
+                .Cols(iCL_Data).AllowEditing = False
+                .Cols(iCL_Zjj).AllowEditing = False
+                .Cols(iCL_Hj).AllowEditing = False
+                .Cols(iCL_Fn).AllowEditing = False
                 ReDim msAllCL(0)
                 ' Starts one before the first data row, here 2 - 1 = 1.
                 miClID = msgCl.Rows.Fixed - 1
@@ -118,7 +118,7 @@ Partial Public Class FrmJs
                 .Rows.Fixed = 2
                 .Cols.Count = 7
                 ' Column 6 is hidden but still gets the letter F from the loop.
-                .Cols(6).Visible = False
+                .Cols(iFL_GS1).Visible = False
                 iLetterCode = giASC_A
                 For iCol = 1 To .Cols.Count - 1
                     .Item(0, iCol) = Chr(iLetterCode)
@@ -127,22 +127,22 @@ Partial Public Class FrmJs
                 Next
                 rgCl = .GetCellRange(0, 1, 1, 5)
                 rgCl.StyleNew.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
-                msgFy.Item(1, 1) = "序号"
-                .Cols(1).DataType = GetType(System.Int64)
-                msgFy.Item(1, 2) = "费用名称"
-                .Cols(2).DataType = GetType(System.String)
-                msgFy.Item(1, 3) = "计算公式"
-                .Cols(3).DataType = GetType(System.String)
-                msgFy.Item(1, 4) = "费率（%）"
-                .Cols(4).DataType = GetType(System.Double)
-                .Cols(4).Format = "0.000"
-                msgFy.Item(1, 5) = "费用金额（元）"
-                .Cols(5).DataType = GetType(System.Double)
-                .Cols(5).Format = "0.00"
+                msgFy.Item(1, iFL_ID) = "序号"
+                .Cols(iFL_ID).DataType = GetType(System.Int64)
+                msgFy.Item(1, iFL_Name) = "费用名称"
+                .Cols(iFL_Name).DataType = GetType(System.String)
+                msgFy.Item(1, iFL_GS) = "计算公式"
+                .Cols(iFL_GS).DataType = GetType(System.String)
+                msgFy.Item(1, iFL_Fl) = "费率（%）"
+                .Cols(iFL_Fl).DataType = GetType(System.Double)
+                .Cols(iFL_Fl).Format = "0.000"
+                msgFy.Item(1, iFL_Data) = "费用金额（元）"
+                .Cols(iFL_Data).DataType = GetType(System.Double)
+                .Cols(iFL_Data).Format = "0.00"
                 ' Only the rate column stays editable; the number, name, formula and amount are
                 ' read-only.
                 For iCol = 1 To 5
-                    If iCol <> 4 Then .Cols(iCol).AllowEditing = False
+                    If iCol <> iFL_Fl Then .Cols(iCol).AllowEditing = False
                 Next
             End With
         End If

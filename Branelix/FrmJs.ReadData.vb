@@ -113,10 +113,10 @@ Partial Public Class FrmJs
         SetmsAllCl()
         With msgDe
             For I = 0 To 3
-                gdFy(I) = Val(.Item(.Rows.Count - 1, 9 + I))
+                gdFy(I) = Val(.Item(.Rows.Count - 1, iDE_Zjj + I))
             Next
         End With
-        gdFy(4) = Val(msgCl.Item(msgCl.Rows.Count - 1, 8))
+        gdFy(4) = Val(msgCl.Item(msgCl.Rows.Count - 1, iCL_Hj))
         ReadFy(0)
         Return 0
     End Function

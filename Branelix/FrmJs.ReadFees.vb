@@ -130,18 +130,18 @@ Partial Public Class FrmJs
                     msGs(j) = s(4)
                     ' Column 6 keeps the raw formula text, which the branch that reads from the
                     ' grid depends on.
-                    msgFy.Item(iEnd, 6) = s(4) : s(4) = ""
+                    msgFy.Item(iEnd, iFL_GS1) = s(4) : s(4) = ""
                     For i = 0 To 2
                         msgFy.Item(iEnd, i + 1) = s(i) : s(i) = ""
                     Next i
                     If s(3) <> "" Then
                         If Strings.Left(s(3), 1) = "`" Then
                             sTemp = PublicFunc.GetIncludeText(s(3), "`", 1)
-                            msgFy.Item(iEnd, 4) = sTemp
+                            msgFy.Item(iEnd, iFL_Fl) = sTemp
                         Else
                             ' A numeric field 3 is a 1-based position in FL_Name, so it indexes
                             ' rValu at one less.
-                            msgFy.Item(iEnd, 4) = rValu(CInt(s(3)) - 1)
+                            msgFy.Item(iEnd, iFL_Fl) = rValu(CInt(s(3)) - 1)
                         End If
                         ' Converts the rate from percent to a fraction, for example 5 becomes
                         ' 0.05.
@@ -175,10 +175,10 @@ Partial Public Class FrmJs
                 iEnd = .Rows.Fixed : t = .Rows.Count - iEnd - 1
                 ReDim msGs(t) : ReDim msGs2(t) : ReDim rValu2(t) : ReDim msJe(t)
                 For j = iEnd To iEnd + t
-                    msGs(j - iEnd) = .Item(j, 6)
+                    msGs(j - iEnd) = .Item(j, iFL_GS1)
                     ' An empty or text rate cell (a literal rate) leaves that row's rate at 0.
-                    If IsNumeric(.Item(j, 4)) Then
-                        rValu2(j - iEnd) = CSng(.Item(j, 4)) / 100
+                    If IsNumeric(.Item(j, iFL_Fl)) Then
+                        rValu2(j - iEnd) = CSng(.Item(j, iFL_Fl)) / 100
                     End If
                 Next j
             End With
@@ -303,7 +303,7 @@ DO_LOOP:
                     Case "z_qt" : sValue = msgZb(5, 1)
                     Case "z_sm" : sValue = msgZb(6, 1)
                     ' Reads column 5 of the last row of the fee grid.
-                    Case "f_cj" : sValue = msgFy.Item(msgFy.Rows.Count - 1, 5)
+                    Case "f_cj" : sValue = msgFy.Item(msgFy.Rows.Count - 1, iFL_Data)
                     Case "f_lstxf" : sValue = FindLSTXData(0)
                     Case Else
                         bFound = False
