@@ -9,31 +9,31 @@ Partial Public Class FrmJs
         '输入：变量表
         '输出：组合后的公式
         Dim iI As Integer
-        Dim iStart As Integer
+        Dim iQuoteEnd As Integer
         Dim iStop As Integer
         Dim iState As Integer
-        Dim sTemp As String
-        Dim sTemp1 As String
+        Dim sChar As String
+        Dim sToken As String
         Dim jS As String
         Dim Row1 As Integer
         Dim Col1 As Integer
         Dim sAvail As String
-        Dim vtype As Object
+        Dim vResult As Object
 
-        Dim sCh As String
-        Dim yesNo As Integer
-        sCh = Mid(sStr, 1, 1)
+        Dim sExpr As String
+        Dim iOperator As Integer
+        sExpr = Mid(sStr, 1, 1)
         ' Text that does not start with "=" is returned unchanged.
-        If sCh <> "=" Then
+        If sExpr <> "=" Then
             Lchange = sStr
             Return Lchange
         End If
 
-        sCh = Mid(sStr, 2, 1)
+        sExpr = Mid(sStr, 2, 1)
 
         ' A leading "==" escapes the formula, and the text after the first "=" is returned
         ' unevaluated.
-        If sCh = "=" Then
+        If sExpr = "=" Then
             Lchange = Strings.Right(sStr, Len(sStr) - 1)
             Exit Function
         End If
@@ -43,15 +43,15 @@ Partial Public Class FrmJs
         iState = 4 ' 初始状态
 
         iStop = Len(sStr)
-        sCh = ""
+        sExpr = ""
         For iI = 2 To iStop
-            yesNo = 0
-            sTemp = Mid(sStr, iI, 1)
-            If sTemp <> " " Then
-                Select Case sTemp
+            iOperator = 0
+            sChar = Mid(sStr, iI, 1)
+            If sChar <> " " Then
+                Select Case sChar
                     Case "a" To "z", "A" To "Z", "!"
 
-                        sTemp1 = sTemp1 & sTemp
+                        sToken = sToken & sChar
                         If iState = 2 Or iState = 3 Then
                             Exit Function
                         Else
@@ -60,7 +60,7 @@ Partial Public Class FrmJs
 
                     Case "0" To "9"
 
-                        sTemp1 = sTemp1 & sTemp
+                        sToken = sToken & sChar
                         If iState <> 3 Then
                             If iState = 1 Then
                                 iState = 3
@@ -73,80 +73,80 @@ Partial Public Class FrmJs
 
                         ' A quoted literal is copied whole. An unclosed quote makes the function
                         ' return Nothing.
-                        iStart = InStr(iI + 1, sStr, Chr(34))
+                        iQuoteEnd = InStr(iI + 1, sStr, Chr(34))
                         ' 只保留数字，运算符，其余都修改为运算数。
-                        If iStart = 0 Then
+                        If iQuoteEnd = 0 Then
                             Exit Function
                         Else
-                            sTemp1 = Mid(sStr, iI, iStart - iI + 1)
-                            iI = iStart
-                            sCh = sCh & sTemp1
-                            sTemp1 = ""
+                            sToken = Mid(sStr, iI, iQuoteEnd - iI + 1)
+                            iI = iQuoteEnd
+                            sExpr = sExpr & sToken
+                            sToken = ""
                         End If
                     Case Else
-                        yesNo = 1
+                        iOperator = 1
                 End Select
             End If
 
             ' An operator or the last character ends the token. Pure numbers pass through, and
             ' names and references are looked up.
-            If yesNo = 1 Or iI = iStop Then ' 非公式部分
+            If iOperator = 1 Or iI = iStop Then ' 非公式部分
                 If iState = 2 Or iState = 4 Then
-                    If iI = iStop And yesNo = 0 Then
-                        sCh = sCh & sTemp1
+                    If iI = iStop And iOperator = 0 Then
+                        sExpr = sExpr & sToken
 
                     Else
-                        sCh = sCh & sTemp1 & sTemp
+                        sExpr = sExpr & sToken & sChar
                     End If
                 Else
-                    Dim vtyper As Object
-                    vtyper = PlyLocate(sTemp1, Col1, Row1, Col, Row, Msg, sAvail)
+                    Dim vValue As Object
+                    vValue = PlyLocate(sToken, Col1, Row1, Col, Row, Msg, sAvail)
 
                     ' A reference that PlyLocate places at row or column 0 is kept as written.
                     If Col1 = 0 Or Row1 = 0 Then
-                        If iI = iStop And yesNo = 0 Then
-                            sCh = sCh & sTemp1
+                        If iI = iStop And iOperator = 0 Then
+                            sExpr = sExpr & sToken
 
                         Else
-                            sCh = sCh & sTemp1 & sTemp
+                            sExpr = sExpr & sToken & sChar
                         End If
                     Else
 
                         ' Found values are inlined, with strings re-quoted (a quote inside
                         ' doubled) and anything else passed through Val. So "=A1+2" with 5 in A1
                         ' becomes "5+2" and evaluates to 7. When nothing is returned, sAvail is used.
-                        If IsNothing(vtyper) Then
-                            sTemp1 = sAvail
+                        If IsNothing(vValue) Then
+                            sToken = sAvail
                         Else
-                            If TypeOf vtyper Is String Then
-                                sTemp1 = """" & Replace(CStr(vtyper), """", """""") & """"
+                            If TypeOf vValue Is String Then
+                                sToken = """" & Replace(CStr(vValue), """", """""") & """"
                             Else
-                                sTemp1 = CStr(Val(vtyper))
+                                sToken = CStr(Val(vValue))
                             End If
                         End If
 
-                        If iI = iStop And yesNo = 0 Then
-                            sCh = sCh & sTemp1
+                        If iI = iStop And iOperator = 0 Then
+                            sExpr = sExpr & sToken
 
                         Else
-                            sCh = sCh & sTemp1 & sTemp
+                            sExpr = sExpr & sToken & sChar
                         End If
                     End If
                 End If
                 If iI < iStop Then
-                    If sTemp1 <> "" Then sTemp1 = ""
+                    If sToken <> "" Then sToken = ""
                 End If
                 iState = 4
             End If
         Next iI
 
-        ' sCh omits the leading "=" because the scan starts at character 2. A Nothing result gives
+        ' sExpr omits the leading "=" because the scan starts at character 2. A Nothing result gives
         ' "".
-        vtype = oJsc.Evaluate(sCh)
-        If IsNothing(vtype) Then
+        vResult = oJsc.Evaluate(sExpr)
+        If IsNothing(vResult) Then
             jS = ""
         Else
-            jS = vtype.ToString
+            jS = vResult.ToString
         End If
 
         Lchange = jS
@@ -186,19 +186,19 @@ Partial Public Class FrmJs
                     myForm.Dispose()
                     If msData = "取消" Then
                     Else
-                        Dim sTemp() As String
+                        Dim sFields() As String
                         Dim iNum As Integer
                         ' Only the optional fifth field, the factors, is taken; a missing one clears
                         ' column 13. As the quantity edit does, the row's share is taken out at
                         ' quantity 0 and put back, so Calcs prices it with the factors and pushes
                         ' the change into the totals, fees and materials.
-                        sTemp = PublicFunc.Split(msData, "|", -1, CompareMethod.Binary)
-                        iNum = UBound(sTemp)
+                        sFields = PublicFunc.Split(msData, "|", -1, CompareMethod.Binary)
+                        iNum = UBound(sFields)
                         mdPrvValue = Val(.Item(lRow, "D"))
                         .Item(lRow, "D") = 0
                         Calcs(lRow)
                         If iNum = 4 Then
-                            .Item(lRow, 13) = sTemp(4)
+                            .Item(lRow, 13) = sFields(4)
                         Else
                             .Item(lRow, 13) = ""
                         End If
@@ -353,7 +353,7 @@ ErrorHand:
         '输入：行号
 
 
-        Dim iI As Integer
+        Dim iType As Integer
 
 		With msgDe
             If Row = -1 Then Row = .Row
@@ -364,21 +364,21 @@ ErrorHand:
             ' The VAT type is read from the column-0 back colour: green is 1, grey is 2, pink is
             ' 3, and anything else is 0.
             If cl.Equals(System.Drawing.Color.FromArgb(0, 255, 0)) Then
-                iI = 1
+                iType = 1
             Else
                 cl = cs.BackColor
                 If cl.Equals(System.Drawing.Color.FromArgb(128, 128, 128)) Then
-                    iI = 2
+                    iType = 2
                 Else
                     cl = cs.BackColor
                     If cl.Equals(System.Drawing.Color.FromArgb(255, 128, 192)) Then
-                        iI = 3
+                        iType = 3
                     End If
                 End If
             End If
 		End With
 		
-		GetZZSType = iI
+		GetZZSType = iType
 	End Function
 
     Public Sub Calcs(Optional ByVal lRow As Integer = -1, Optional ByVal lCol As Integer = -1, Optional ByVal iSSTab As Integer = -1)
