@@ -19,9 +19,9 @@ Partial Public Class FrmJs
         Dim i, j, k, l, m, lRow, iMax As Integer
         ' Per-row state: 0 not checked in this pass, 1 still references a row without a value, 2
         ' fully substituted and evaluated. Rows at 2 are skipped in later passes.
-        Dim gcl() As Integer
-        Dim s1, s2 As String
-        Dim vTZXS As Object
+        Dim iRowState() As Integer
+        Dim s1, sRate As String
+        Dim vResult As Object
         Dim bRedraw As Boolean
 
         iMax = UBound(msGs2)
@@ -33,7 +33,7 @@ Partial Public Class FrmJs
             If iType = 2 Then       '重新整理某行的公式
                 s1 = .Item(.Row, 1)
                 ' The rate column is a percentage, so 3.5 becomes 0.035 before substitution.
-                s2 = Val(.Item(.Row, .Col)) / 100
+                sRate = Val(.Item(.Row, .Col)) / 100
 
                 i = CInt(s1) - lRow + 1
                 s1 = .Item(.Row, 6)
@@ -41,7 +41,7 @@ Partial Public Class FrmJs
                 If j Then
                     ' Only the first occurrence of the rate word is replaced. Brackets make the
                     ' resolver treat the value as a literal, not a row number.
-                    s1 = Strings.Left(s1, j - 1) & "[" & s2 & "]" & Strings.Right(s1, Len(s1) - j - Len("费率") + 1)
+                    s1 = Strings.Left(s1, j - 1) & "[" & sRate & "]" & Strings.Right(s1, Len(s1) - j - Len("费率") + 1)
                     For m = 0 To 7
                         j = InStr(s1, msFys(m))
                         If j Then
@@ -65,8 +65,8 @@ Partial Public Class FrmJs
                             s1 = Replace(s1, msFys(m), "[" & gdFy(m) & "]")
                             j = InStr(s1, "费率")
                             If j Then
-                                s2 = Val(.Item(k + lRow, 4)) / 100
-                                s1 = Strings.Left(s1, j - 1) & "[" & s2 & "]" & Strings.Right(s1, Len(s1) - j - Len("费率") + 1)
+                                sRate = Val(.Item(k + lRow, 4)) / 100
+                                s1 = Strings.Left(s1, j - 1) & "[" & sRate & "]" & Strings.Right(s1, Len(s1) - j - Len("费率") + 1)
                             End If
                             msGs2(k) = s1
                         End If
@@ -79,13 +79,13 @@ Partial Public Class FrmJs
         ' filled in.
         msGs2.CopyTo(msGs, 0)
         '
-        ReDim gcl(iMax)
+        ReDim iRowState(iMax)
         ' One pass per row. Each pass resolves rows whose references already have values, so a
         ' chain of n dependent rows needs n passes.
         For m = 0 To iMax
             For k = 0 To iMax
-                If gcl(k) <> 2 Then
-                    gcl(k) = 0
+                If iRowState(k) <> 2 Then
+                    iRowState(k) = 0
                     j = 1
                     Do While j <> 0
                         If msGs(k) = "" Then
@@ -102,7 +102,7 @@ Partial Public Class FrmJs
                             ' past the closing bracket instead of reading it as a row number.
                             If Mid(msGs(k), j - 1, 1) = "[" Then
                                 j = InStr(j, msGs(k), "]") + 1
-                                If gcl(k) = 0 Then gcl(k) = 2
+                                If iRowState(k) = 0 Then iRowState(k) = 2
                                 Continue Do
                             End If
                             s1 = GetSZ(msGs(k), "", j, -1)
@@ -115,19 +115,19 @@ Partial Public Class FrmJs
                                 msGs(k) = Strings.Left(msGs(k), j - 1) & "[" & msJe(i) & "]" & Strings.Right(msGs(k), Len(msGs(k)) - j - Len(s1) + 1)
                                 ' Skip over the inserted value and its two brackets.
                                 j = j + Len(msJe(i)) + 2
-                                If gcl(k) = 0 Then gcl(k) = 2
+                                If iRowState(k) = 0 Then iRowState(k) = 2
                             Else
                                 j = j + Len(s1)
                                 ' An unresolved reference keeps this row out of evaluation until a
                                 ' later pass.
-                                gcl(k) = 1
+                                iRowState(k) = 1
                             End If
                         Else
-                            gcl(k) = 1
+                            iRowState(k) = 1
                             j = j + Len(s1)
                         End If
                     Loop
-                    If gcl(k) = 2 Then
+                    If iRowState(k) = 2 Then
                         j = Len(msGs(k))
                         For l = 1 To j
                             s1 = Mid(msGs(k), l, 1)
@@ -135,12 +135,12 @@ Partial Public Class FrmJs
                             ' string length, and so the loop index, stays unchanged.
                             If s1 = "[" Or s1 = "]" Then msGs(k) = Strings.Left(msGs(k), l - 1) & " " & Strings.Right(msGs(k), j - l)
                         Next
-                        vTZXS = oJsc.Evaluate(msGs(k))
+                        vResult = oJsc.Evaluate(msGs(k))
                         ' A failed evaluation gives 0 instead of leaving the row unresolved.
-                        If IsNothing(vTZXS) Then
+                        If IsNothing(vResult) Then
                             msJe(k) = "0"
                         Else
-                            msJe(k) = vTZXS.ToString
+                            msJe(k) = vResult.ToString
                         End If
                     End If
                 End If
@@ -169,8 +169,8 @@ Partial Public Class FrmJs
         '     =1――创建全部材料和机械
         '     =2――当结算分部分项工程量的时候,重新计算材料的调差费用
         Dim i, j, k, l, m, n, iPos, iLx, iDe As Integer
-        Dim arr(), arr1(), arrCl(), arrDe() As String
-        Dim sName, sGg, sDw, sCode, sClDw, sDeCl, sDeId, s, s1, s12, s2 As String
+        Dim arr(), arrInput(), arrCl(), arrDe() As String
+        Dim sName, sGg, sDw, sCode, sClDw, sDeCl, sDeId, s, s1, sEntry, s2 As String
         Dim dNum, dTemp, dDj, dHj, dQty As Double
 
         ' Any error shows a message and leaves the function, possibly after partial grid changes.
@@ -207,8 +207,8 @@ Partial Public Class FrmJs
             End If
             ' Keep the original entries, because msCl entries get rewritten with computed
             ' quantities.
-            ReDim arr1(msCl.Length - 1)
-            msCl.CopyTo(arr1, 0)
+            ReDim arrInput(msCl.Length - 1)
+            msCl.CopyTo(arrInput, 0)
             With Me.msgCl
                 For j = 0 To i
                     arr = Split(msCl(j), vbTab, -1, CompareMethod.Binary)
@@ -368,10 +368,10 @@ Partial Public Class FrmJs
                     If dNum = 0 Then        '实物量提取
                         If iType = 0 Then
                             For j = 0 To i
-                                arr = Split(arr1(j), vbTab, -1, CompareMethod.Binary)
+                                arr = Split(arrInput(j), vbTab, -1, CompareMethod.Binary)
                                 If arr IsNot Nothing Then
                                     k = UBound(arr)
-                                    s12 = ""
+                                    sEntry = ""
                                     For l = 0 To k
                                         If l = 3 Then
                                             ' Field 3 is divided by mdPrvValue and the row's factor
@@ -381,9 +381,9 @@ Partial Public Class FrmJs
                                                 arr(l) = Val(arr(l)) / CalcClData(mdPrvValue, 1, Val(GetSZ(sClDw, msTzxs(DataADO.IntCLType(arr(4)) + 1), 1, -1)))
                                             End If
                                         End If
-                                        s12 = s12 & arr(l) & vbTab
+                                        sEntry = sEntry & arr(l) & vbTab
                                     Next
-                                    s1 = s1 & s12 & "|"
+                                    s1 = s1 & sEntry & "|"
                                 End If
                             Next
                             .Item(lRow, 15) = s1
