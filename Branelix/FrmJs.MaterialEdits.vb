@@ -5,9 +5,9 @@ Partial Public Class FrmJs
     '计算临时费用,如计算成功,返回非0
     Private Function AddLSTXCl(Optional ByVal lRow As Integer = 0) As Integer
         Dim i As Integer, dData As Double
-        Dim dOldNum As Double
+        Dim dDj As Double
 
-        Dim dTmp As Double, lSame As Integer = 0
+        Dim dQty As Double, lSame As Integer = 0
         dData = FindLSTXData(lRow)
         If lRow = -1 Then Return 0
 
@@ -28,14 +28,14 @@ Partial Public Class FrmJs
                     For n = i To i + 2
                         ' Quantities are given per 10000 of the base amount, e.g. 50000 / 10000 *
                         ' 2 = 10.
-                        dTmp = dData / 10000 * Val(msLSTX(n - i, 3))
-                        .Item(n, 5) = dTmp
-                        dOldNum = Val(.Item(n, 6))
-                        If dOldNum <> 0 Then
-                            dOldNum = dOldNum - Val(.Item(n, 4))
+                        dQty = dData / 10000 * Val(msLSTX(n - i, 3))
+                        .Item(n, 5) = dQty
+                        dDj = Val(.Item(n, 6))
+                        If dDj <> 0 Then
+                            dDj = dDj - Val(.Item(n, 4))
                             ' The price difference is the current price minus the original price;
                             ' a current price of zero leaves column 8 unchanged.
-                            .Item(n, 8) = dTmp * dOldNum
+                            .Item(n, 8) = dQty * dDj
                         End If
                     Next
                 Else
@@ -66,8 +66,8 @@ Partial Public Class FrmJs
             lRows = .Rows.Count - 2
             ' The price differences of all data rows are summed into the total row and gdFy(4).
             For i = .Rows.Fixed To lRows
-                dOldNum = Val(.Item(i, 8))
-                If dOldNum <> 0 Then dData = dData + dOldNum
+                dDj = Val(.Item(i, 8))
+                If dDj <> 0 Then dData = dData + dDj
             Next
             lRows = .Rows.Count - 1
             .Item(lRows, 8) = dData
@@ -202,7 +202,7 @@ Partial Public Class FrmJs
 
     '修改一个材料
     Private Sub ChangeCL()
-        Dim lRow As Integer, i As Integer, sData As String, sTmp() As String
+        Dim lRow As Integer, i As Integer, sData As String, sFields() As String
         With fgCl
             lRow = .Row
             For i = 1 To .Cols.Count - 1
@@ -213,9 +213,9 @@ Partial Public Class FrmJs
             frm.mData = sData
             frm.ShowDialog()
             If msData <> "取消" Then
-                sTmp = Strings.Split(msData, vbTab)
+                sFields = Strings.Split(msData, vbTab)
                 For i = 1 To .Cols.Count - 1
-                    .Item(lRow, i) = sTmp(i - 1)
+                    .Item(lRow, i) = sFields(i - 1)
                 Next
                 msData = msData & vbTab
                 ClChange(sData, msData)
@@ -238,8 +238,8 @@ Partial Public Class FrmJs
 
     Private Sub CLZH()
         Dim sData As String, i As Integer, iRow As Integer, sTmp As String, sTmpXm As String, sTmpDy As String, sTmpDj As String
-        Dim dNum As Double, rs As DataTable, sCl() As String, Selectact As String
-        Dim sCmp As String, convertact As String
+        Dim dNum As Double, rs As DataTable, sCl() As String, sSQL As String
+        Dim sCmp As String, sDeyySQL As String
         Dim frm As frmDispFuLu
         Dim iCount As Integer
         Dim sC() As String
@@ -258,10 +258,10 @@ Partial Public Class FrmJs
             sCmp = .Item(.Row, 16)
             If sCmp = "" Then
                 '表不对，再从另一个表中去找
-                convertact = "SELECT " & mTableName.ClTable & ".deyy FROM " & mTableName.ClTable & " WHERE(" & mTableName.ClTable & _
+                sDeyySQL = "SELECT " & mTableName.ClTable & ".deyy FROM " & mTableName.ClTable & " WHERE(" & mTableName.ClTable & _
                 ".xmname='" & Replace(sTmpXm, "'", "''") & "' And " & mTableName.ClTable & ".dy='" & Replace(sTmpDy, "'", "''") & "' And " & mTableName.ClTable & _
                 ".dj=" & sTmpDj & ")"
-                rs = gData.OpenQueryT(convertact)
+                rs = gData.OpenQueryT(sDeyySQL)
                 If rs IsNot Nothing AndAlso rs.Rows.Count > 0 Then
                     With rs
                         If Not IsDBNull(.Rows(0).Item(0)) Then
@@ -283,11 +283,11 @@ Partial Public Class FrmJs
 
             '再将此定额的材料和机械加入进来
             With gData.FuLuTable
-                Selectact = "SELECT " & .ClTable & ".xmname, " & .ClTable & ".dy, " & .ClTable & ".dj, " & .DataTable & ".data, " & .DataTable & ".type FROM " & _
+                sSQL = "SELECT " & .ClTable & ".xmname, " & .ClTable & ".dy, " & .ClTable & ".dj, " & .DataTable & ".data, " & .DataTable & ".type FROM " & _
                 .ClTable & "," & .DataTable & " WHERE(" & .ClTable & ".clID=" & .DataTable & ".clID AND " & .DataTable & ".debh='" & Replace(sCmp, "'", "''") & "' AND " & _
                 .DataTable & ".CLjj=0)"
             End With
-            gData.FindCLandData(sCmp, Selectact, Nothing, msCl)   '查找列和数值
+            gData.FindCLandData(sCmp, sSQL, Nothing, msCl)   '查找列和数值
             For iCount = 0 To UBound(msCl)
                 sC = Split(msCl(iCount), vbTab)
                 ' Quota amounts are per unit, so they are scaled by the converted row's quantity,
@@ -328,11 +328,11 @@ Partial Public Class FrmJs
             sData = sData & "3," & iRow & "|"
 
             With gData.FuLuTable
-                Selectact = "SELECT " & .ClTable & ".xmname, " & .ClTable & ".dy, " & .ClTable & ".dj, " & .DataTable & ".data, " & .DataTable & ".type FROM " & _
+                sSQL = "SELECT " & .ClTable & ".xmname, " & .ClTable & ".dy, " & .ClTable & ".dj, " & .DataTable & ".data, " & .DataTable & ".type FROM " & _
                 .ClTable & "," & .DataTable & " WHERE(" & .ClTable & ".clID=" & .DataTable & ".clID AND " & .DataTable & ".debh='" & _
                 Replace(msData, "'", "''") & "' AND " & .DataTable & ".cljj=0)"
             End With
-            gData.FindCLandData(msData, Selectact, Nothing, msCl)
+            gData.FindCLandData(msData, sSQL, Nothing, msCl)
             For iCount = 0 To UBound(msCl)
                 sC = Split(msCl(iCount), vbTab)
                 sC(3) = dNum * CDbl(sC(3))
@@ -487,7 +487,7 @@ Partial Public Class FrmJs
     'OldJJ计算前的旧价
     '修改工人费,设备费时调用
     Private Sub SetJJ(ByVal Dj As Double, ByVal Data As Double, ByVal iType As Integer, ByVal iCF As Integer, Optional ByVal lRow As Integer = -1)
-        Dim sTmp As String, NewJJ As Double, dRs As Double, dTmp As Double, ZYGJ As Double
+        Dim sTmp As String, NewJJ As Double, dRs As Double, dQty As Double, ZYGJ As Double
         If Data = 0 Then
             Exit Sub
         End If
@@ -505,7 +505,7 @@ Partial Public Class FrmJs
             ' iType is a column offset: the unit part is at 6 + iType and the total part at 10 +
             ' iType.
             dRs = .Item(lRow, 6 + iType)
-            dTmp = .Item(lRow, "D")
+            dQty = .Item(lRow, "D")
 
             ZYGJ = ZYGJ + NewJJ
             dRs = dRs + NewJJ
@@ -513,8 +513,8 @@ Partial Public Class FrmJs
             .Item(lRow, 5) = ZYGJ
             .Item(lRow, 6 + iType) = dRs
             ' Row totals grow by the unit change times the quantity, e.g. 2 * 3 = 6.
-            .Item(lRow, 9) = .Item(lRow, 9) + NewJJ * dTmp
-            .Item(lRow, 10 + iType) = .Item(lRow, 10 + iType) + NewJJ * dTmp
+            .Item(lRow, 9) = .Item(lRow, 9) + NewJJ * dQty
+            .Item(lRow, 10 + iType) = .Item(lRow, 10 + iType) + NewJJ * dQty
         End With
 
     End Sub
