@@ -19,8 +19,8 @@ Partial Public Class FrmJs
         'add by 2004.1.17
         '重新计算
         On Error Resume Next
-        Dim x, xx, i As Integer
-        Dim X1, Y1, dxj, sumdxj As Double
+        Dim iZZSType, xx, i As Integer
+        Dim dZjj, Y1, dxj, sumdxj As Double
         Dim Y2, xjH, sumxjH As Double
         Dim Y3, xjN, sumxjN As Double
         Dim Y4, xjK, sumxjK As Double
@@ -41,21 +41,21 @@ Partial Public Class FrmJs
                     'modify by 2002.4.18
                     '增加arrayclid()=2时
                     If CInt(.Rows(xx).UserData) = 1 Or CInt(.Rows(xx).UserData) = 3 Then
-                        X1 = 0 ' kept when the conversion below fails, so no earlier row's value counts again
-                        X1 = CDbl(.Item(xx, 9)) '2002.4.7
-                        dxj = dxj + X1
+                        dZjj = 0 ' kept when the conversion below fails, so no earlier row's value counts again
+                        dZjj = CDbl(.Item(xx, 9)) '2002.4.7
+                        dxj = dxj + dZjj
                         xjH += CDbl(.Item(xx, 10)) '2002.4.7
                         xjN += CDbl(.Item(xx, 11)) '2002.5.28
                         xjK += CDbl(.Item(xx, 12))
                         If mbZZS Then
-                            x = GetZZSType(xx)
-                            If x <> 0 Then
-                                If x = 1 Then
-                                    gdFy(5) = gdFy(5) + X1
-                                ElseIf x = 2 Then
-                                    gdFy(6) = gdFy(6) + X1
-                                ElseIf x = 3 Then
-                                    gdFy(7) = gdFy(7) + X1
+                            iZZSType = GetZZSType(xx)
+                            If iZZSType <> 0 Then
+                                If iZZSType = 1 Then
+                                    gdFy(5) = gdFy(5) + dZjj
+                                ElseIf iZZSType = 2 Then
+                                    gdFy(6) = gdFy(6) + dZjj
+                                ElseIf iZZSType = 3 Then
+                                    gdFy(7) = gdFy(7) + dZjj
                                 End If
                             End If
                         End If
@@ -127,12 +127,12 @@ Partial Public Class FrmJs
         Dim iRow, I, G As Integer
 
         '新添加
-        Dim I3 As Integer
+        Dim iLx As Integer
 
 
         Dim SLDW As String
 
-        Dim J As frmDwChange
+        Dim frm As frmDwChange
 
         Dim k As Integer
 
@@ -151,22 +151,22 @@ Partial Public Class FrmJs
                     ssdw = CStr(.Item(iRow, 3)) ' 市场材料的单位
                     ' IntCLLx gives a 1-based category, so 0 becomes -1 and the row is not
                     ' counted.
-                    I3 = DataADO.IntCLLx(SLDW) - 1 ' 对应市场的累计 值
-                    If I3 <> -1 Then
+                    iLx = DataADO.IntCLLx(SLDW) - 1 ' 对应市场的累计 值
+                    If iLx <> -1 Then
 
                         ' Only the market unit is upper-cased here, so msClDws entries must
                         ' already be upper case to match without conversion.
-                        If msClDws(I3) <> UCase(ssdw) Then ' 转换
+                        If msClDws(iLx) <> UCase(ssdw) Then ' 转换
 
-                            sdw = GetIniFile("单位", msClDws(I3), "", msScjName, 0)
+                            sdw = GetIniFile("单位", msClDws(iLx), "", msScjName, 0)
                             ' The dialog is shown again until it leaves a non-empty msData; the
                             ' answer is cached under the "单位" section of msScjName, so later rows
                             ' with the same unit are not prompted.
                             Do While sdw = ""
-                                J = New frmDwChange(msClDws(I3), ssdw)
-                                J.ShowDialog()
+                                frm = New frmDwChange(msClDws(iLx), ssdw)
+                                frm.ShowDialog()
                                 If msData <> "" Then
-                                    WriteIniFile("单位", msClDws(I3), msData, msScjName, 0)
+                                    WriteIniFile("单位", msClDws(iLx), msData, msScjName, 0)
                                     sdw = msData
                                 End If
                             Loop
@@ -193,7 +193,7 @@ Partial Public Class FrmJs
 
                         End If
 
-                        mdClDatas(I3) = mdClDatas(I3) + dQ
+                        mdClDatas(iLx) = mdClDatas(iLx) + dQ
 
 
                     End If
@@ -437,7 +437,7 @@ Partial Public Class FrmJs
         End Try
 
     End Function
-    Private Sub AddOrDelChangeDirRow(ByVal lRow As Integer, ByVal iType As Integer)
+    Private Sub AddOrDelChangeDirRow(ByVal lRow As Integer, ByVal iRows As Integer)
 
         '目录行要更改
         Dim I, J, x, Y, xRow As Integer
@@ -448,10 +448,10 @@ Partial Public Class FrmJs
         For I = 1 To miDirNum
             With mDirRow(I)
                 If .Flag = 1 Then
-                    ' iType is the row-count change; every directory or subtotal row at or below
+                    ' iRows is the row-count change; every directory or subtotal row at or below
                     ' lRow moves by it.
-                    If .DirRow >= lRow Then .DirRow = .DirRow + iType
-                    If .XjRow >= lRow Then .XjRow = .XjRow + iType
+                    If .DirRow >= lRow Then .DirRow = .DirRow + iRows
+                    If .XjRow >= lRow Then .XjRow = .XjRow + iRows
                 End If
             End With
         Next
@@ -467,7 +467,7 @@ Partial Public Class FrmJs
                 For x = 0 To J
                     Y = Val(sClGrA(x))
                     If Y >= lRow Then
-                        Y = Y + iType
+                        Y = Y + iRows
                         'modify by 2004.1.10
                         sClGrA(x) = CStr(Y)
                     End If
