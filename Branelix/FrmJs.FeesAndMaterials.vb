@@ -170,7 +170,7 @@ Partial Public Class FrmJs
         '     =2――当结算分部分项工程量的时候,重新计算材料的调差费用
         Dim i, j, k, l, m, n, iPos, iLx, iDe As Integer
         Dim arr(), arrInput(), arrCl(), arrDe() As String
-        Dim sName, sGg, sDw, sCode, sClDw, sDeCl, sDeId, s, s1, sEntry, s2 As String
+        Dim sName, sGg, sDw, sCode, sClDw, sDeCl, sDeId, s, s1, sEntry As String
         Dim dNum, dTemp, dDj, dHj, dQty As Double
 
         ' Any error shows a message and leaves the function, possibly after partial grid changes.
@@ -236,13 +236,12 @@ Partial Public Class FrmJs
                                         CreateNum(msgDisp(1), 1)
                                     Else
                                         '先减后加
-                                        s2 = sCode
                                         arrCl = Split(sDeCl, "|", -1, CompareMethod.Binary)
                                         If arrCl IsNot Nothing Then
                                             sDeCl = ""
                                             sDeId = ""
                                             For n = 0 To iDe
-                                                If arrDe(n) = s2 Then     '当前的定单项
+                                                If arrDe(n) = sCode Then     '当前的定单项
                                                     iPos = InStrRev(arrCl(n), vbTab)
                                                     s = Strings.Right(arrCl(n), Len(arrCl(n)) - iPos)
                                                     ' The last tab field of a contribution entry is this
@@ -281,12 +280,11 @@ Partial Public Class FrmJs
                                 If iPos Then       '此项已经将当前的工程量加进去
                                     arrDe = Split(sDeId, "|", -1, CompareMethod.Binary)
                                     iDe = UBound(arrDe)
-                                    s2 = sCode
                                     arrCl = Split(sDeCl, "|", -1, CompareMethod.Binary)
                                     sDeCl = ""
                                     sDeId = ""
                                     For n = 0 To iDe
-                                        If arrDe(n) = s2 Then     '当前的定单项
+                                        If arrDe(n) = sCode Then     '当前的定单项
                                             iPos = InStrRev(arrCl(n), vbTab)
                                             s = Strings.Right(arrCl(n), Len(arrCl(n)) - iPos)
                                             ' Replace the old contribution with the new one: total
@@ -295,7 +293,7 @@ Partial Public Class FrmJs
                                             .Item(l, 5) = dQty
                                             '更新定单材料基础
                                             arrCl(n) = Strings.Left(arrCl(n), iPos) & dHj
-                                            sDeId = sDeId & s2 & "|"
+                                            sDeId = sDeId & sCode & "|"
                                         Else
                                             sDeId = sDeId & arrDe(n) & "|"
                                         End If

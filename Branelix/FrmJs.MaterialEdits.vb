@@ -225,13 +225,11 @@ Partial Public Class FrmJs
 
     '修改了材料中的某一个,前面是旧的
     Private Sub ClChange(ByVal OldCl As String, ByVal NewCl As String)
-        Dim sTmp As String
         ' OldCl already ends in a tab and NewCl gets one, so this builds two records: remove the
         ' old material (3), then add the new one (1).
-        sTmp = OldCl & "3" & "|" & NewCl & "1"
         ' iChange = 1 keeps CFAllCl from touching fgCl, because ChangeCL has already written the
         ' new values into the row.
-        CFAllCl(sTmp, -1, 1)
+        CFAllCl(OldCl & "3" & "|" & NewCl & "1", -1, 1)
         WriteiDE_Cl(-1)
         miWorkChange = 1
     End Sub
@@ -373,7 +371,7 @@ Partial Public Class FrmJs
     'iChange:0明细表共用(默认的)  1:从换算中得到的
     Private Sub CFAllCl(ByVal sStr As String, Optional ByVal lRow As Integer = -1, Optional ByVal iChange As Short = 0)
         Dim sData() As String, sTmp As String, sTmpDesc As String, i As Integer, iType As Integer, iPos As Integer
-        Dim dDj As Double, j As Integer, k As Integer, n As Integer, iMaxCount As Integer
+        Dim dDj As Double, j As Integer, k As Integer, iMaxCount As Integer
         Dim saCl() As String, lCol As Integer, iFind As Integer, dData As Double
 
         sData = Split(sStr, "|")
@@ -470,12 +468,11 @@ Partial Public Class FrmJs
 
             CalcFy(3)
             '如计算成功
-            n = AddLSTXCl()
 
 
             ' A return of 1 means the temporary-facility rows were recalculated or removed, so the
             ' fees are computed again. A return of 2 (rows just added) or 0 skips this.
-            If n = 1 Then CalcFy(3)  '增加或删除的计算
+            If AddLSTXCl() = 1 Then CalcFy(3)  '增加或删除的计算
 
             msgDisp(1).Redraw = True
             .Redraw = True

@@ -25,8 +25,7 @@ Partial Public Class FrmJs
         sExpr = Mid(sStr, 1, 1)
         ' Text that does not start with "=" is returned unchanged.
         If sExpr <> "=" Then
-            Lchange = sStr
-            Return Lchange
+            Return sStr
         End If
 
         sExpr = Mid(sStr, 2, 1)
