@@ -87,7 +87,7 @@ Partial Public Class FrmJs
             If Row = -1 Then Row = .Row
             cr = .GetCellRange(Row, 0)
 
-            If iType = 1 Then   '工价
+            If iType = mGJ Then   '工价
                 ' A negative amount with iFlag = 0 clears the colour, but the amount is still
                 ' added to the running value.
                 If NewData > 0 Or iFlag <> 0 Then
@@ -96,14 +96,14 @@ Partial Public Class FrmJs
                     cr.StyleNew.BackColor = Color.Empty
                 End If
                 OldGJ = OldGJ + NewData
-            ElseIf iType = 2 Then   '间设
+            ElseIf iType = mJS Then   '间设
                 If NewData > 0 Or iFlag <> 0 Then
                     cr.StyleNew.BackColor = Color.FromArgb(128, 128, 128)
                 Else
                     cr.StyleNew.BackColor = Color.Empty
                 End If
                 OldJS = OldJS + NewData
-            ElseIf iType = 3 Then   '面贸
+            ElseIf iType = mMM Then   '面贸
                 If NewData > 0 Or iFlag <> 0 Then
                     cr.StyleNew.BackColor = Color.FromArgb(255, 128, 192)
                 Else

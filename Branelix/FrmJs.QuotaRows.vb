@@ -363,15 +363,15 @@ ErrorHand:
             ' The VAT type is read from the column-0 back colour: green is 1, grey is 2, pink is
             ' 3, and anything else is 0.
             If cl.Equals(System.Drawing.Color.FromArgb(0, 255, 0)) Then
-                iType = 1
+                iType = mGJ
             Else
                 cl = cs.BackColor
                 If cl.Equals(System.Drawing.Color.FromArgb(128, 128, 128)) Then
-                    iType = 2
+                    iType = mJS
                 Else
                     cl = cs.BackColor
                     If cl.Equals(System.Drawing.Color.FromArgb(255, 128, 192)) Then
-                        iType = 3
+                        iType = mMM
                     End If
                 End If
             End If

@@ -50,11 +50,11 @@ Partial Public Class FrmJs
                         If mbZZS Then
                             iZZSType = GetZZSType(xx)
                             If iZZSType <> 0 Then
-                                If iZZSType = 1 Then
+                                If iZZSType = mGJ Then
                                     gdFy(5) = gdFy(5) + dZjj
-                                ElseIf iZZSType = 2 Then
+                                ElseIf iZZSType = mJS Then
                                     gdFy(6) = gdFy(6) + dZjj
-                                ElseIf iZZSType = 3 Then
+                                ElseIf iZZSType = mMM Then
                                     gdFy(7) = gdFy(7) + dZjj
                                 End If
                             End If
