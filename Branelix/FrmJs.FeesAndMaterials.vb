@@ -233,7 +233,7 @@ Partial Public Class FrmJs
                                         .Rows.Remove(l)
                                         miClID = miClID - 1
                                         SetmsAllCl()
-                                        CreateNum(msgDisp(1), 1)
+                                        CreateNum(msgDisp(i_Cl), 1)
                                     Else
                                         '先减后加
                                         arrCl = Split(sDeCl, "|", -1, CompareMethod.Binary)
@@ -459,7 +459,7 @@ Partial Public Class FrmJs
                                 .Rows.Remove(i)
                             Next
                             miClID = miClID - 3
-                            CreateNum(msgDisp(1), 1)
+                            CreateNum(msgDisp(i_Cl), 1)
                             Exit For
                         End If
                     Next

@@ -54,7 +54,7 @@ Partial Public Class FrmJs
                             .Rows.Remove(n)
                         Next
                         miClID = miClID - 3
-                        mFlexGrid.CreateNum(msgDisp(1), 1)
+                        mFlexGrid.CreateNum(msgDisp(i_Cl), 1)
                         Exit For
                     End If
                 Next
@@ -474,7 +474,7 @@ Partial Public Class FrmJs
             ' fees are computed again. A return of 2 (rows just added) or 0 skips this.
             If AddLSTXCl() = 1 Then CalcFy(3)  '增加或删除的计算
 
-            msgDisp(1).Redraw = True
+            msgDisp(i_Cl).Redraw = True
             .Redraw = True
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         End With

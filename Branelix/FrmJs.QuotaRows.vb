@@ -218,7 +218,7 @@ Partial Public Class FrmJs
         '输入：行号,是否删除定额（bFlag=true 删除）
 
         '输出：
-        If miSSTab = 0 Then
+        If miSSTab = i_De Then
             Dim i As Integer
 
             With msgDe
@@ -393,7 +393,7 @@ ErrorHand:
         With msgDisp(iSSTab)
             If lRow = -1 Then lRow = .Row
             If lCol = -1 Then lCol = .Col
-            If iSSTab = 0 Then ' 定额清单
+            If iSSTab = i_De Then ' 定额清单
                 sObjCode = .Item(lRow, 1)
                 dS = Val(.Item(lRow, "D"))
 
@@ -489,7 +489,7 @@ ErrorHand:
                     End If
                 End If
 
-                msgDisp(1).Redraw = False
+                msgDisp(i_Cl).Redraw = False
                 CreateCLTC(lRow, "", 0)
                 If dS = 0 Then .Item(lRow, 13) = Nothing
                 CalcFy(3)
@@ -497,7 +497,7 @@ ErrorHand:
                 ' need a second pass.
                 iLoc = AddLSTXCl(0)
                 If iLoc = 1 Then CalcFy(3)
-                msgDisp(1).Redraw = True
+                msgDisp(i_Cl).Redraw = True
 
                 If dS <> 0 Then
                     .Rows(lRow).UserData = 3
@@ -508,8 +508,8 @@ ErrorHand:
                 End If
                 .Redraw = mbOldRedraw
 
-            ElseIf iSSTab = 1 Then ' 清单
-                With msgDisp(1)
+            ElseIf iSSTab = i_Cl Then ' 清单
+                With msgDisp(i_Cl)
                     dH = Val(.Item(lRow, lCol))
                     '增补汇总调差到清单表中
                     If dH <> 0.0# Then
@@ -546,11 +546,11 @@ ErrorHand:
                 End With
 
 
-            ElseIf iSSTab = 2 Then ' 措施项目费
+            ElseIf iSSTab = i_Fy Then ' 措施项目费
 
                 CalcFy(2)
 
-                With msgDisp(2)
+                With msgDisp(i_Fy)
                     lRow = .Row
                     ' The temporary-facility material row is refreshed only when the current row's
                     ' name contains 临时设施费.

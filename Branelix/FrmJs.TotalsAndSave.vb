@@ -93,7 +93,7 @@ Partial Public Class FrmJs
     Private Sub WriteiDE_Cl(Optional ByVal Row As Integer = -1)
         'modify by 2002.4.8
         Dim I, J As Integer
-        If Row = -1 Then Row = msgDisp(0).Row
+        If Row = -1 Then Row = msgDisp(i_De).Row
         'modify 2002.4.10
         Dim str As String
         With fgCl
@@ -379,7 +379,7 @@ Partial Public Class FrmJs
                 Call .AddItem("", lRow)
             Next
             ' Directory and subtotal row numbers are shifted only for the first tab.
-            If miSSTab = 0 Then AddOrDelChangeDirRow(lRow, Rows)
+            If miSSTab = i_De Then AddOrDelChangeDirRow(lRow, Rows)
             If bFlag = False Then
                 Call CreateNum(msgDisp(miSSTab), lRow)
             End If
@@ -525,7 +525,7 @@ Partial Public Class FrmJs
                     ' directory data, tax totals, printer and page settings.
                     bw.Write("DE1.0")
                     ' msgDisp must hold at least four grids.
-                    For iGrid = 0 To 3
+                    For iGrid = i_De To i_Zb
                         With msgDisp(iGrid)
                             iRows = .Rows.Count
                             iCols = .Cols.Count
