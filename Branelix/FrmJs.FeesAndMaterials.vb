@@ -420,12 +420,12 @@ Partial Public Class FrmJs
                                     ' formwork, 0.6 t clamps and supports, 6.79 m3 round timber.
                                     ' So 20000 gives 1.8, 1.2 and 13.58. The three rows must stay
                                     ' consecutive in this order.
-                                    dNum = dQty / 10000 * 0.9   '钢模板量
+                                    dNum = dQty / gsMBTXF_Data * 0.9   '钢模板量
                                 Else
                                     If n = j + 1 Then   '卡具和支撑钢材
-                                        dNum = dQty / 10000 * 0.6
+                                        dNum = dQty / gsMBTXF_Data * 0.6
                                     Else                '园木
-                                        dNum = dQty / 10000 * 6.79
+                                        dNum = dQty / gsMBTXF_Data * 6.79
                                     End If
                                 End If
                                 .Item(n, 5) = dNum
@@ -439,11 +439,11 @@ Partial Public Class FrmJs
                             ' The three rows are added together so they stay adjacent for the
                             ' update above.
                             Call AddNewCl("模板摊销钢模板", "t", "3960.00")
-                            .Item(miClID, 5) = dQty / 10000 * 0.9
+                            .Item(miClID, 5) = dQty / gsMBTXF_Data * 0.9
                             Call AddNewCl("模板摊销卡具和支撑钢材", "t", "3960.00")
-                            .Item(miClID, 5) = dQty / 10000 * 0.6
+                            .Item(miClID, 5) = dQty / gsMBTXF_Data * 0.6
                             Call AddNewCl("模板摊销园木", "m3", "500.00")
-                            .Item(miClID, 5) = dQty / 10000 * 6.79
+                            .Item(miClID, 5) = dQty / gsMBTXF_Data * 6.79
                         End If
                         Exit For
                     End If

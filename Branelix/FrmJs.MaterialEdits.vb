@@ -28,7 +28,7 @@ Partial Public Class FrmJs
                     For n = i To i + 2
                         ' Quantities are given per 10000 of the base amount, e.g. 50000 / 10000 *
                         ' 2 = 10.
-                        dQty = dData / 10000 * Val(msLSTX(n - i, 3))
+                        dQty = dData / gsLSSSF_Data * Val(msLSTX(n - i, 3))
                         .Item(n, 5) = dQty
                         dDj = Val(.Item(n, 6))
                         If dDj <> 0 Then
@@ -41,7 +41,7 @@ Partial Public Class FrmJs
                 Else
                     For n = 0 To 2
                         AddNewCl(msLSTX(n, 0), msLSTX(n, 1), msLSTX(n, 2))
-                        .Item(miClID, 5) = dData / 10000 * Val(msLSTX(n, 3))
+                        .Item(miClID, 5) = dData / gsLSSSF_Data * Val(msLSTX(n, 3))
                     Next
                     Return 2
                 End If
