@@ -17,21 +17,21 @@ Partial Public Class FrmJs
         With fgCl
             If .Editor.Text <> fgCl(e.Row, e.Col) Then
                 Dim i As Integer
-                Dim s As String
-                Dim problem As String
-                ' Column 0 is skipped. s holds the row before the edit and problem holds it after,
+                Dim oldCl As String
+                Dim newCl As String
+                ' Column 0 is skipped. oldCl holds the row before the edit and newCl holds it after,
                 ' both tab-separated in column order.
                 For i = 1 To .Cols.Count - 1
-                    s = s & fgCl(e.Row, i) & vbTab
+                    oldCl = oldCl & fgCl(e.Row, i) & vbTab
                     If i = e.Col Then
-                        problem = problem & .Editor.Text & vbTab
+                        newCl = newCl & .Editor.Text & vbTab
                     Else
-                        problem = problem & fgCl(e.Row, i) & vbTab
+                        newCl = newCl & fgCl(e.Row, i) & vbTab
                     End If
                 Next
                 ' The new value is written before ClChange runs, so the grid already holds it.
                 fgCl(e.Row, e.Col) = .Editor.Text
-                ClChange(s, problem)
+                ClChange(oldCl, newCl)
             End If
         End With
     End Sub
@@ -154,9 +154,9 @@ Partial Public Class FrmJs
     End Sub
     Private Sub msgDe_AfterSelChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs) Handles msgDe.AfterSelChange
         Dim i As Integer
-        Dim r As Integer
+        Dim iTable As Integer
         Dim iRow As Integer
-        Dim p As String
+        Dim sDebh As String
         Dim s As String
         Dim d As DeTableName
 
@@ -167,8 +167,8 @@ Partial Public Class FrmJs
         miChange = 1
         With msgDe
             If e.OldRange.c1 = 1 Then
-                p = UCase(.Item(e.OldRange.r1, e.OldRange.c1))
-                If p = "" Then
+                sDebh = UCase(.Item(e.OldRange.r1, e.OldRange.c1))
+                If sDebh = "" Then
                     RemoveRow(e.OldRange.r1, False, 1)
                     ' The row at r1-1 is removed too when the row now at r1 is marked 4 and the
                     ' row above it is marked 2.
@@ -186,14 +186,14 @@ Partial Public Class FrmJs
                     Else
                         .Item(e.OldRange.r1, e.OldRange.c1) = ""
                     End If
-                    i = Len(p)
+                    i = Len(sDebh)
                     If i < 6 Then
                         ' Codes shorter than six characters get zeros after their first two
                         ' characters, e.g. "AB12" becomes "AB" & "00" & "12" = "AB0012".
-                        p = VB.Left(p, 2) & New String("0", 6 - i) & VB.Mid(p, 3)
+                        sDebh = VB.Left(sDebh, 2) & New String("0", 6 - i) & VB.Mid(sDebh, 3)
                     End If
-                    iRow = Display(p)
-                    i = SetDeData(p, iRow, r)
+                    iRow = Display(sDebh)
+                    i = SetDeData(sDebh, iRow, iTable)
                     ' A result of zero or less means the code was not found. The inserted row is
                     ' removed and the cursor goes back to the entry row.
                     If i <= 0 Then
@@ -212,21 +212,21 @@ Partial Public Class FrmJs
                         If gbMsgAutoCR Then
                             .AutoSizeRows()
                         End If
-                        ' When r is -1 the current mTableName tables are used. Otherwise the
-                        ' tables come from gData.Tables(r). Single quotes in the code are doubled
+                        ' When iTable is -1 the current mTableName tables are used. Otherwise the
+                        ' tables come from gData.Tables(iTable). Single quotes in the code are doubled
                         ' for the SQL literal.
-                        If r = -1 Then
-                            s = "SELECT " & mTableName.ClTable & ".xmname, " & mTableName.ClTable & ".dy, " & mTableName.ClTable & ".dj, " & mTableName.DataTable & ".data, " & mTableName.DataTable & ".type, " & mTableName.DataTable & ".CLjj, " & mTableName.ClTable & ".Lx FROM " & mTableName.ClTable & "," & mTableName.DataTable & " WHERE(" & mTableName.ClTable & ".clID=" & mTableName.DataTable & ".clID AND " & mTableName.DataTable & ".debh='" & Replace(p, "'", "''") & "')"
+                        If iTable = -1 Then
+                            s = "SELECT " & mTableName.ClTable & ".xmname, " & mTableName.ClTable & ".dy, " & mTableName.ClTable & ".dj, " & mTableName.DataTable & ".data, " & mTableName.DataTable & ".type, " & mTableName.DataTable & ".CLjj, " & mTableName.ClTable & ".Lx FROM " & mTableName.ClTable & "," & mTableName.DataTable & " WHERE(" & mTableName.ClTable & ".clID=" & mTableName.DataTable & ".clID AND " & mTableName.DataTable & ".debh='" & Replace(sDebh, "'", "''") & "')"
 
                         Else
-                            d = gData.Tables(r)
-                            s = "SELECT " & d.ClTable & ".xmname, " & d.ClTable & ".dy, " & d.ClTable & ".dj, " & d.DataTable & ".data, " & d.DataTable & ".type, " & d.DataTable & ".CLjj, " & d.ClTable & ".Lx FROM " & d.ClTable & "," & d.DataTable & " WHERE(" & d.ClTable & ".clID=" & d.DataTable & ".clID AND " & d.DataTable & ".debh='" & Replace(p, "'", "''") & "')"
+                            d = gData.Tables(iTable)
+                            s = "SELECT " & d.ClTable & ".xmname, " & d.ClTable & ".dy, " & d.ClTable & ".dj, " & d.DataTable & ".data, " & d.DataTable & ".type, " & d.DataTable & ".CLjj, " & d.ClTable & ".Lx FROM " & d.ClTable & "," & d.DataTable & " WHERE(" & d.ClTable & ".clID=" & d.DataTable & ".clID AND " & d.DataTable & ".debh='" & Replace(sDebh, "'", "''") & "')"
                             d = Nothing
                         End If
                         ' Column 15 keeps the value returned by FindCLandData, which also fills
                         ' fgCl.
-                        .Item(iRow, 15) = gData.FindCLandData(p, s, fgCl, Nothing)
-                        ToolTip1.SetToolTip(fgCl, .Item(e.OldRange.r1, 0) & "  定额" & p & "的材料")
+                        .Item(iRow, 15) = gData.FindCLandData(sDebh, s, fgCl, Nothing)
+                        ToolTip1.SetToolTip(fgCl, .Item(e.OldRange.r1, 0) & "  定额" & sDebh & "的材料")
                     End If
                     .Redraw = True
                 End If
@@ -357,9 +357,9 @@ Partial Public Class FrmJs
     End Sub
 
     Function PrintOut(Optional ByVal sName As String = "", Optional ByVal ViewOut As Integer = 0) As Boolean
-        Dim r As Integer
+        Dim oldBottom As Integer
         Dim ShowFlag As Integer
-        Dim j As Integer
+        Dim oldTop As Integer
         Dim c As Integer
         If sName = "" Then
             With gWork
@@ -383,7 +383,7 @@ Partial Public Class FrmJs
             End With
         End If
         ' When PrintOutStart returns True nothing is printed.
-        If PrintOutStart(sName, j, r) Then
+        If PrintOutStart(sName, oldTop, oldBottom) Then
             Exit Function
         End If
         With msgPrint
@@ -393,6 +393,6 @@ Partial Public Class FrmJs
             If ViewOut Then ShowFlag = 16
             .PrintGrid(gWork.NoPathName, ShowFlag, "", "")
         End With
-        PrintOutEnd(msgDisp(c), j, r)
+        PrintOutEnd(msgDisp(c), oldTop, oldBottom)
     End Function
 End Class
