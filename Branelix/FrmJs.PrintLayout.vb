@@ -26,10 +26,10 @@ Partial Public Class FrmJs
             Exit Function
         End If
 
-        Dim grid As C1.Win.C1FlexGrid.C1FlexGrid, maxr As C1.Win.C1FlexGrid.C1FlexGrid = Nothing
+        Dim grid As C1.Win.C1FlexGrid.C1FlexGrid, outGrid As C1.Win.C1FlexGrid.C1FlexGrid = Nothing
         grid = msgDisp(iSheet)
 
-        Dim sy As Integer, eg As Integer
+        Dim firstRow As Integer, rowCount As Integer
 
 
         oldTop = msgPageSetting.Margins.Top
@@ -40,14 +40,14 @@ Partial Public Class FrmJs
         msgPageSetting.Margins.Top = oldTop + CInt(mPrintSheet.Caption.CellFont.GetHeight()) + 10 + CInt(mPrintSheet.DirHeight)
         msgPageSetting.Margins.Bottom = oldBottom + CInt(mPrintSheet.EndHeight)
 
-        sy = grid.Rows.Fixed
-        eg = grid.Rows.Count
+        firstRow = grid.Rows.Fixed
+        rowCount = grid.Rows.Count
 
-        Dim iSelect(eg - 1) As Integer
+        Dim iSelect(rowCount - 1) As Integer
 
-        maxr = msgPrint
+        outGrid = msgPrint
 
-        With maxr
+        With outGrid
             .Redraw = False
             .Font = grid.Font
             If giMsgCellBKWidth > 0 And Not mPrintSheet.CellNoBK Then
@@ -80,7 +80,7 @@ Partial Public Class FrmJs
                 Select Case mPrintSheet.miType '选用
 
                     Case 1 '小写
-                        For i = sy To eg - 1
+                        For i = firstRow To rowCount - 1
 
                             ' CInt of an empty UserData gives 0, so untagged rows are never chosen
                             ' here.
@@ -94,12 +94,12 @@ Partial Public Class FrmJs
                     Case 2, 3 '大写 全选
                         ' Every data row counts here, including rows whose UserData is 0.
                         nc = grid.Rows.Count - grid.Rows.Fixed
-                        For i = sy To eg - 1
+                        For i = firstRow To rowCount - 1
                             iSelect(i) = 1
                         Next i
 
                     Case 5 '子目
-                        For i = sy To eg - 1
+                        For i = firstRow To rowCount - 1
 
                             If CInt(grid.Rows(i).UserData) = 1 Or CInt(grid.Rows(i).UserData) = 4 Then
                                 nc = nc + 1
@@ -109,7 +109,7 @@ Partial Public Class FrmJs
                         Next i
 
                     Case Else
-                        For i = sy To eg - 1
+                        For i = firstRow To rowCount - 1
                             If CInt(grid.Rows(i).UserData) <> 0 Then
                                 nc = nc + 1
                                 iSelect(i) = 1
@@ -270,25 +270,25 @@ Partial Public Class FrmJs
                 End If
                 '//迭加打印表体
 
-                Dim nb As Integer = maxr.Rows.Count - mPrintSheet.miSheetRows
+                Dim nb As Integer = outGrid.Rows.Count - mPrintSheet.miSheetRows
 
-                Dim nLast As Integer = sy
+                Dim nLast As Integer = firstRow
                 If mPrintSheet.LeftToRight Then
                     For i = 0 To mPrintSheet.OneTwo - 1
 
 
                         n = mPrintSheet.miSheetRows
                         ' The bound is re-read on every pass because inserting material rows below
-                        ' grows maxr.Rows.Count while the loop runs; a For loop would fix the
+                        ' grows outGrid.Rows.Count while the loop runs; a For loop would fix the
                         ' bound once and leave the inserted rows unfilled.
-                        Do While n <= maxr.Rows.Count - 1
-                            If nLast <> eg Then
-                                ' Skip rows not marked in iSelect. nLast is compared with eg
-                                ' before each read because iSelect only reaches index eg - 1.
+                        Do While n <= outGrid.Rows.Count - 1
+                            If nLast <> rowCount Then
+                                ' Skip rows not marked in iSelect. nLast is compared with rowCount
+                                ' before each read because iSelect only reaches index rowCount - 1.
                                 Do While iSelect(nLast) = 0
 
                                     nLast = nLast + 1
-                                    If nLast = eg Then
+                                    If nLast = rowCount Then
                                         Exit Do
 
                                     End If
@@ -297,7 +297,7 @@ Partial Public Class FrmJs
 
                             ' Once the source rows run out, filling stops even if print rows
                             ' remain empty.
-                            If nLast = eg Then Exit For
+                            If nLast = rowCount Then Exit For
 
                             For ir = 1 To mPrintSheet.miSheetCols
                                 If nIndex(0, ir - 1) <> -1 Then
@@ -317,7 +317,7 @@ Partial Public Class FrmJs
                                         mFormat.Text = sLabel
 
                                     End If
-                                    mFormat.PutCell(maxr, n, ir + i * mPrintSheet.miSheetCols)
+                                    mFormat.PutCell(outGrid, n, ir + i * mPrintSheet.miSheetCols)
                                 End If
 
                             Next
@@ -340,7 +340,7 @@ Partial Public Class FrmJs
                                     If imc <> 0 Then
 
                                         '//插入行
-                                        maxr.Rows.InsertRange(n + 1, imc)
+                                        outGrid.Rows.InsertRange(n + 1, imc)
 
                                         For ig = 0 To imc - 1
                                             Dim MsgAry() As String
@@ -379,7 +379,7 @@ Partial Public Class FrmJs
                                                     ElseIf lt <> 1 Then
 
                                                         Dim nLeft As Boolean = False
-                                                        Dim nCol As Boolean = False
+                                                        Dim nRight As Boolean = False
                                                         Dim il As Integer = 1
                                                         Do
                                                             lCode = Mid(sLabel, il, 1)
@@ -391,9 +391,9 @@ Partial Public Class FrmJs
                                                                         lCode = "*" Or _
                                                                         lCode = "/" Or _
                                                                         lCode = "\" Or _
-                                                                        lCode = "&" Then nCol = True
+                                                                        lCode = "&" Then nRight = True
                                                                 Else
-                                                                    nCol = True
+                                                                    nRight = True
                                                                 End If
                                                                 If il <> 1 Then
 
@@ -407,7 +407,7 @@ Partial Public Class FrmJs
                                                                 Else
                                                                     nLeft = True
                                                                 End If
-                                                                If nLeft And nCol Then
+                                                                If nLeft And nRight Then
                                                                     ' A lone E is replaced by the material's fourth tab
                                                                     ' field only when it stands at either end of the
                                                                     ' text or between operators, so an E inside a longer
@@ -455,21 +455,21 @@ Partial Public Class FrmJs
                     Next
                 Else
 
-                    For n = mPrintSheet.miSheetRows To maxr.Rows.Count - 1
+                    For n = mPrintSheet.miSheetRows To outGrid.Rows.Count - 1
 
                         For i = 1 To mPrintSheet.OneTwo
-                            If nLast <> eg Then
+                            If nLast <> rowCount Then
                                 Do While iSelect(nLast) = 0
 
                                     nLast = nLast + 1
-                                    If nLast = eg Then
+                                    If nLast = rowCount Then
                                         Exit Do
 
                                     End If
                                 Loop
                             End If
 
-                            If nLast = eg Then Exit For
+                            If nLast = rowCount Then Exit For
 
                             For ir = 1 To mPrintSheet.miSheetCols
                                 ' A column with no mapping (-1) is left blank, as left to right.
@@ -490,7 +490,7 @@ Partial Public Class FrmJs
 
                                 End If
 
-                                mFormat.PutCell(maxr, n, ir + (i - 1) * mPrintSheet.miSheetCols)
+                                mFormat.PutCell(outGrid, n, ir + (i - 1) * mPrintSheet.miSheetCols)
 
                             Next
                             nLast = nLast + 1
@@ -506,13 +506,13 @@ Partial Public Class FrmJs
                     .Rows.Item(n).Height = mPrintSheet.miSheetHeight(n)
                 Next
 
-                For n = mPrintSheet.miSheetRows To maxr.Rows.Count - 1
+                For n = mPrintSheet.miSheetRows To outGrid.Rows.Count - 1
 
                     .Rows.Item(n).Height = mPrintSheet.miSheetHeight1(n - mPrintSheet.miSheetRows)
 
                 Next
 
-                For n = mPrintSheet.miSheetRows To maxr.Rows.Count - 1
+                For n = mPrintSheet.miSheetRows To outGrid.Rows.Count - 1
 
                     For ic = 1 To mPrintSheet.miSheetCols
 
@@ -530,7 +530,7 @@ Partial Public Class FrmJs
         End With
 
         If gbPrintCellZoomPage Then
-            With maxr
+            With outGrid
 
                 Dim ic As Int32, w As Int32, wide As Single
 
@@ -544,15 +544,15 @@ Partial Public Class FrmJs
 
                 Next ic
 
-                Dim grr As Rectangle, ZoomRate As Single, hPageWidth As Single
+                Dim pageRect As Rectangle, ZoomRate As Single, hPageWidth As Single
 
                 ' The page as it lies (under Mono, PageSettings.Bounds is already inset by the margins).
-                grr = If(msgPageSetting.Landscape, New Rectangle(0, 0, msgPageSetting.PaperSize.Height, msgPageSetting.PaperSize.Width), New Rectangle(0, 0, msgPageSetting.PaperSize.Width, msgPageSetting.PaperSize.Height))
+                pageRect = If(msgPageSetting.Landscape, New Rectangle(0, 0, msgPageSetting.PaperSize.Height, msgPageSetting.PaperSize.Width), New Rectangle(0, 0, msgPageSetting.PaperSize.Width, msgPageSetting.PaperSize.Height))
                 ' Margins and the paper are in hundredths of an inch, so dividing by 100 and
                 ' multiplying by DpiX gives pixels. For example, (827 - 100 - 100) / 100 * 96 is
                 ' about 602 px; with 800 px of columns, ZoomRate is about 0.75.
                 Using g As Graphics = msgPrint.CreateGraphics()
-                    hPageWidth = (grr.Width - msgPageSetting.Margins.Left - msgPageSetting.Margins.Right) / 100.0F * g.DpiX
+                    hPageWidth = (pageRect.Width - msgPageSetting.Margins.Left - msgPageSetting.Margins.Right) / 100.0F * g.DpiX
                 End Using
                 ZoomRate = hPageWidth / wide
 
@@ -567,19 +567,19 @@ Partial Public Class FrmJs
                 ' Only the fixed layout is scaled vertically to fill one page; item rows are
                 ' autosized below instead.
                 If mPrintSheet.miType1 = 1 Then '//定额
-                    Dim hight As Single, hPageHeight As Single
+                    Dim totalHeight As Single, hPageHeight As Single
                     For ir = 0 To .Rows.Count - 1
                         w = .Rows.Item(ir).Height : If w = -1 Then w = .Rows.DefaultSize
-                        hight += w
+                        totalHeight += w
 
                     Next
 
 
                     Using g As Graphics = msgPrint.CreateGraphics()
-                        hPageHeight = (grr.Height - msgPageSetting.Margins.Top - msgPageSetting.Margins.Bottom) / 100.0F * g.DpiY
+                        hPageHeight = (pageRect.Height - msgPageSetting.Margins.Top - msgPageSetting.Margins.Bottom) / 100.0F * g.DpiY
                     End Using
 
-                    ZoomRate = hPageHeight / hight
+                    ZoomRate = hPageHeight / totalHeight
 
                     For ir = 0 To .Rows.Count - 1
                         w = .Rows.Item(ir).Height : If w = -1 Then w = .Rows.DefaultSize
@@ -592,39 +592,39 @@ Partial Public Class FrmJs
         End If
 
         ' The fixed layout keeps its set or scaled row heights, so only item lists are autosized.
-        If mPrintSheet.miType1 = 0 Then maxr.AutoSizeRows()
+        If mPrintSheet.miType1 = 0 Then outGrid.AutoSizeRows()
 
-        With maxr.Rows
+        With outGrid.Rows
             .Count += 1
             ' The page-break pass counts only visible rows, so this extra row adds no height.
             .Item(.Count - 1).Visible = False
         End With
-        maxr.Redraw = True
-        maxr.Select(0, 0)
+        outGrid.Redraw = True
+        outGrid.Select(0, 0)
 
-        Dim mRec As Rectangle, mHeight As Integer, nh As Integer, ispo As Int32
+        Dim mRec As Rectangle, mHeight As Integer, nh As Integer, headHeight As Int32
 
         ' The page as it lies (under Mono, PageSettings.Bounds is already inset by the margins).
         mRec = If(msgPageSetting.Landscape, New Rectangle(0, 0, msgPageSetting.PaperSize.Height, msgPageSetting.PaperSize.Width), New Rectangle(0, 0, msgPageSetting.PaperSize.Width, msgPageSetting.PaperSize.Height))
         mHeight = mRec.Bottom - msgPageSetting.Margins.Bottom - msgPageSetting.Margins.Top
 
-        For i = 0 To maxr.Rows.Fixed - 1
+        For i = 0 To outGrid.Rows.Fixed - 1
 
-            nh = maxr.Rows.Item(i).Height : If nh = -1 Then nh = maxr.Rows.DefaultSize
-            ' ispo is the height of the heading rows, which are counted on every page.
-            ispo += nh
+            nh = outGrid.Rows.Item(i).Height : If nh = -1 Then nh = outGrid.Rows.DefaultSize
+            ' headHeight is the height of the heading rows, which are counted on every page.
+            headHeight += nh
         Next
         ReDim mPageHeight(0)
         Dim m As Int32 = 0, nt As Int32 = 0, Th As Int32
-        For i = maxr.Rows.Fixed To maxr.Rows.Count - 1
-            If maxr.Rows.Item(i).Visible Then
-                Th = maxr.Rows.Item(i).Height : If Th = -1 Then Th = maxr.Rows.DefaultSize
+        For i = outGrid.Rows.Fixed To outGrid.Rows.Count - 1
+            If outGrid.Rows.Item(i).Visible Then
+                Th = outGrid.Rows.Item(i).Height : If Th = -1 Then Th = outGrid.Rows.DefaultSize
                 nt = nt + Th
                 ' A row that would overflow the page closes the page without that row and starts
-                ' the next page. With mHeight 1000, ispo 100 and rows of 300, three rows fill page
+                ' the next page. With mHeight 1000, headHeight 100 and rows of 300, three rows fill page
                 ' 0 (1000) and the fourth starts page 1.
-                If nt + ispo > mHeight Then
-                    mPageHeight(m) = nt + ispo - Th
+                If nt + headHeight > mHeight Then
+                    mPageHeight(m) = nt + headHeight - Th
                     nt = Th
 
                     m = m + 1
@@ -634,12 +634,12 @@ Partial Public Class FrmJs
             End If
         Next
         ' The last, partly filled page is stored here, heading included.
-        mPageHeight(m) = nt + ispo
+        mPageHeight(m) = nt + headHeight
         mSheetWidths = 0
         ' The hidden column 0 is left out of the total width.
-        For i = 0 To maxr.Cols.Count - 1
-            If maxr.Cols.Item(i).Visible Then
-                Th = maxr.Cols.Item(i).Width : If Th = -1 Then Th = maxr.Cols.DefaultSize
+        For i = 0 To outGrid.Cols.Count - 1
+            If outGrid.Cols.Item(i).Visible Then
+                Th = outGrid.Cols.Item(i).Width : If Th = -1 Then Th = outGrid.Cols.DefaultSize
                 mSheetWidths = mSheetWidths + Th
 
             End If
