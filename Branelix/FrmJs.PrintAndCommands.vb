@@ -21,16 +21,16 @@ Partial Public Class FrmJs
     End Sub
 
     Private Sub msgprint_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles msgPrint.PrintPage
-        Dim mrec As msgFormat, mrectf As RectangleF, mformat As StringFormat, i, iAlign As Integer, x, y, mx, my As Single
-        Dim mRect1 As Rectangle, gbColor As Color, iType As Integer
+        Dim title As msgFormat, mrectf As RectangleF, mformat As StringFormat, i, iAlign As Integer, x, y, mx, my As Single
+        Dim mRect1 As Rectangle, penColor As Color, penWidth As Integer
         '打印标题
-        mrec = Me.mPrintSheet.Caption
+        title = Me.mPrintSheet.Caption
         ' The title sits above the margin. The gap holds the title height, 10 units and the
         ' direction line, so neither overlaps the table.
-        mx = e.MarginBounds.Left : my = e.MarginBounds.Top - mrec.CellFont.GetHeight - 10 - Me.mPrintSheet.DirHeight
+        mx = e.MarginBounds.Left : my = e.MarginBounds.Top - title.CellFont.GetHeight - 10 - Me.mPrintSheet.DirHeight
         mrectf = New RectangleF(mx, my, e.MarginBounds.Width - 10, e.MarginBounds.Height)
         mformat = New StringFormat
-        iAlign = mrec.CellAlignment
+        iAlign = title.CellAlignment
         'DrawString(string, font, brush, layoutRectangle, format)
         Me.giPages = Me.msgPrint.PrintParameters.PageCount
         Me.miThePage = Me.msgPrint.PrintParameters.PageNumber
@@ -42,11 +42,11 @@ Partial Public Class FrmJs
             iAlign = 1
         End If
         mformat.Alignment = iAlign
-        Using br As New SolidBrush(mrec.CellColor)
-            e.Graphics.DrawString(OutText(mrec.Text, Nothing), mrec.CellFont, br, mrectf, mformat)
+        Using br As New SolidBrush(title.CellColor)
+            e.Graphics.DrawString(OutText(title.Text, Nothing), title.CellFont, br, mrectf, mformat)
         End Using
         '方向
-        my += mrec.CellFont.GetHeight + 10
+        my += title.CellFont.GetHeight + 10
         mrectf.Y = my
         ' Alignment 0, 1 and 2 are Near, Center and Far, so cDir(0..2) print as the left, middle
         ' and right header texts.
@@ -69,16 +69,16 @@ Partial Public Class FrmJs
         mRect1 = New Rectangle(e.MarginBounds.X, e.MarginBounds.Y, Me.mSheetWidths, Me.mPageHeight(Me.miThePage - 1))
         If Me.mPrintSheet.CellNoBK Then
             ' This draws white one pixel wider than the cell border, so it covers the grid lines.
-            gbColor = Color.White : iType = giMsgCellBKWidth + 1
+            penColor = Color.White : penWidth = giMsgCellBKWidth + 1
         Else
             If giMsgCellBKWidth <= 0 Then
-                gbColor = Color.Black : iType = 1
+                penColor = Color.Black : penWidth = 1
             Else
-                gbColor = gMsgCellBKColor : iType = giMsgCellBKWidth
+                penColor = gMsgCellBKColor : penWidth = giMsgCellBKWidth
             End If
         End If
         ' The 0.5 offset puts a 1-pixel pen on whole pixels instead of spreading it across two.
-        Using pn As New Pen(gbColor, iType)
+        Using pn As New Pen(penColor, penWidth)
             e.Graphics.DrawRectangle(pn, e.MarginBounds.X + 0.5F, e.MarginBounds.Y + 0.5F, Me.mSheetWidths, Me.mPageHeight(Me.miThePage - 1))
         End Using
 
@@ -155,11 +155,11 @@ Partial Public Class FrmJs
             Case "tbbSetCanelFN"
                 Call SetClDatas(4, -1)
             Case "tbbSetDw"
-                Dim msData1 As String = msgCl.Item(msgCl.Row, 3).ToString()
-                Dim oForm As New frmDwChange(msData1, "")
+                Dim sOldDw As String = msgCl.Item(msgCl.Row, 3).ToString()
+                Dim oForm As New frmDwChange(sOldDw, "")
                 oForm.ShowDialog()
                 If Me.msData <> "" Then
-                    WriteIniFile("单位", msData1, msData, Me.msScjName, 0)
+                    WriteIniFile("单位", sOldDw, msData, Me.msScjName, 0)
                 End If
             Case "tbbAddCl"
                 AddCL()
@@ -185,7 +185,7 @@ Partial Public Class FrmJs
     ''' <remarks></remarks>
     Private Sub oJsc_CustomFunction(ByVal sender As Object, ByVal e As Calc.FunctionEventArgs) Handles oJsc.CustomFunction
         Try
-            Dim msgDisp As C1.Win.C1FlexGrid.C1FlexGrid
+            Dim grid As C1.Win.C1FlexGrid.C1FlexGrid
             Dim miCol As Integer, miRow As Integer, msValue As String, ic As Integer
 
             Select Case e.FunctionName
@@ -195,44 +195,44 @@ Partial Public Class FrmJs
                     If e.FunctionParameter.Count = 2 Then
                         ' With only two arguments, the grid of the current tab (miSSTab) is used.
                         ' A third argument may be a grid name or an index.
-                        msgDisp = Me.msgDisp(Me.miSSTab)
+                        grid = Me.msgDisp(Me.miSSTab)
                     Else
                         If e.FunctionParameter(2).GetType.ToString() = GetType(String).ToString Then
                             ' Names map through IntMSG and ignore case. An unknown name gives -1,
                             ' fails on indexing, and ends in ShowErrMsg.
-                            msgDisp = Me.msgDisp(Me.IntMSG(e.FunctionParameter(2).ToString))
+                            grid = Me.msgDisp(Me.IntMSG(e.FunctionParameter(2).ToString))
                         Else
-                            msgDisp = Me.msgDisp(e.FunctionParameter(2))
+                            grid = Me.msgDisp(e.FunctionParameter(2))
                         End If
                     End If
                     ' A string column is looked up by column key; any other value is used as a
                     ' column index.
                     If e.FunctionParameter(1).GetType.ToString = GetType(String).ToString Then
-                        Me.oJsc.CFSetResult = msgDisp(CInt(e.FunctionParameter(0)), CStr(e.FunctionParameter(1)))
+                        Me.oJsc.CFSetResult = grid(CInt(e.FunctionParameter(0)), CStr(e.FunctionParameter(1)))
                     Else
-                        Me.oJsc.CFSetResult = msgDisp(CInt(e.FunctionParameter(0)), CInt(e.FunctionParameter(1)))
+                        Me.oJsc.CFSetResult = grid(CInt(e.FunctionParameter(0)), CInt(e.FunctionParameter(1)))
                     End If
                 Case "FIND"
                     If e.ParameterCnt = 2 Then
-                        msgDisp = Me.msgDisp(Me.miSSTab)
+                        grid = Me.msgDisp(Me.miSSTab)
                     Else
                         If e.FunctionParameter(2).GetType.ToString() = GetType(String).ToString Then
-                            msgDisp = Me.msgDisp(Me.IntMSG(e.FunctionParameter(2).ToString))
+                            grid = Me.msgDisp(Me.IntMSG(e.FunctionParameter(2).ToString))
                         Else
-                            msgDisp = Me.msgDisp(e.FunctionParameter(2))
+                            grid = Me.msgDisp(e.FunctionParameter(2))
                         End If
                     End If
                     If e.FunctionParameter(1).GetType.ToString() = GetType(String).ToString Then
-                        miCol = msgDisp.Cols(CStr(e.FunctionParameter(1))).Index
+                        miCol = grid.Cols(CStr(e.FunctionParameter(1))).Index
                     Else
                         miCol = e.FunctionParameter(1)
                     End If
                     msValue = e.FunctionParameter(0)
                     ' Fixed rows are skipped. The match is a substring test, so "10" also finds
                     ' "210".
-                    For miRow = msgDisp.Rows.Fixed To msgDisp.Rows.Count - 1
+                    For miRow = grid.Rows.Fixed To grid.Rows.Count - 1
                         ' An empty cell reads as empty text and does not match.
-                        ic = InStr(CStr(msgDisp(miRow, miCol)), msValue)
+                        ic = InStr(CStr(grid(miRow, miCol)), msValue)
                         If ic <> 0 Then Exit For
                     Next
                     ' If no row matches, the loop leaves miRow at Rows.Count, one past the last
