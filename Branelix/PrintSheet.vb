@@ -276,7 +276,7 @@ Public Class PrintSheet
  Public Function OpenSheet(ByVal sName As String) As Integer
   Dim fl As FileStream
   Dim sr As BinaryReader
-  Dim s As String, s1() As String
+  Dim s As String, sParts() As String
   Dim i As Integer, j As Integer, k As Integer
   Try
    fl = New FileStream(sName, FileMode.Open, FileAccess.Read)
@@ -318,43 +318,43 @@ Public Class PrintSheet
    LeftToRight = sr.ReadBoolean()
    miSheetRows = sr.ReadInt32()
    miSheetCols = sr.ReadInt32()
-   Dim lr As Integer = miSheetRows, cl As Integer = miSheetCols
-   ReDim msHead(lr - 1, cl - 1)
-   ReDim miSheetHeight(lr - 1)
-   For i = 1 To lr
+   Dim nRows As Integer = miSheetRows, nCols As Integer = miSheetCols
+   ReDim msHead(nRows - 1, nCols - 1)
+   ReDim miSheetHeight(nRows - 1)
+   For i = 1 To nRows
     miSheetHeight(i - 1) = sr.ReadInt32()
    Next
-   ReDim miSheetWidth(cl - 1)
-   For i = 1 To cl
+   ReDim miSheetWidth(nCols - 1)
+   For i = 1 To nCols
     miSheetWidth(i - 1) = sr.ReadInt32()
    Next
    s = sr.ReadString()
-   s1 = PublicFunc.Split(s, "|", -1, CompareMethod.Binary)
+   sParts = PublicFunc.Split(s, "|", -1, CompareMethod.Binary)
    k = 0
-   ' Header pieces are taken row by row, k = i * cl + j. Example: 2 rows by 3 columns use pieces
+   ' Header pieces are taken row by row, k = i * nCols + j. Example: 2 rows by 3 columns use pieces
    ' 0 to 5.
-   For i = 0 To lr - 1
-    For j = 0 To cl - 1
-     msHead(i, j) = s1(k)
+   For i = 0 To nRows - 1
+    For j = 0 To nCols - 1
+     msHead(i, j) = sParts(k)
      k += 1
     Next
    Next
    miSheetRows1 = sr.ReadInt32()
-   lr = miSheetRows1
-   ReDim miSheetHeight1(lr - 1)
-   For i = 1 To lr
+   nRows = miSheetRows1
+   ReDim miSheetHeight1(nRows - 1)
+   For i = 1 To nRows
     miSheetHeight1(i - 1) = sr.ReadInt32()
    Next
    s = sr.ReadString()
-   s1 = PublicFunc.Split(s, "|", -1, CompareMethod.Binary)
+   sParts = PublicFunc.Split(s, "|", -1, CompareMethod.Binary)
    k = 0
    ' With zero body rows msAry is left as it was. Body rows reuse the header column count.
-   If lr > 0 Then
-    ReDim msAry(lr - 1, cl - 1)
-    For i = 0 To lr - 1
-     For j = 0 To cl - 1
+   If nRows > 0 Then
+    ReDim msAry(nRows - 1, nCols - 1)
+    For i = 0 To nRows - 1
+     For j = 0 To nCols - 1
       ' Body text is upper-cased except for sheet type 3.
-      If miType1 = 1 Then msAry(i, j) = s1(k) Else msAry(i, j) = UCase(s1(k))
+      If miType1 = 1 Then msAry(i, j) = sParts(k) Else msAry(i, j) = UCase(sParts(k))
       k += 1
      Next
     Next
