@@ -53,22 +53,22 @@ Partial Public Class FrmJs
             If giMsgCellBKWidth > 0 And Not mPrintSheet.CellNoBK Then
 
                 With .Styles.Normal
-                    .Border.Style = CType(C1.Win.C1FlexGrid.BorderStyleEnum.Flat, C1.Win.C1FlexGrid.BorderStyleEnum)
+                    .Border.Style = C1.Win.C1FlexGrid.BorderStyleEnum.Flat
                     .Border.Width = giMsgCellBKWidth
                     .Border.Color = gMsgCellBKColor
                 End With
 
                 With .Styles.Fixed
 
-                    .Border.Style = CType(C1.Win.C1FlexGrid.BorderStyleEnum.Flat, C1.Win.C1FlexGrid.BorderStyleEnum)
+                    .Border.Style = C1.Win.C1FlexGrid.BorderStyleEnum.Flat
                     .Border.Width = giMsgCellBKWidth
                     .Border.Color = gMsgCellBKColor
                 End With
 
             Else
 
-                .Styles.Normal.Border.Style = CType(C1.Win.C1FlexGrid.BorderStyleEnum.None, C1.Win.C1FlexGrid.BorderStyleEnum)
-                .Styles.Fixed.Border.Style = CType(C1.Win.C1FlexGrid.BorderStyleEnum.None, C1.Win.C1FlexGrid.BorderStyleEnum)
+                .Styles.Normal.Border.Style = C1.Win.C1FlexGrid.BorderStyleEnum.None
+                .Styles.Fixed.Border.Style = C1.Win.C1FlexGrid.BorderStyleEnum.None
 
             End If
 

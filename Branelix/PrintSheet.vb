@@ -210,7 +210,7 @@ Public Class msgFormat
    rg = Flex.GetCellRange(Row, Col)
    Flex.Item(Row, Col) = mText
    ' StyleNew gives the cell its own style, so only this cell changes.
-   If mFont IsNot Nothing Then rg.StyleNew.Font = CType(mFont, Drawing.Font)
+   If mFont IsNot Nothing Then rg.StyleNew.Font = mFont
    ' Color.Empty and alignment -1 mean unset after Clear. Only values that were set overwrite the
    ' control's own formatting.
    If Not System.Drawing.Color.Equals(mForeColor, System.Drawing.Color.Empty) Then rg.StyleNew.ForeColor = mForeColor
