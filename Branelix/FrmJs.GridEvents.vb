@@ -51,7 +51,7 @@ Partial Public Class FrmJs
                 Tzxs(-1)
                 e.Cancel = True
                 Exit Sub
-            ElseIf dga.Cols(e.Col).Name <> "A" And dga(e.Row, 1) = "" Then
+            ElseIf dga.Cols(e.Col).Name <> "A" And dga(e.Row, iDE_Debh) = "" Then
                 e.Cancel = True
                 Exit Sub
             End If
@@ -68,7 +68,7 @@ Partial Public Class FrmJs
             Exit Sub
         End If
         With dga
-            If e.Col = 1 Then
+            If e.Col = iDE_Debh Then
                 ' A cleared code, or a row marked 3, keeps its old quantity in mdPrvValue and sets
                 ' D to zero before Calcs runs.
                 If dga.Editor.Text = "" Or dga.Rows(e.Row).UserData = 3 Then
@@ -166,7 +166,7 @@ Partial Public Class FrmJs
         mbAfterSelChange = False
         miChange = 1
         With msgDe
-            If e.OldRange.c1 = 1 Then
+            If e.OldRange.c1 = iDE_Debh Then
                 sDebh = UCase(.Item(e.OldRange.r1, e.OldRange.c1))
                 If sDebh = "" Then
                     RemoveRow(e.OldRange.r1, False, 1)
@@ -187,10 +187,10 @@ Partial Public Class FrmJs
                         .Item(e.OldRange.r1, e.OldRange.c1) = ""
                     End If
                     i = Len(sDebh)
-                    If i < 6 Then
+                    If i < giDebhLen Then
                         ' Codes shorter than six characters get zeros after their first two
                         ' characters, e.g. "AB12" becomes "AB" & "00" & "12" = "AB0012".
-                        sDebh = VB.Left(sDebh, 2) & New String("0", 6 - i) & VB.Mid(sDebh, 3)
+                        sDebh = VB.Left(sDebh, 2) & New String("0", giDebhLen - i) & VB.Mid(sDebh, 3)
                     End If
                     iRow = Display(sDebh)
                     i = SetDeData(sDebh, iRow, iTable)
@@ -225,22 +225,22 @@ Partial Public Class FrmJs
                         End If
                         ' Column 15 keeps the value returned by FindCLandData, which also fills
                         ' fgCl.
-                        .Item(iRow, 15) = gData.FindCLandData(sDebh, s, fgCl, Nothing)
+                        .Item(iRow, iDE_Cl) = gData.FindCLandData(sDebh, s, fgCl, Nothing)
                         ToolTip1.SetToolTip(fgCl, .Item(e.OldRange.r1, 0) & "  定额" & sDebh & "的材料")
                     End If
                     .Redraw = True
                 End If
             ElseIf .Cols(e.OldRange.c1).Name = "D" Then
-                If .Item(e.OldRange.r1, 1) <> "" Then
+                If .Item(e.OldRange.r1, iDE_Debh) <> "" Then
                     s = .Item(e.OldRange.r1, e.OldRange.c1)
                     Calcs(e.OldRange.r1, e.OldRange.c1, -1)
-                    ToolTip1.SetToolTip(msgDe, "最近输入的定额：" & .Item(e.OldRange.r1, 1) & "  " & .Item(e.OldRange.r1, 2))
+                    ToolTip1.SetToolTip(msgDe, "最近输入的定额：" & .Item(e.OldRange.r1, iDE_Debh) & "  " & .Item(e.OldRange.r1, iDE_Xmmc))
                     ' When miCalcFlag is 2 the cursor stays where it is. Otherwise it jumps back
                     ' to the entry row at column 1, ready for the next code.
                     If miCalcFlag <> 2 Then
                         .Row = .Rows.Count - 2
                         If .Rows(.Row).Visible = False Then .TopRow = .Row + 1
-                        .Col = 1
+                        .Col = iDE_Debh
                         If .Cols("D").Visible = False Then .LeftCol = .Cols("D").Index - 1
                     End If
                 End If
@@ -263,7 +263,7 @@ Partial Public Class FrmJs
             ' The text in column 1 sets the row mark: 调差 gives 2, 汇总调差 gives 4, 汇总 gives 1,
             ' anything else gives 0. Rows that are not price-difference rows get column 6 set to
             ' zero and are recalculated.
-            If e.OldRange.c1 = 1 Then
+            If e.OldRange.c1 = iCL_Type Then
                 If .Item(r, c) = "调差" Then
                     .Rows(r).UserData = 2
                 ElseIf .Item(r, c) = "汇总调差" Then
@@ -274,8 +274,8 @@ Partial Public Class FrmJs
                     Else
                         .Rows(r).UserData = 0
                     End If
-                    .Item(r, 6) = 0
-                    Calcs(r, 6, -1)
+                    .Item(r, iCL_Scj) = 0
+                    Calcs(r, iCL_Scj, -1)
                 End If
                 If .Item(r, c) = "调差" Or .Item(r, c) = "汇总调差" Then
                     ' gsClScj takes precedence over gsNewClScj. When both are empty no price list
@@ -286,7 +286,7 @@ Partial Public Class FrmJs
                         ReadClScj(gsNewClScj, r)
                     End If
                 End If
-            ElseIf c = 6 Then
+            ElseIf c = iCL_Scj Then
                 Calcs(r, c, -1)
             End If
             .Redraw = True
@@ -299,7 +299,7 @@ Partial Public Class FrmJs
         With msgFy
             ' The fee grid recalculates before the selection leaves column 4, not after it as the
             ' other grids do.
-            If e.OldRange.c1 = 4 Then
+            If e.OldRange.c1 = iFL_Fl Then
                 Calcs(e.OldRange.r1, e.OldRange.c1, -1)
             End If
         End With

@@ -155,7 +155,7 @@ Partial Public Class FrmJs
             Case "tbbSetCanelFN"
                 Call SetClDatas(4, -1)
             Case "tbbSetDw"
-                Dim sOldDw As String = msgCl.Item(msgCl.Row, 3).ToString()
+                Dim sOldDw As String = msgCl.Item(msgCl.Row, iCL_Dw).ToString()
                 Dim oForm As New frmDwChange(sOldDw, "")
                 oForm.ShowDialog()
                 If Me.msData <> "" Then

@@ -129,7 +129,7 @@ Module mFlexGrid
         Dim cPx As Single
         ' Pixels per centimetre: at 96 dpi this is 37.8, so a 30-pixel row shows as about 0.79 cm.
         Using g As Graphics = MSG.CreateGraphics()
-            cPx = g.DpiY / 2.54F
+            cPx = g.DpiY / g_CM
         End Using
         With MSG
             iRow = .Row
@@ -155,7 +155,7 @@ Module mFlexGrid
         Dim cPx As Single
         ' Widths are horizontal, so DpiX is used here rather than DpiY.
         Using g As Graphics = MSG.CreateGraphics()
-            cPx = g.DpiX / 2.54F
+            cPx = g.DpiX / g_CM
         End Using
 
         With MSG
