@@ -42,12 +42,12 @@ Module mFlexGrid
     End Sub
     ''功能：在网格第0列中从指定行起写入行号
     ''参数：ctlMSG----C1FlexGrid Control  
-    Public Sub CreateNum(ByRef ctlMSG As C1.Win.C1FlexGrid.C1FlexGrid, ByVal iA As Integer)
-        ' Each row gets its own index, so rows above iA keep their text; an iA past the last row
+    Public Sub CreateNum(ByRef ctlMSG As C1.Win.C1FlexGrid.C1FlexGrid, ByVal iFirstRow As Integer)
+        ' Each row gets its own index, so rows above iFirstRow keep their text; an iFirstRow past the last row
         ' writes nothing.
         Dim i As Integer
         With ctlMSG
-            For i = iA To .Rows.Count - 1
+            For i = iFirstRow To .Rows.Count - 1
                 ctlMSG.Item(i, 0) = i
             Next
         End With
