@@ -245,9 +245,7 @@ Public Class msgFormat
  End Sub
  Public Sub New(ByVal Obj As Object, Optional ByVal Row As Integer = -1, Optional ByVal Col As Integer = -1)
   Clear()
-  Dim sText As String
-  sText = GetCell(Obj, Row, Col)
-  If sText = "Err" Then mErrors = 1
+  If GetCell(Obj, Row, Col) = "Err" Then mErrors = 1
  End Sub
  Public Sub New()
   Clear()
