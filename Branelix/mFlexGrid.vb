@@ -42,12 +42,12 @@ Module mFlexGrid
     End Sub
     ''功能：在网格第0列中从指定行起写入行号
     ''参数：ctlMSG----C1FlexGrid Control  
-    Public Sub CreateNum(ByRef ctlMSG As C1.Win.C1FlexGrid.C1FlexGrid, ByVal iA As Integer)
-        ' Each row gets its own index, so rows above iA keep their text; an iA past the last row
+    Public Sub CreateNum(ByRef ctlMSG As C1.Win.C1FlexGrid.C1FlexGrid, ByVal iFirstRow As Integer)
+        ' Each row gets its own index, so rows above iFirstRow keep their text; an iFirstRow past the last row
         ' writes nothing.
         Dim i As Integer
         With ctlMSG
-            For i = iA To .Rows.Count - 1
+            For i = iFirstRow To .Rows.Count - 1
                 ctlMSG.Item(i, 0) = i
             Next
         End With
@@ -129,7 +129,7 @@ Module mFlexGrid
         Dim cPx As Single
         ' Pixels per centimetre: at 96 dpi this is 37.8, so a 30-pixel row shows as about 0.79 cm.
         Using g As Graphics = MSG.CreateGraphics()
-            cPx = g.DpiY / 2.54F
+            cPx = g.DpiY / g_CM
         End Using
         With MSG
             iRow = .Row
@@ -155,7 +155,7 @@ Module mFlexGrid
         Dim cPx As Single
         ' Widths are horizontal, so DpiX is used here rather than DpiY.
         Using g As Graphics = MSG.CreateGraphics()
-            cPx = g.DpiX / 2.54F
+            cPx = g.DpiX / g_CM
         End Using
 
         With MSG
