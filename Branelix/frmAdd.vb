@@ -68,17 +68,17 @@ Public Class frmAdd
 
     Private txtDe(DeFieldNum) As TextBox
     Private txtCl(ClTextNum) As TextBox
-    Private Command3(2) As Button
+    Private cmdClJx(2) As Button
 
     Private Sub frmAdd_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error GoTo ErrorHandler
         Dim bReturn As Integer
-        Dim sTemp As String, tbname As String
+        Dim sCaption As String, tbname As String
 
-        sTemp = Me.Text
+        sCaption = Me.Text
         ' The caption ends in a seven-character suffix; the rest is the key into gData.Tables. A
         ' shorter caption raises an error, and the window is disposed.
-        tbname = Strings.Left(sTemp, Len(sTemp) - 7)
+        tbname = Strings.Left(sCaption, Len(sCaption) - 7)
         mTableName = gData.Tables.Item(tbname)
 
         PublicFunc.IsXP(Me)
@@ -103,9 +103,9 @@ Public Class frmAdd
         txtCl(mCL_Data) = txtClData
         txtCl(mCL_YY) = txtClYY
 
-        Command3(0) = cmdRg
-        Command3(1) = cmdCl
-        Command3(2) = cmdJx
+        cmdClJx(0) = cmdRg
+        cmdClJx(1) = cmdCl
+        cmdClJx(2) = cmdJx
 
         AddFlag = 0
 
@@ -193,7 +193,7 @@ ErrorHandler:
         Dim dgColumn As DataGridTextBoxColumn
         Dim i As Integer
         Dim sColName As String
-        Dim sTemp As String
+        Dim sSQL As String
         Dim sData() As String
         Dim rsDe As DataTable
         Dim rsCl As DataTable
@@ -298,8 +298,8 @@ ErrorHandler:
         ' mlClID holds the largest clid, and the CL auto-increment starts one above it. A new
         ' material row therefore gets mlClID + 1, the value CmdClEnd writes into its DATA row.
         ' Example: a largest clid of 120 gives the new material 121.
-        sTemp = "select max(clid) from " & mTableName.ClTable
-        sData = gData.OpenQuery(sTemp, "|")
+        sSQL = "select max(clid) from " & mTableName.ClTable
+        sData = gData.OpenQuery(sSQL, "|")
         If sData.Length > 0 Then
             mlClID = CLng(sData(0))
             mDataSet.Tables("CL").Columns("clid").AutoIncrement = True
@@ -333,8 +333,8 @@ ErrorHandler:
             dgCl.TableStyles.Add(tstyle)
         End With
 
-        sTemp = "select max(auid) from " & mTableName.DataTable
-        sData = gData.OpenQuery(sTemp, "|")
+        sSQL = "select max(auid) from " & mTableName.DataTable
+        sData = gData.OpenQuery(sSQL, "|")
 
         If sData.Length > 0 Then
             mDataSet.Tables("DATA").Columns("auid").AutoIncrement = True
@@ -416,7 +416,7 @@ ErrorHandler:
         Dim sData As String, i As Integer
         Dim istart As Integer
         Dim ip As Integer, iText As Integer, isum As Integer
-        Dim itst As String
+        Dim sChar As String
         If w = 0 Then
             If giAddMode = 0 Then
                 ' Clear mode empties fields 0..5 but keeps the unit.
@@ -432,11 +432,11 @@ ErrorHandler:
                     sData = sDe(mDE_Debh)
                     istart = 0
                     For i = 1 To Len(sData)
-                        itst = Mid(sData, i, 1)
+                        sChar = Mid(sData, i, 1)
                         '如果这个字符为数字
-                        If itst <= "9" And itst >= "0" Then
+                        If sChar <= "9" And sChar >= "0" Then
                             '如果没有记录起始位置并且这个数字不为零
-                            If istart = 0 And itst <> "0" Then
+                            If istart = 0 And sChar <> "0" Then
                                 '记住数字的起始位置
                                 istart = i     '记住起始位置
                             End If
@@ -448,7 +448,7 @@ ErrorHandler:
                     If istart <> 0 Then
                         iText = Len(sData) - istart + 1
                         isum = CInt(Strings.Right(sData, iText)) + 1
-                        If Len(itst) > iText Then
+                        If Len(sChar) > iText Then
                             istart = istart - 1
                         End If
                         sData = Strings.Left(sData, istart - 1) & CStr(isum)
@@ -666,7 +666,7 @@ ErrorHandler:
         Dim RowP As Integer
         Dim bReturn As Integer
         Dim i As Integer, inx As Integer
-        Dim iNext As Integer
+        Dim iMove As Integer
         Dim ip As Integer
         ' The material boxes have TabIndex 11, 13, 15 and 17, giving RowP 0..3 for name, unit,
         ' price and quantity. txtClYY is not wired to these handlers.
@@ -689,7 +689,7 @@ ErrorHandler:
                     cmdJx.PerformClick()
             End Select
         Else
-            iNext = 0
+            iMove = 0
             If e.KeyCode = Keys.Enter Then  '回车
                 If RowP = 3 Then  '最后一行
                     bReturn = ClFormat()
@@ -715,21 +715,21 @@ ErrorHandler:
                 ' miThisText = 13 means the quantity box already has focus. Focusing it again
                 ' raises no Enter event, so txtAuto is run here directly.
                 If miThisText = 13 And giAddRow = 3 Then txtAuto(txtCl(3), -1)
-                iNext = 1
+                iMove = 1
             ElseIf e.KeyCode = Keys.Up Then   '上键
                 If RowP = 0 Then
                     inx = 3
                 Else
                     inx = RowP - 1
                 End If
-                iNext = 1
+                iMove = 1
             ElseIf e.KeyCode = Keys.Down Then  '下键
                 If RowP = 3 Then
                     inx = 0
                 Else
                     inx = RowP + 1
                 End If
-                iNext = 1
+                iMove = 1
             ElseIf e.KeyCode = Keys.F2 Then
                 ' F2 takes the material selected in dgCl, F3 copies the box above, and F4 repeats
                 ' the last material stored by ClFormat.
@@ -755,7 +755,7 @@ ErrorHandler:
                 txtCl(4).Text = msCl(6)
                 cboClLx.Text = msCl(7)
             End If
-            If iNext = 1 Then
+            If iMove = 1 Then
                 ' The unit is chosen from cboDw, which is shown over the box only while in use;
                 ' cboDw_Leave hides it again.
                 If inx = 1 Then
@@ -793,7 +793,7 @@ ErrorHandler:
     End Sub
 
     Private Function DeFormat() As Integer
-        Dim sString As String, iLen As Integer
+        Dim sLastChar As String, iLen As Integer
         If gbAddJc Then
             '定额项目校对
             Dim djj As Double = Format(Val(txtDe(mDE_Frg).Text) + Val(txtDe(mDE_Fcl).Text) + Val(txtDe(mDE_Fjx).Text), "0.00")
@@ -807,8 +807,8 @@ ErrorHandler:
         ' A machinery cost ending in "." is trimmed ("12." becomes "12", "." becomes "0"), and the
         ' function returns -1. The Enter handler then saves the item through CmdNextDe with no
         ' materials. With no trailing dot it returns 0.
-        sString = Strings.Right(txtDe(mDE_Fjx).Text, 1)
-        If sString = "." Then
+        sLastChar = Strings.Right(txtDe(mDE_Fjx).Text, 1)
+        If sLastChar = "." Then
             iLen = Len(txtDe(mDE_Fjx).Text)
             DeFormat = -1
             If iLen = 1 Then
@@ -969,26 +969,26 @@ ErrorHandler:
     End Sub
 
     Private Sub cmdCl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCl.Click
-        ' Command3 is indexed by miClJx, so the previous button must be reset before miClJx
+        ' cmdClJx is indexed by miClJx, so the previous button must be reset before miClJx
         ' changes.
-        Command3(miClJx).Font = New Font(Command3(miClJx).Font, FontStyle.Regular)
+        cmdClJx(miClJx).Font = New Font(cmdClJx(miClJx).Font, FontStyle.Regular)
         cmdCl.Font = New Font(cmdCl.Font, FontStyle.Bold Or FontStyle.Underline)
         miClJx = 1
-        Frame3.Text = "输入" & Command3(miClJx).Text
+        Frame3.Text = "输入" & cmdClJx(miClJx).Text
     End Sub
 
     Private Sub cmdRG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRg.Click
-        Command3(miClJx).Font = New Font(Command3(miClJx).Font, FontStyle.Regular)
+        cmdClJx(miClJx).Font = New Font(cmdClJx(miClJx).Font, FontStyle.Regular)
         cmdRg.Font = New Font(cmdCl.Font, FontStyle.Bold Or FontStyle.Underline)
         miClJx = 0
-        Frame3.Text = "输入" & Command3(miClJx).Text
+        Frame3.Text = "输入" & cmdClJx(miClJx).Text
     End Sub
 
     Private Sub cmdJx_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdJx.Click
-        Command3(miClJx).Font = New Font(Command3(miClJx).Font, FontStyle.Regular)
+        cmdClJx(miClJx).Font = New Font(cmdClJx(miClJx).Font, FontStyle.Regular)
         cmdJx.Font = New Font(cmdCl.Font, FontStyle.Bold Or FontStyle.Underline)
         miClJx = 2
-        Frame3.Text = "输入" & Command3(miClJx).Text
+        Frame3.Text = "输入" & cmdClJx(miClJx).Text
     End Sub
 
     Private Sub cboDw_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboDw.KeyPress
@@ -1011,8 +1011,8 @@ ErrorHandler:
 
     Private Sub CmdClEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdClEnd.Click
         Dim bReturn As Boolean
-        Dim rowN As Integer, ic As Integer, rTemp As DataRow
-        Dim sfindDe() As DataRow
+        Dim iCode As Integer, ic As Integer, rTemp As DataRow
+        Dim rFoundCl() As DataRow
         Dim clID As Long
         Dim ms As C1.Win.C1FlexGrid.C1FlexGrid, jjje As Double, rJj As Double
         Dim inx As Integer
@@ -1052,13 +1052,13 @@ ErrorHandler:
                 If mDataSet.Tables("CL").Rows.Count > 0 Then
                     ' A material is matched by name and unit together. A match reuses its clid;
                     ' otherwise a new CL row is added.
-                    sfindDe = mDataSet.Tables("CL").Select("xmname='" & Replace(CStr(ms.Item(inx, 1)), "'", "''") & "' and dy='" & Replace(CStr(ms.Item(inx, 2)), "'", "''") & "'")
-                    If sfindDe.Length = 0 Then '无此材料，添加此材料到材料数据库
+                    rFoundCl = mDataSet.Tables("CL").Select("xmname='" & Replace(CStr(ms.Item(inx, 1)), "'", "''") & "' and dy='" & Replace(CStr(ms.Item(inx, 2)), "'", "''") & "'")
+                    If rFoundCl.Length = 0 Then '无此材料，添加此材料到材料数据库
                         bReturn = True
                     Else
                         '已有此材料
                         bReturn = False
-                        clID = CLng(sfindDe(0).Item("clid"))
+                        clID = CLng(rFoundCl(0).Item("clid"))
                     End If
                 Else
                     '无记录
@@ -1071,8 +1071,8 @@ ErrorHandler:
                         rTemp.Item("Dy") = msgCl.Item(inx, 2)
                         rTemp.Item("Dj") = msgCl.Item(inx, 3)
                         rTemp.Item("deyy") = msgCl.Item(inx, 7)
-                        rowN = DataADO.IntCLLx(CStr(msgCl.Item(inx, 8)))
-                        rTemp.Item("lx") = rowN
+                        iCode = DataADO.IntCLLx(CStr(msgCl.Item(inx, 8)))
+                        rTemp.Item("lx") = iCode
                         .Rows.Add(rTemp)
                     End With
                     ' The auto-increment value the new CL row received from the seed set in
@@ -1087,14 +1087,14 @@ ErrorHandler:
                     rTemp.Item("debh") = mDataSet.Tables("DE").Rows(mDataSet.Tables("DE").Rows.Count - 1).Item("debh")
                     rTemp.Item("clID") = clID
                     rTemp.Item("Data") = msgCl.Item(inx, 4)
-                    rowN = CInt(Val(msgCl.Item(inx, 5)))
+                    iCode = CInt(Val(msgCl.Item(inx, 5)))
                     ' Type is capped at 2 and the pricing flag at 1, the same ranges SetmsCl1
                     ' uses.
-                    If rowN > 2 Then rowN = 2
-                    rTemp.Item("Type") = rowN
-                    rowN = CInt(Val(msgCl.Item(inx, 6)))
-                    If rowN > 1 Then rowN = 1
-                    rTemp.Item("cljj") = rowN
+                    If iCode > 2 Then iCode = 2
+                    rTemp.Item("Type") = iCode
+                    iCode = CInt(Val(msgCl.Item(inx, 6)))
+                    If iCode > 1 Then iCode = 1
+                    rTemp.Item("cljj") = iCode
                     .Rows.Add(rTemp)
                 End With
                 bReturn = gData.UpDateData(mSQL_Cl, mDataSet, "CL")
