@@ -141,14 +141,12 @@ Public Class frmAdd
         ClEnabled(False)
         SetText(0)
 
-        Dim ms As DataGrid = dgTheCl
-        With ms
+        With dgTheCl
             .Left = dgCl.Left
             .Top = dgCl.Top
             .Width = dgCl.Width
             .Height = dgCl.Height
         End With
-        ms = Nothing
         With msgCl
             .Visible = False
             .Cols.Count = 9
@@ -553,10 +551,8 @@ ErrorHandler:
     End Sub
 
     Private Sub txtDe_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDebh.KeyPress, txtXmmc.KeyPress, txtDw.KeyPress, txtJJ.KeyPress, txtFrg.KeyPress, txtFcl.KeyPress, txtFjx.KeyPress
-        Dim retchar As String
-        retchar = e.KeyChar
         ' Enter is swallowed so it adds nothing to the box; navigation is done in KeyDown.
-        If retchar = Chr(13) Then
+        If e.KeyChar = Chr(13) Then
             e.Handled = True
         End If
     End Sub
@@ -655,9 +651,7 @@ ErrorHandler:
     End Sub
 
     Private Sub txtCl_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtClName.KeyPress, txtClDw.KeyPress, txtClDj.KeyPress, txtClData.KeyPress
-        Dim retchar As String
-        retchar = e.KeyChar
-        If retchar = Chr(13) Then
+        If e.KeyChar = Chr(13) Then
             e.Handled = True
         End If
     End Sub
@@ -992,9 +986,7 @@ ErrorHandler:
     End Sub
 
     Private Sub cboDw_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboDw.KeyPress
-        Dim retchar As String
-        retchar = e.KeyChar
-        If retchar = Chr(13) Then
+        If e.KeyChar = Chr(13) Then
             txtCl(1).Text = cboDw.Text
             If txtCl(1).Text = "元" Then
                 txtCl(2).Text = "1.00"
@@ -1187,7 +1179,6 @@ ErrorHandler:
     Private Sub dgCl_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgCl.CurrentCellChanged
         Dim i As Integer
         Dim ms As DataGrid
-        Dim rowSp As DataGridCell, rowTempSp As DataGridCell
 
         ms = dgCl
 
@@ -1199,15 +1190,13 @@ ErrorHandler:
             End If
         Next i
 
-        rowTempSp = ms.CurrentCell
-        If Not IsDBNull(ms.Item(rowTempSp.RowNumber, 4)) Then
+        If Not IsDBNull(ms.Item(ms.CurrentCell.RowNumber, 4)) Then
             txtCl(4).Text = CStr(ms.Item(ms.CurrentCell.RowNumber, 4))
         Else
             txtCl(4).Text = ""
         End If
 
-        rowSp = ms.CurrentCell
-        If Not IsDBNull(ms.Item(rowSp.RowNumber, 5)) Then
+        If Not IsDBNull(ms.Item(ms.CurrentCell.RowNumber, 5)) Then
             ' Column 5 is the material class index for cboClLx.
             cboClLx.SelectedIndex = CInt(ms.Item(ms.CurrentCell.RowNumber, 5))
         Else
