@@ -1016,11 +1016,11 @@ ErrorHandler:
                 For inx = 1 To AddFlag - 1
                     ic = CInt(Val(ms.Item(inx, 6)))
                     If ic = 0 Then
-                        jjje = jjje + CDbl(Val(ms.Item(inx, 3))) * CDbl(Val(ms.Item(inx, 4)))
+                        jjje = jjje + Val(ms.Item(inx, 3)) * Val(ms.Item(inx, 4))
                     End If
                 Next inx
                 ms = Nothing
-                rJj = CDbl(Val(txtDe(mDE_Fcl).Text))
+                rJj = Val(txtDe(mDE_Fcl).Text)
                 If Math.Abs(rJj - jjje) > 0.02 Then
                     Call Beep()
                     MsgBox("您所输入的材料可能存在错误，请检查修改后单击结束按钮。", vbOKOnly, "输入数据错误")
