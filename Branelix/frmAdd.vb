@@ -489,7 +489,7 @@ ErrorHandler:
                     iText = 1
                 End If
                 CheckCljj.Checked = CBool(Val(iText))
-                txtCl(4).Text = msCl1(CldispSp - 1, 6)
+                txtCl(mCL_YY).Text = msCl1(CldispSp - 1, 6)
                 ' The class is stored as an index into cboClLx's items, with 0 the empty entry.
                 cboClLx.SelectedIndex = CInt(Val(msCl1(CldispSp - 1, 7)))
             End If
@@ -572,8 +572,8 @@ ErrorHandler:
                 ' unit.
                 If RowP = 5 + IIf(gbAddDy, 0, 1) Then
                     ' Repeats until a unit is typed; an empty answer or Cancel asks again.
-                    Do While txtDe(6).Text = ""
-                        txtDe(6).Text = InputBox("您还没有输入主单位！" & vbCrLf & "请输入：", "主单位", "")
+                    Do While txtDe(mDE_Dw).Text = ""
+                        txtDe(mDE_Dw).Text = InputBox("您还没有输入主单位！" & vbCrLf & "请输入：", "主单位", "")
                     Loop
                     ' DeFormat returns 0 to start material entry, -1 to save the item alone, or 2
                     ' when the cost check fails. The 2 is then used as the index of the box to
@@ -708,7 +708,7 @@ ErrorHandler:
 
                 ' miThisText = 13 means the quantity box already has focus. Focusing it again
                 ' raises no Enter event, so txtAuto is run here directly.
-                If miThisText = 13 And giAddRow = 3 Then txtAuto(txtCl(3), -1)
+                If miThisText = 13 And giAddRow = 3 Then txtAuto(txtCl(mCL_Data), -1)
                 iMove = 1
             ElseIf e.KeyCode = Keys.Up Then   '上键
                 If RowP = 0 Then
@@ -728,7 +728,7 @@ ErrorHandler:
                 ' F2 takes the material selected in dgCl, F3 copies the box above, and F4 repeats
                 ' the last material stored by ClFormat.
                 Call dgCl_CurrentCellChanged(New Object, New System.EventArgs())
-                txtCl(3).Focus()
+                txtCl(mCL_Data).Focus()
             ElseIf e.KeyCode = Keys.F3 Then
                 If RowP > 1 Then
                     txtCl(RowP).Text = txtCl(RowP - 1).Text
@@ -746,7 +746,7 @@ ErrorHandler:
                     cmdJx.PerformClick()
                 End If
                 CheckCljj.Checked = CBool(Val(msCl(5)))
-                txtCl(4).Text = msCl(6)
+                txtCl(mCL_YY).Text = msCl(6)
                 cboClLx.Text = msCl(7)
             End If
             If iMove = 1 Then
@@ -779,9 +779,9 @@ ErrorHandler:
         If RowP = 1 Then
             ' A unit of 元 means the quantity is an amount of money, so the price is fixed at 1.00
             ' and focus jumps to the quantity.
-            If txtCl(1).Text = "元" Then
-                txtCl(2).Text = "1.00"
-                txtCl(3).Focus()
+            If txtCl(mCL_Dw).Text = "元" Then
+                txtCl(mCL_Dj).Text = "1.00"
+                txtCl(mCL_Data).Focus()
             End If
         End If
     End Sub
@@ -822,10 +822,10 @@ ErrorHandler:
         If txtCl(mCL_Data).Text = "  " Or txtCl(mCL_Data).Text = "   " Then
             ClFormat = 2
         Else
-            msCl(0) = txtCl(0).Text
-            msCl(1) = txtCl(1).Text
-            msCl(2) = txtCl(2).Text
-            msCl(3) = txtCl(3).Text
+            msCl(0) = txtCl(mCL_Xmname).Text
+            msCl(1) = txtCl(mCL_Dw).Text
+            msCl(2) = txtCl(mCL_Dj).Text
+            msCl(3) = txtCl(mCL_Data).Text
             msCl(4) = CStr(miClJx)
             ' With giAddCljj nonzero the checkbox is hidden and the pricing flag comes from the
             ' price: a zero price gives 1 (not priced), any other price gives 0.
@@ -838,7 +838,7 @@ ErrorHandler:
                     msCl(5) = CStr(0)
                 End If
             End If
-            msCl(6) = txtCl(4).Text
+            msCl(6) = txtCl(mCL_YY).Text
             msCl(7) = cboClLx.Text
             With msgCl
                 Dim i As Short
@@ -930,10 +930,10 @@ ErrorHandler:
         If miChange <> 0 Then Exit Sub
         ms = msgDisp
         j = ms.Row
-        txtCl(0).Text = CStr(ms.Item(j, 1))       '名称
-        txtCl(1).Text = CStr(ms.Item(j, 2))       '单位
-        txtCl(2).Text = CStr(ms.Item(j, 3))       '单价
-        txtCl(3).Text = CStr(ms.Item(j, 4))       '数量
+        txtCl(mCL_Xmname).Text = CStr(ms.Item(j, 1))       '名称
+        txtCl(mCL_Dw).Text = CStr(ms.Item(j, 2))       '单位
+        txtCl(mCL_Dj).Text = CStr(ms.Item(j, 3))       '单价
+        txtCl(mCL_Data).Text = CStr(ms.Item(j, 4))       '数量
         If CStr(ms.Item(j, 5)) = "" Then          '类型
             i = 1
         Else
@@ -953,7 +953,7 @@ ErrorHandler:
         CheckCljj.Checked = CBool(Val(iCljj))
         ' Later Enter presses continue from the clicked row.
         CldispSp = j
-        txtCl(4).Text = ms.Item(j, 7).ToString    '引用定额
+        txtCl(mCL_YY).Text = ms.Item(j, 7).ToString    '引用定额
         If Not IsDBNull(ms.Item(j, 8)) Then
             ' The class is stored as an index into cboClLx's items, with 0 the empty entry.
             cboClLx.SelectedIndex = CInt(Val(ms.Item(j, 8)))
@@ -987,12 +987,12 @@ ErrorHandler:
 
     Private Sub cboDw_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboDw.KeyPress
         If e.KeyChar = Chr(13) Then
-            txtCl(1).Text = cboDw.Text
-            If txtCl(1).Text = "元" Then
-                txtCl(2).Text = "1.00"
-                txtCl(3).Focus()
+            txtCl(mCL_Dw).Text = cboDw.Text
+            If txtCl(mCL_Dw).Text = "元" Then
+                txtCl(mCL_Dj).Text = "1.00"
+                txtCl(mCL_Data).Focus()
             Else
-                txtCl(2).Focus()
+                txtCl(mCL_Dj).Focus()
             End If
         End If
     End Sub
@@ -1113,9 +1113,9 @@ ErrorHandler:
             Call ClEnabled(False)
             ' In auto-numbering mode the code is already filled in, so focus goes to the name.
             If gbAddAutoDebh Then
-                txtDe(1).Focus()
+                txtDe(mDE_Xmmc).Focus()
             Else
-                txtDe(0).Focus()
+                txtDe(mDE_Debh).Focus()
             End If
             msgDisp.Visible = False
             msgCl.Visible = False
@@ -1191,9 +1191,9 @@ ErrorHandler:
         Next i
 
         If Not IsDBNull(ms.Item(ms.CurrentCell.RowNumber, 4)) Then
-            txtCl(4).Text = CStr(ms.Item(ms.CurrentCell.RowNumber, 4))
+            txtCl(mCL_YY).Text = CStr(ms.Item(ms.CurrentCell.RowNumber, 4))
         Else
-            txtCl(4).Text = ""
+            txtCl(mCL_YY).Text = ""
         End If
 
         If Not IsDBNull(ms.Item(ms.CurrentCell.RowNumber, 5)) Then
