@@ -20,7 +20,7 @@ Public Class FrmAddCl
     End Sub
 
     Private Sub FrmAddCl_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim i As Integer, sTmp() As String
+        Dim i As Integer, sFields() As String
         IsXP(Me)
         mdtCl = gData.OpenQueryT("SELECT xmname, dy, dj FROM " & msClTable & " ORDER BY xmname ASC")
         If mdtCl IsNot Nothing Then
@@ -32,14 +32,14 @@ Public Class FrmAddCl
         cboJj.SelectedIndex = 0
         cboFl.SelectedIndex = 0
         If mData <> "" Then
-            sTmp = Split(mData, vbTab)
-            txtName.Text = sTmp(0)
-            txtDw.Text = sTmp(1)
-            txtDj.Text = sTmp(2)
-            txtSl.Text = sTmp(3)
-            cboLx.Text = sTmp(4)
-            cboJj.Text = sTmp(5)
-            cboFl.Text = sTmp(6)
+            sFields = Split(mData, vbTab)
+            txtName.Text = sFields(0)
+            txtDw.Text = sFields(1)
+            txtDj.Text = sFields(2)
+            txtSl.Text = sFields(3)
+            cboLx.Text = sFields(4)
+            cboJj.Text = sFields(5)
+            cboFl.Text = sFields(6)
         End If
     End Sub
 
