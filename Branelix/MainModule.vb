@@ -59,13 +59,13 @@ Partial Module MainModule
             Cursor.Current = Cursors.WaitCursor
             Dim iA As Integer, sA As String
             iA = FindFreeIndex()
-            If iType = 2 Then
+            If iType = FormType.Js Then
                 giJsNum = giJsNum + 1
                 sA = sStr & " (计算) - " & gWork.NoPathName
-            ElseIf iType = 3 Then
+            ElseIf iType = FormType.Add Then
                 giAddNum = giAddNum + 1
                 sA = sStr & " (添加定额)"
-            ElseIf iType = 4 Then
+            ElseIf iType = FormType.Sheet Then
                 giSheetNum = giSheetNum + 1
                 If sStr <> "" Then
                     sA = sStr
