@@ -20,7 +20,7 @@ Partial Module MainModule
     ''' Called with True before the first window opens (LoadNewD) and with False after the last one
     ''' closes (UNForm): enables or disables the main window's commands that act on a window.
     ''' </summary>
-    Public Sub HideAll(ByVal bFlag As Boolean)
+    Public Sub SetWindowCommands(ByVal bFlag As Boolean)
         frmM.EnableWindowCommands(bFlag)
     End Sub
 

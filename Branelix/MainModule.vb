@@ -80,7 +80,7 @@ Partial Module MainModule
             ' Only the first window opened while none is registered becomes the current form
             ' number.
             If colForms.Count = 0 Then
-                HideAll(True)
+                SetWindowCommands(True)
                 giFormNum = iA
             End If
             colForms.Add(frmD, iA)
@@ -193,13 +193,13 @@ L0:     ShowErrMsg()
     End Sub
     ''' <summary>
     ''' sA is the slot index as text, as held in a form's Tag; an empty string does nothing.
-    ''' Removing the last window calls HideAll(False), the reverse of the call in LoadNewD.
+    ''' Removing the last window calls SetWindowCommands(False), the reverse of the call in LoadNewD.
     ''' </summary>
     Public Sub UNForm(ByVal sA As String)
         If sA = "" Then Exit Sub
         MainModule.FState(CInt(sA)).Deleted = True
         MainModule.FState(CInt(sA)).Type = 0
         colForms.Remove(sA)
-        If colForms.Count = 0 Then HideAll(False)
+        If colForms.Count = 0 Then SetWindowCommands(False)
     End Sub
 End Module

@@ -56,7 +56,7 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' HideAll: True while at least one window is open, False when none is. Switches the commands
+    ''' SetWindowCommands: True while at least one window is open, False when none is. Switches the commands
     ''' that act on a window.
     ''' </summary>
     Public Sub EnableWindowCommands(ByVal bFlag As Boolean)
