@@ -173,9 +173,9 @@ L0:     ShowErrMsg()
         End If
         frmM.stBarMain.Refresh()
     End Sub
-    Public Sub ShowProgressBar(ByVal bType As Boolean, Optional ByVal iMax As Integer = 100)
+    Public Sub ShowProgressBar(ByVal bShow As Boolean, Optional ByVal iMax As Integer = 100)
         With frmM
-            If bType Then
+            If bShow Then
                 .stBarMain.Panels(1).BorderStyle = StatusBarPanelBorderStyle.None
                 ' Lets pending layout run before the panel widths are read, so the bar covers
                 ' panel 1 just right of panel 0.
