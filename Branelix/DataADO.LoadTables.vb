@@ -14,7 +14,7 @@ Partial Public Class DataADO
     Public Function LoadTables() As Integer
         Dim tbl As DataTable
         Dim sTBLName() As String
-        Dim sTBLName2(,) As String
+        Dim sTBLSets(,) As String
         Dim iA, i, iOk As Integer
         Dim bSub As Boolean
         Dim sT As String
@@ -45,15 +45,15 @@ Partial Public Class DataADO
         Next
         mFuLuTableFlag = mFuLuTable.DeTable <> "" And mFuLuTable.ClTable <> "" And mFuLuTable.DataTable <> "" And mFuLuTable.DirTable <> ""
 
-        ReDim sTBLName2(iA, 3)
-        iOk = SetDETableName(sTBLName, sTBLName2, iA)
+        ReDim sTBLSets(iA, 3)
+        iOk = SetDETableName(sTBLName, sTBLSets, iA)
         mTables = New DeTableNames
         For i = 0 To iOk
             tn = New DeTableName
-            tn.DeTable = sTBLName2(i, 0)
-            tn.ClTable = sTBLName2(i, 1)
-            tn.DataTable = sTBLName2(i, 2)
-            tn.DirTable = sTBLName2(i, 3)
+            tn.DeTable = sTBLSets(i, 0)
+            tn.ClTable = sTBLSets(i, 1)
+            tn.DataTable = sTBLSets(i, 2)
+            tn.DirTable = sTBLSets(i, 3)
             mTables.Add(tn, Mid(tn.DeTable, 3))
         Next
 

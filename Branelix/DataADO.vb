@@ -159,7 +159,7 @@ Public Class DataADO
     End Function
 
     '设置定额表内容,返回分了几个表
-    Private Function SetDETableName(ByVal sTBLName As String(), ByVal sTBLName2 As String(,), ByVal iA As Integer) As Integer
+    Private Function SetDETableName(ByVal sTBLName As String(), ByVal sTBLSets As String(,), ByVal iA As Integer) As Integer
         Dim bP2 As Boolean
         Dim iI, iT, iJ, iK, iOk As Integer
         Dim tLen As Integer
@@ -177,7 +177,7 @@ Public Class DataADO
 
             If sTBLName(iI) <> "" Then
                 If Left(sTBLName(iI), tLen) = "DE" Then '存在记录
-                    sTBLName2(iT, 0) = sTBLName(iI)
+                    sTBLSets(iT, 0) = sTBLName(iI)
                     iJ = iJ + 1
                     '下面的体现定额名
                     sO = Right(sTBLName(iI), Len(sTBLName(iI)) - tLen)
@@ -192,12 +192,12 @@ Public Class DataADO
                                 sT = Left(sTBLName(iK), Len(sTBLName(iK)) - oLen)
                                 Select Case sT
                                     Case "CL"
-                                        sTBLName2(iT, 1) = sTBLName(iK)
+                                        sTBLSets(iT, 1) = sTBLName(iK)
                                         bP2 = True
                                     Case "DATA"
-                                        sTBLName2(iT, 2) = sTBLName(iK)
+                                        sTBLSets(iT, 2) = sTBLName(iK)
                                     Case "DIR"
-                                        sTBLName2(iT, 3) = sTBLName(iK)
+                                        sTBLSets(iT, 3) = sTBLName(iK)
                                     Case Else
                                         GoTo bp3
                                 End Select
@@ -214,7 +214,7 @@ bp3:
                         For iK = 0 To iA
                             If Left(sTBLName(iK), 2) = "CL" Then
                                 If InStr(sTBLName(iK), sO) <> 0 Then
-                                    sTBLName2(iT, 1) = sTBLName(iK)
+                                    sTBLSets(iT, 1) = sTBLName(iK)
                                     iOk = iOk + 1
                                     iT = iT + 1
                                     Exit For
