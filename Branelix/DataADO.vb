@@ -482,7 +482,7 @@ bp3:
         Dim obj As Object
         Dim row As DataRow
         ' Bit 1 means fill fgCl, and bit 2 means fill msCl. Both can be set, for example 3.
-        Dim objNeed As Integer  '控制呈现什么信息。
+        Dim iNeed As Integer  '控制呈现什么信息。
         '第1位,控制 fgCl赋值
         '第2位,控制 msCl赋值。
 
@@ -490,16 +490,16 @@ bp3:
         If sQuery = "" Then Exit Function
         bP1 = False
         bP2 = False
-        objNeed = 0
-        If Not fgCl Is Nothing Then objNeed = objNeed + 1
-        If Not msCl Is Nothing Then objNeed = objNeed + 2
+        iNeed = 0
+        If Not fgCl Is Nothing Then iNeed = iNeed + 1
+        If Not msCl Is Nothing Then iNeed = iNeed + 2
 
         '----
 
         tbl = Me.OpenQueryT(sQuery)
 
         ' Starts msCl with one element, so an empty result still leaves an array of length 1.
-        If (objNeed And 2) <> 0 Then ReDim msCl(0)
+        If (iNeed And 2) <> 0 Then ReDim msCl(0)
         ' When the query fails, the result is "|". Zero rows gives Nothing.
         If Not tbl Is Nothing Then
             With tbl
@@ -507,17 +507,17 @@ bp3:
                 For i = 0 To mrows - 1
                     '把一个记录完全填入fgCL与msCl()  
                     '数量、经调、未计价、材料类型
-                    If (objNeed And 1) <> 0 Then fgCl.Item(i + 1, 0) = i + 1
+                    If (iNeed And 1) <> 0 Then fgCl.Item(i + 1, 0) = i + 1
                     '名称
                     obj = .Rows(i)("xmname")
-                    If (objNeed And 1) <> 0 Then fgCl.Item(i + 1, 1) = obj
+                    If (iNeed And 1) <> 0 Then fgCl.Item(i + 1, 1) = obj
                     ' Each record is a tab-separated string with a trailing tab, and records
                     ' are joined by "|". For example, brick, piece, 0.5, 1.2, type 1, CLjj 0,
                     ' Lx null gives "brick\tpiece\t0.50\t1.2\t材料\t计价\t\t|".
                     s = s & obj & vbTab
                     '单位
                     obj = .Rows(i)("dy")
-                    If (objNeed And 1) <> 0 Then fgCl.Item(i + 1, 2) = obj
+                    If (iNeed And 1) <> 0 Then fgCl.Item(i + 1, 2) = obj
                     s = s & obj & vbTab
                     '单价
                     obj = .Rows(i)("dj")
@@ -528,7 +528,7 @@ bp3:
                     End If
                     ' The grid gets the raw price, while the string gets it formatted to two
                     ' decimals.
-                    If (objNeed And 1) <> 0 Then fgCl.Item(i + 1, 3) = obj
+                    If (iNeed And 1) <> 0 Then fgCl.Item(i + 1, 3) = obj
                     s = s & sT & vbTab
                     '定额用量
                     obj = .Rows(i)("data")
@@ -537,13 +537,13 @@ bp3:
                     Else
                         sT = obj
                     End If
-                    If (objNeed And 1) <> 0 Then fgCl.Item(i + 1, 4) = obj
+                    If (iNeed And 1) <> 0 Then fgCl.Item(i + 1, 4) = obj
                     s = s & sT & vbTab
                     '材料类型
                     obj = .Rows(i)("type")
                     If IsDBNull(obj) Then obj = 1
                     sT = StrCLType(obj)
-                    If (objNeed And 1) <> 0 Then fgCl.Item(i + 1, 5) = sT
+                    If (iNeed And 1) <> 0 Then fgCl.Item(i + 1, 5) = sT
                     s = s & sT & vbTab
                     '未计价
                     If bP1 = False Then
@@ -554,7 +554,7 @@ bp3:
                             Else
                                 sT = "未计价"
                             End If
-                            If (objNeed And 1) <> 0 Then fgCl.Item(i + 1, 6) = sT
+                            If (iNeed And 1) <> 0 Then fgCl.Item(i + 1, 6) = sT
                             s = s & sT & vbTab
                         Catch ex As System.ArgumentException
                             bP1 = True
@@ -570,7 +570,7 @@ bp3:
                             Else
                                 sT = StrCLLx(obj)
                             End If
-                            If (objNeed And 1) <> 0 Then fgCl.Item(i + 1, 7) = sT
+                            If (iNeed And 1) <> 0 Then fgCl.Item(i + 1, 7) = sT
                             s = s & sT & vbTab
                         Catch ex As System.ArgumentException
                             bP2 = True
@@ -578,8 +578,8 @@ bp3:
                     End If
                     ' Adds a row to the grid for each record, so the grid always has one spare
                     ' row after the last record.
-                    If (objNeed And 1) <> 0 Then fgCl.AddItem("")
-                    If (objNeed And 2) <> 0 Then
+                    If (iNeed And 1) <> 0 Then fgCl.AddItem("")
+                    If (iNeed And 2) <> 0 Then
                         ' Replaces the caller's array, because msCl is passed ByRef.
                         ReDim Preserve msCl(i)
                         msCl(i) = s
