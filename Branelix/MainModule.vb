@@ -59,13 +59,13 @@ Partial Module MainModule
             Cursor.Current = Cursors.WaitCursor
             Dim iA As Integer, sA As String
             iA = FindFreeIndex()
-            If iType = 2 Then
+            If iType = FormType.Js Then
                 giJsNum = giJsNum + 1
                 sA = sStr & " (计算) - " & gWork.NoPathName
-            ElseIf iType = 3 Then
+            ElseIf iType = FormType.Add Then
                 giAddNum = giAddNum + 1
                 sA = sStr & " (添加定额)"
-            ElseIf iType = 4 Then
+            ElseIf iType = FormType.Sheet Then
                 giSheetNum = giSheetNum + 1
                 If sStr <> "" Then
                     sA = sStr
@@ -80,7 +80,7 @@ Partial Module MainModule
             ' Only the first window opened while none is registered becomes the current form
             ' number.
             If colForms.Count = 0 Then
-                HideAll(True)
+                SetWindowCommands(True)
                 giFormNum = iA
             End If
             colForms.Add(frmD, iA)
@@ -173,9 +173,9 @@ L0:     ShowErrMsg()
         End If
         frmM.stBarMain.Refresh()
     End Sub
-    Public Sub ShowProgressBar(ByVal bType As Boolean, Optional ByVal iMax As Integer = 100)
+    Public Sub ShowProgressBar(ByVal bShow As Boolean, Optional ByVal iMax As Integer = 100)
         With frmM
-            If bType Then
+            If bShow Then
                 .stBarMain.Panels(1).BorderStyle = StatusBarPanelBorderStyle.None
                 ' Lets pending layout run before the panel widths are read, so the bar covers
                 ' panel 1 just right of panel 0.
@@ -193,13 +193,13 @@ L0:     ShowErrMsg()
     End Sub
     ''' <summary>
     ''' sA is the slot index as text, as held in a form's Tag; an empty string does nothing.
-    ''' Removing the last window calls HideAll(False), the reverse of the call in LoadNewD.
+    ''' Removing the last window calls SetWindowCommands(False), the reverse of the call in LoadNewD.
     ''' </summary>
     Public Sub UNForm(ByVal sA As String)
         If sA = "" Then Exit Sub
         MainModule.FState(CInt(sA)).Deleted = True
         MainModule.FState(CInt(sA)).Type = 0
         colForms.Remove(sA)
-        If colForms.Count = 0 Then HideAll(False)
+        If colForms.Count = 0 Then SetWindowCommands(False)
     End Sub
 End Module
