@@ -126,7 +126,7 @@ Public Class frmNewWork
             .JSDW = txtJSDW.Text
             .JZMJ = Val(txtJZMJ.Text)
 
-            If Check1.CheckState = 1 Then
+            If Check1.CheckState = CheckState.Checked Then
                 ' "-1" marks custom rates. OpenProg checks for it to restore Check1.
                 .QFJB = "-1"
             Else
@@ -296,7 +296,7 @@ ErrorHandler:
                 cboQFJB.Text = gsUser(2)
                 cboQFJB2.SelectedIndex = gsUser(3)
                 If Val(gsUser(4)) <> 0 Then
-                    Check1.CheckState = 1
+                    Check1.CheckState = CheckState.Checked
                 End If
             Else
                 cboQFJB.SelectedIndex = 2
@@ -358,7 +358,7 @@ ErrorHandler:
             txtJSDW.Text = .JSDW
             txtJZMJ.Text = .JZMJ
             If .QFJB = "-1" Then
-                Check1.CheckState = 1
+                Check1.CheckState = CheckState.Checked
             Else
                 cboQFJB.Text = .QFJB
             End If

@@ -39,7 +39,7 @@ Friend Class frmOptions
             ' ShowDialog returns DialogResult, and OK has the value 1, so only an OK choice is
             ' kept.
             I = .ShowDialog()
-            If I = 1 Then
+            If I = DialogResult.OK Then
                 lblFileName.Text = .FileName
             Else
                 Exit Sub
@@ -220,7 +220,7 @@ Friend Class frmOptions
             .FilterIndex = 1
             .DefaultExt = "sht"
             I = .ShowDialog()
-            If I = 1 Then
+            If I = DialogResult.OK Then
                 If Not ObjSheet Is Nothing Then CType(ObjSheet, TextBox).Text = .FileName
             Else
                 Exit Sub
@@ -243,9 +243,9 @@ Friend Class frmOptions
         calcTxtWidth.Text = giMsgCellBKWidth
 
         '计算
-        If gsNewClScj <> "" Then chkNewSCJ.CheckState = 1
+        If gsNewClScj <> "" Then chkNewSCJ.CheckState = CheckState.Checked
         If gsClScj <> "" Then
-            chkNewSCJforFile.CheckState = 1
+            chkNewSCJforFile.CheckState = CheckState.Checked
             lblFileName.Text = gsClScj
         Else
             calcText1.Enabled = False
@@ -258,7 +258,7 @@ Friend Class frmOptions
             calcAutoSaveTimer.CheckState = CheckState.Unchecked
             calcTxtAutoSaveTimer.Enabled = False
         Else
-            calcAutoSaveTimer.CheckState = 1
+            calcAutoSaveTimer.CheckState = CheckState.Checked
         End If
         calcTxtAutoSaveTimer.Text = giAutoSaveTimer
 
