@@ -887,17 +887,17 @@ L0:
 			For i = 1 To ii
 				If CInt(.Rows(i).UserData) = 0 Then
 					If i < ii Then
-						CType(msg, C1.Win.C1FlexGrid.C1FlexGrid).Item(i + 1, 0) = Nothing
+						msg.Item(i + 1, 0) = Nothing
 					End If
-					CType(msg, C1.Win.C1FlexGrid.C1FlexGrid).Item(i, 0) = i
+					msg.Item(i, 0) = i
 				End If
 			Next
 
 			For i = 1 To j
 				If i < j Then
-					CType(msg, C1.Win.C1FlexGrid.C1FlexGrid).Item(0, i + 1) = Nothing
+					msg.Item(0, i + 1) = Nothing
 				End If
-				CType(msg, C1.Win.C1FlexGrid.C1FlexGrid).Item(0, i) = Chr(65 + (i - 1))
+				msg.Item(0, i) = Chr(65 + (i - 1))
 			Next
 		End With
 	End Sub
