@@ -28,17 +28,12 @@ Public Class frmNewWork
 	''' choice stays.
 	''' </summary>
 	Private Sub cmdListDEK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdListDEK.Click
-        Dim I As Integer
-        Dim filterstring As String
-
         With OpenFileDlg
             .InitialDirectory = gsPathName & "\dek"
-            filterstring = "数据(定额)文件 (*.mdb)|*.mdb"
-            .Filter = filterstring
+            .Filter = "数据(定额)文件 (*.mdb)|*.mdb"
             .FilterIndex = 1
             .DefaultExt = "MDB"
-            I = .ShowDialog()
-            If I = System.Windows.Forms.DialogResult.OK Then
+            If .ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 msDEKPath = IO.Path.GetDirectoryName(.FileName)
                 msDEKName = IO.Path.GetFileName(.FileName)
             Else
@@ -52,18 +47,13 @@ Public Class frmNewWork
     ''' the sheet list gives.
     ''' </summary>
     Private Sub cmdListSheet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdListSheet.Click
-        Dim I As Integer
-        Dim filterstring As String
-
         With OpenFileDlg
             .InitialDirectory = gsPathName + "\sheet"
-            filterstring = "表格文件 (*.sht)|*.sht"
-            .Filter = filterstring
+            .Filter = "表格文件 (*.sht)|*.sht"
             .FilterIndex = 1
             .DefaultExt = "SHT"
 
-            I = .ShowDialog()
-            If I = DialogResult.OK Then
+            If .ShowDialog() = DialogResult.OK Then
                 SelectTxtSHT(.FileName)
             Else
                 Exit Sub

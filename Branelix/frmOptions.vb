@@ -26,20 +26,14 @@ Friend Class frmOptions
     End Sub
 
     Private Sub calcbtnd1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Calcbtn1.Click
-        Dim I As Integer
-        Dim nFilter As String
-
-        nFilter = "市场价文件(*.scj)|*.scj"
-
         With OpenFileDlg
             .InitialDirectory = gsPathName & "\dek"
-            .Filter = nFilter
+            .Filter = "市场价文件(*.scj)|*.scj"
             .FilterIndex = 1
             .DefaultExt = "scj"
             ' ShowDialog returns DialogResult, and OK has the value 1, so only an OK choice is
             ' kept.
-            I = .ShowDialog()
-            If I = DialogResult.OK Then
+            If .ShowDialog() = DialogResult.OK Then
                 lblFileName.Text = .FileName
             Else
                 Exit Sub
@@ -210,17 +204,12 @@ Friend Class frmOptions
     ''' tracked in ObjSheet.
     ''' </summary>
     Private Sub cmdSheet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSheet.Click
-        Dim I As Integer
-        Dim nFilter As String
-        nFilter = "表格文件 (*.sht)|*.sht"
-
         With OpenFileDlg
             .InitialDirectory = gsPathName & "\sheet"
-            .Filter = nFilter
+            .Filter = "表格文件 (*.sht)|*.sht"
             .FilterIndex = 1
             .DefaultExt = "sht"
-            I = .ShowDialog()
-            If I = DialogResult.OK Then
+            If .ShowDialog() = DialogResult.OK Then
                 If Not ObjSheet Is Nothing Then CType(ObjSheet, TextBox).Text = .FileName
             Else
                 Exit Sub

@@ -841,9 +841,7 @@ L0:
 	End Function
 
 	Private Sub frmSheet_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-		Dim i As Short
-		i = SaveSheet(0)
-		If i = 2 Then e.Cancel = True
+		If SaveSheet(0) = 2 Then e.Cancel = True
 	End Sub
 
 	Private Sub frmSheet_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
