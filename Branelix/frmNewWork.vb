@@ -64,7 +64,7 @@ Public Class frmNewWork
 	Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
 		' Any error skips the remaining steps and is shown; the dialog stays open for a correction.
 		On Error GoTo ErrorHandler
-        Dim s, L As String
+        Dim sFile, sFolder As String
         Dim frm As FrmJs
 
         If txtName.Text = "" Then
@@ -80,13 +80,13 @@ Public Class frmNewWork
         ' A bare project name is placed under gsPathName\work, and the folder is created if it is
         ' missing. A name that PathIsFileName accepts is used as given.
         If PublicFunc.PathIsFileName(txtName.Text) = False Then
-            L = gsPathName + "\work"
-            If Dir(L, FileAttribute.Directory) = "" Then
-                MkDir(L)
+            sFolder = gsPathName + "\work"
+            If Dir(sFolder, FileAttribute.Directory) = "" Then
+                MkDir(sFolder)
             End If
-            L = L + "\"
+            sFolder = sFolder + "\"
         Else
-            L = ""
+            sFolder = ""
         End If
 
         ' GetDirectoryName returns no trailing backslash. This makes the plain concatenations
@@ -99,7 +99,7 @@ Public Class frmNewWork
         End If
 
         With gWork
-            .Name = L & txtName.Text
+            .Name = sFolder & txtName.Text
             .DEKpathName = msDEKPath & msDEKName
             .Explain = txtExplain.Text
             .Address = txtDZ.Text
@@ -168,11 +168,11 @@ Public Class frmNewWork
                 .shtBzsm = gsSheetNo(5)
             End If
 
-            s = .Name & ".JZP"
+            sFile = .Name & ".JZP"
 
             If miType = 0 Then
-                frmM.AddMRU(s)
-                .WriteWork(s)
+                frmM.AddMRU(sFile)
+                .WriteWork(sFile)
             Else
                 ' Answering No clears the flag, so the fee grid is not reloaded, but the project
                 ' is still written.
@@ -189,7 +189,7 @@ Public Class frmNewWork
                     XPFocus(frm.msgFy)
                 End If
 
-                .WriteWork(s)
+                .WriteWork(sFile)
             End If
 
         End With
@@ -386,19 +386,19 @@ ErrorHandler:
         mLoc = CType(sender, TextBox).Tag
     End Sub
 
-    Private Sub SelectTxtSHT(ByVal sA As String)
+    Private Sub SelectTxtSHT(ByVal sSheet As String)
         With Me
             Select Case mLoc
                 Case 0
-                    .txtSheetBranelix.Text = sA
+                    .txtSheetBranelix.Text = sSheet
                 Case 1
-                    .txtSheetClhz.Text = sA
+                    .txtSheetClhz.Text = sSheet
                 Case 2
-                    .txtSheetCltc.Text = sA
+                    .txtSheetCltc.Text = sSheet
                 Case 3
-                    .txtSheetFyqd.Text = sA
+                    .txtSheetFyqd.Text = sSheet
                 Case 4
-                    .txtSheetBzsm.Text = sA
+                    .txtSheetBzsm.Text = sSheet
             End Select
         End With
     End Sub
