@@ -25,7 +25,7 @@ Friend Class frmOptions
         End If
     End Sub
 
-    Private Sub calcbtnd1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Calcbtn1.Click
+    Private Sub Calcbtn1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Calcbtn1.Click
         With OpenFileDlg
             .InitialDirectory = gsPathName & "\dek"
             .Filter = "市场价文件(*.scj)|*.scj"
@@ -164,36 +164,36 @@ Friend Class frmOptions
         gbPrintCellZoomPage = Check6.Checked
         gbPrintCellCM = PrnCheck1.Checked
 
-        Dim nStr As String
+        Dim sLine As String
         ' user.ini is written only when a name is given; a blank name leaves the file unchanged.
         ' The line has 11 comma-separated fields in the same order frmOptions_Load reads from
         ' gsUser(0) to gsUser(10).
         If txtName.Text <> "" Then
-            nStr = txtName.Text & ","
-            nStr = nStr & CStr(IIf(oLX1.Checked, 0, 1)) & ","
+            sLine = txtName.Text & ","
+            sLine = sLine & CStr(IIf(oLX1.Checked, 0, 1)) & ","
             ' The grade is saved as item text, but the sub-grade is saved as an index.
-            nStr = nStr & cboQFJB.Text & "," & cboQFJB2.SelectedIndex & ","
-            nStr = nStr & CStr(IIf(oFy1.Checked, 0, 1)) & ","
+            sLine = sLine & cboQFJB.Text & "," & cboQFJB2.SelectedIndex & ","
+            sLine = sLine & CStr(IIf(oFy1.Checked, 0, 1)) & ","
             ' A blank fee is written as "0", and the box itself is also set to "0".
             If txtFy_0.Text = "" Then txtFy_0.Text = "0"
-            nStr = nStr & txtFy_0.Text & ","
+            sLine = sLine & txtFy_0.Text & ","
             If txtFy_1.Text = "" Then txtFy_1.Text = "0"
-            nStr = nStr & txtFy_1.Text & ","
+            sLine = sLine & txtFy_1.Text & ","
             If txtFy_2.Text = "" Then txtFy_2.Text = "0"
-            nStr = nStr & txtFy_2.Text & ","
+            sLine = sLine & txtFy_2.Text & ","
             If txtFy_3.Text = "" Then txtFy_3.Text = "0"
-            nStr = nStr & txtFy_3.Text & ","
+            sLine = sLine & txtFy_3.Text & ","
             If txtFy_4.Text = "" Then txtFy_4.Text = "0"
-            nStr = nStr & txtFy_4.Text & ","
+            sLine = sLine & txtFy_4.Text & ","
             If txtFy_5.Text = "" Then txtFy_5.Text = "0"
-            nStr = nStr & txtFy_5.Text
+            sLine = sLine & txtFy_5.Text
             'write
             I = FreeFile()
             ' OpenMode.Output replaces the whole file with this single line.
             FileOpen(I, gsPathName & "\user.ini", OpenMode.Output)
-            PrintLine(I, nStr)
+            PrintLine(I, sLine)
             FileClose(I)
-            gsUser = Split(nStr, ",")
+            gsUser = Split(sLine, ",")
         End If
 
         Me.Close()
@@ -341,30 +341,30 @@ Friend Class frmOptions
     ''' </summary>
     Private Sub ofy1_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles oFy1.CheckedChanged
         If CType(eventSender, RadioButton).Checked Then
-            HiddenFy(False)
+            EnableFy(False)
         End If
     End Sub
 
     ''' <summary>
     ''' True enables the custom fee labels and boxes, and False disables them; nothing is hidden.
     ''' </summary>
-    Private Sub HiddenFy(ByVal bFlag As Boolean)
-        Label1_0.Enabled = bFlag
-        Label1_1.Enabled = bFlag
-        Label1_2.Enabled = bFlag
-        Label1_3.Enabled = bFlag
-        Label1_4.Enabled = bFlag
-        txtFy_0.Enabled = bFlag
-        txtFy_1.Enabled = bFlag
-        txtFy_2.Enabled = bFlag
-        txtFy_3.Enabled = bFlag
-        txtFy_4.Enabled = bFlag
-        txtFy_5.Enabled = bFlag
+    Private Sub EnableFy(ByVal bEnable As Boolean)
+        Label1_0.Enabled = bEnable
+        Label1_1.Enabled = bEnable
+        Label1_2.Enabled = bEnable
+        Label1_3.Enabled = bEnable
+        Label1_4.Enabled = bEnable
+        txtFy_0.Enabled = bEnable
+        txtFy_1.Enabled = bEnable
+        txtFy_2.Enabled = bEnable
+        txtFy_3.Enabled = bEnable
+        txtFy_4.Enabled = bEnable
+        txtFy_5.Enabled = bEnable
     End Sub
 
     Private Sub oFy2_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles oFy2.CheckedChanged
         If CType(eventSender, RadioButton).Checked Then
-            HiddenFy(True)
+            EnableFy(True)
         End If
     End Sub
 
@@ -375,9 +375,9 @@ Friend Class frmOptions
     ''' This only changes the preview; the colour is copied to gMsgCellBKColor on OK.
     ''' </summary>
     Private Sub calcButtonColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles calcButtonColor.Click
-        Dim mColorDialog As New ColorDialog
-        If mColorDialog.ShowDialog() = DialogResult.OK Then
-            calcPicColor.BackColor = mColorDialog.Color
+        Dim dlgColor As New ColorDialog
+        If dlgColor.ShowDialog() = DialogResult.OK Then
+            calcPicColor.BackColor = dlgColor.Color
         End If
     End Sub
     ''' <summary>
