@@ -23,10 +23,10 @@ Public Class frmPageSettings
     Private Sub cboPrint_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboPrint.SelectedIndexChanged
         ' Static keeps the last handled index between calls, so the printer is set again only when
         ' the choice changes.
-        Static ph As Integer = Nothing
-        If cboPrint.SelectedIndex <> ph Then
+        Static iLastIndex As Integer = Nothing
+        If cboPrint.SelectedIndex <> iLastIndex Then
             Me.mPrinterSettings.PrinterName = cboPrint.Text
-            ph = cboPrint.SelectedIndex
+            iLastIndex = cboPrint.SelectedIndex
             ChangePaper()
         End If
     End Sub
@@ -50,15 +50,15 @@ Public Class frmPageSettings
         ' This runs when portrait is left for landscape. The top and bottom margins trade places
         ' with the left and right ones, and height and width swap.
         If rbH.Checked = False Then
-            Dim temp0, temp1, temp2, temp3 As String
-            temp0 = txtUp.Text
-            temp1 = txtDown.Text
-            temp2 = txtLeft.Text
-            temp3 = txtRight.Text
-            txtUp.Text = temp2
-            txtDown.Text = temp3
-            txtLeft.Text = temp0
-            txtRight.Text = temp1
+            Dim sUp, sDown, sLeft, sRight As String
+            sUp = txtUp.Text
+            sDown = txtDown.Text
+            sLeft = txtLeft.Text
+            sRight = txtRight.Text
+            txtUp.Text = sLeft
+            txtDown.Text = sRight
+            txtLeft.Text = sUp
+            txtRight.Text = sDown
             txtWidth.Text = Format(mPrinterSettings.PaperSizes(cboPaper.SelectedIndex).Height / 100 * 2.54F, "0.0")
             txtHeight.Text = Format(mPrinterSettings.PaperSizes(cboPaper.SelectedIndex).Width / 100 * 2.54F, "0.0")
         End If
@@ -68,15 +68,15 @@ Public Class frmPageSettings
         ' The same swap again restores the portrait layout, and height and width return to the
         ' paper's own values.
         If rbW.Checked = False Then
-            Dim temp0, temp1, temp2, temp3 As String
-            temp0 = txtLeft.Text
-            temp1 = txtRight.Text
-            temp2 = txtUp.Text
-            temp3 = txtDown.Text
-            txtUp.Text = temp0
-            txtDown.Text = temp1
-            txtLeft.Text = temp2
-            txtRight.Text = temp3
+            Dim sLeft, sRight, sUp, sDown As String
+            sLeft = txtLeft.Text
+            sRight = txtRight.Text
+            sUp = txtUp.Text
+            sDown = txtDown.Text
+            txtUp.Text = sLeft
+            txtDown.Text = sRight
+            txtLeft.Text = sUp
+            txtRight.Text = sDown
             txtHeight.Text = Format(mPrinterSettings.PaperSizes(cboPaper.SelectedIndex).Height / 100 * 2.54F, "0.0")
             txtWidth.Text = Format(mPrinterSettings.PaperSizes(cboPaper.SelectedIndex).Width / 100 * 2.54F, "0.0")
         End If
