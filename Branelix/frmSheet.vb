@@ -206,7 +206,7 @@ Public Class frmSheet : Inherits System.Windows.Forms.Form
 		On Error Resume Next
 		Dim oStyle As C1.Win.C1FlexGrid.CellStyle
 		Dim i, j As Integer
-		Dim oRet As Object
+		Dim oData As Object
 
 		Dim msg As C1.Win.C1FlexGrid.C1FlexGrid
 		msg = DirectCast(sender, C1.Win.C1FlexGrid.C1FlexGrid)
@@ -222,9 +222,9 @@ Public Class frmSheet : Inherits System.Windows.Forms.Form
 		End If
 
 		Dim oToolBar As DevComponents.DotNetBar.Bar
-		oRet = msg.Item(msg.Row, msg.Col)
-		If Not IsNothing(oRet) Then
-			MsgBar(oRet.ToString, False)
+		oData = msg.Item(msg.Row, msg.Col)
+		If Not IsNothing(oData) Then
+			MsgBar(oData.ToString, False)
 		Else
 			MsgBar("", False)
 		End If
@@ -328,8 +328,8 @@ L0:
 				c = e.Col
 
 				If CInt(.Rows(r).UserData) = 1 Then
-					Dim r1 As Rectangle = .GetCellRect(r, c, False)
-					cboMsg.Width = r1.Width + 1
+					Dim rCell As Rectangle = .GetCellRect(r, c, False)
+					cboMsg.Width = rCell.Width + 1
 				End If
 
 				' Keeps the two grids' column widths equal so cells line up vertically.
@@ -354,8 +354,8 @@ L0:
 			c = .Col
 
 			If CInt(.Rows(r).UserData) = 1 Then
-				Dim r1 As Rectangle = .GetCellRect(r, c, False)
-				cboMsg.Height = r1.Height
+				Dim rCell As Rectangle = .GetCellRect(r, c, False)
+				cboMsg.Height = rCell.Height
 			End If
 		End With
 
@@ -427,7 +427,7 @@ L0:
 	''' <summary>
 	''' The column is inserted at the same index in both grids to keep them aligned.
 	''' </summary>
-	Private Sub InsCol1()
+	Private Sub InsColAtCursor()
 		Dim c As Integer
 		With msgSheet
 			c = .Col
@@ -453,7 +453,7 @@ L0:
 	''' <summary>
 	''' The same index is removed from both grids to keep their columns aligned.
 	''' </summary>
-	Private Sub DelCol1()
+	Private Sub DelColAtCursor()
 		Dim c As Integer
 		With msgSheet
 			c = .Col
@@ -546,23 +546,23 @@ L0:
 	End Sub
 
 	Private Sub cboYY_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboYY.SelectedIndexChanged
-		Dim it As System.Windows.Forms.TextBox
-		Dim it1 As C1.Win.C1FlexGrid.C1FlexGrid
+		Dim txt As System.Windows.Forms.TextBox
+		Dim msg As C1.Win.C1FlexGrid.C1FlexGrid
 
 		If TypeOf (mObj) Is System.Windows.Forms.TextBox Then
-			it = mObj
+			txt = mObj
 			' msYY and msYY1 are indexed together, so both constants must keep the same count and
 			' order; choosing 工程名称 appends "`name`".
-			it.Text = it.Text & "`" & msYY1(cboYY.SelectedIndex) & "`"
-			it.Focus()
-			it = Nothing
+			txt.Text = txt.Text & "`" & msYY1(cboYY.SelectedIndex) & "`"
+			txt.Focus()
+			txt = Nothing
 		ElseIf TypeOf (mObj) Is C1.Win.C1FlexGrid.C1FlexGrid Then
-			it1 = mObj
-			With it1
+			msg = mObj
+			With msg
 				.Item(.Row, .Col) = CStr(.Item(.Row, .Col)) & "`" & msYY1(cboYY.SelectedIndex) & "`"
 			End With
-			it1.Focus()
-			it1 = Nothing
+			msg.Focus()
+			msg = Nothing
 		End If
 	End Sub
 
@@ -586,7 +586,7 @@ L0:
 		Dim i As Integer
 		Dim ii As Integer
 		Dim sName As String
-		Dim sName1 As String
+		Dim sTmpName As String
 		Dim sMsg As String
 		Dim h As System.IO.FileStream
 		Dim b As System.IO.BinaryWriter
@@ -629,15 +629,15 @@ L0:
 
 				If sName <> "" Then
 					'如果以前有同名文件
-					sName1 = sName & ".tmp"
+					sTmpName = sName & ".tmp"
 
-					If Dir(sName1, FileAttribute.Normal) <> "" Then
-						Kill(sName1)
+					If Dir(sTmpName, FileAttribute.Normal) <> "" Then
+						Kill(sTmpName)
 					End If
 
 					' CreateNew throws if the temp file exists, which is why it is deleted first;
 					' the target file is replaced only after the whole temp file has been written.
-					h = New System.IO.FileStream(sName1, IO.FileMode.CreateNew)
+					h = New System.IO.FileStream(sTmpName, IO.FileMode.CreateNew)
 					b = New System.IO.BinaryWriter(h)
 					' The write order here is the file layout and must match OpenSheet: header,
 					' seven text boxes, type, group count, Option1, grid sizes, heights, widths,
@@ -714,7 +714,7 @@ L0:
 					If Dir(sName) <> "" Then
 						Kill(sName)
 					End If
-					Rename(sName1, sName)
+					Rename(sTmpName, sName)
 					Me.Text = sName
 					SaveSheet = 0
 				Else
@@ -920,11 +920,11 @@ L0:
 			Case "tbbSetH"
 				Call mFlexGrid.SetRowHeight(data)
 			Case "tbbInsCol"
-				Call InsCol1()
+				Call InsColAtCursor()
 			Case "tbbInsColInEnd"
 				Call InsCol()
 			Case "tbbDelCol"
-				Call DelCol1()
+				Call DelColAtCursor()
 			Case "tbbDelColInEnd"
 				Call DelCol()
 			Case "tbbSetW"
