@@ -28,17 +28,12 @@ Public Class frmNewWork
 	''' choice stays.
 	''' </summary>
 	Private Sub cmdListDEK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdListDEK.Click
-        Dim I As Integer
-        Dim filterstring As String
-
         With OpenFileDlg
             .InitialDirectory = gsPathName & "\dek"
-            filterstring = "数据(定额)文件 (*.mdb)|*.mdb"
-            .Filter = filterstring
+            .Filter = "数据(定额)文件 (*.mdb)|*.mdb"
             .FilterIndex = 1
             .DefaultExt = "MDB"
-            I = .ShowDialog()
-            If I = System.Windows.Forms.DialogResult.OK Then
+            If .ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 msDEKPath = IO.Path.GetDirectoryName(.FileName)
                 msDEKName = IO.Path.GetFileName(.FileName)
             Else
@@ -52,18 +47,13 @@ Public Class frmNewWork
     ''' the sheet list gives.
     ''' </summary>
     Private Sub cmdListSheet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdListSheet.Click
-        Dim I As Integer
-        Dim filterstring As String
-
         With OpenFileDlg
             .InitialDirectory = gsPathName + "\sheet"
-            filterstring = "表格文件 (*.sht)|*.sht"
-            .Filter = filterstring
+            .Filter = "表格文件 (*.sht)|*.sht"
             .FilterIndex = 1
             .DefaultExt = "SHT"
 
-            I = .ShowDialog()
-            If I = DialogResult.OK Then
+            If .ShowDialog() = DialogResult.OK Then
                 SelectTxtSHT(.FileName)
             Else
                 Exit Sub
@@ -74,7 +64,7 @@ Public Class frmNewWork
 	Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
 		' Any error skips the remaining steps and is shown; the dialog stays open for a correction.
 		On Error GoTo ErrorHandler
-        Dim s, L As String
+        Dim sFile, sFolder As String
         Dim frm As FrmJs
 
         If txtName.Text = "" Then
@@ -90,13 +80,13 @@ Public Class frmNewWork
         ' A bare project name is placed under gsPathName\work, and the folder is created if it is
         ' missing. A name that PathIsFileName accepts is used as given.
         If PublicFunc.PathIsFileName(txtName.Text) = False Then
-            L = gsPathName + "\work"
-            If Dir(L, FileAttribute.Directory) = "" Then
-                MkDir(L)
+            sFolder = gsPathName + "\work"
+            If Dir(sFolder, FileAttribute.Directory) = "" Then
+                MkDir(sFolder)
             End If
-            L = L + "\"
+            sFolder = sFolder + "\"
         Else
-            L = ""
+            sFolder = ""
         End If
 
         ' GetDirectoryName returns no trailing backslash. This makes the plain concatenations
@@ -109,7 +99,7 @@ Public Class frmNewWork
         End If
 
         With gWork
-            .Name = L & txtName.Text
+            .Name = sFolder & txtName.Text
             .DEKpathName = msDEKPath & msDEKName
             .Explain = txtExplain.Text
             .Address = txtDZ.Text
@@ -126,7 +116,7 @@ Public Class frmNewWork
             .JSDW = txtJSDW.Text
             .JZMJ = Val(txtJZMJ.Text)
 
-            If Check1.CheckState = 1 Then
+            If Check1.CheckState = CheckState.Checked Then
                 ' "-1" marks custom rates. OpenProg checks for it to restore Check1.
                 .QFJB = "-1"
             Else
@@ -178,11 +168,11 @@ Public Class frmNewWork
                 .shtBzsm = gsSheetNo(5)
             End If
 
-            s = .Name & ".JZP"
+            sFile = .Name & ".JZP"
 
             If miType = 0 Then
-                frmM.AddMRU(s)
-                .WriteWork(s)
+                frmM.AddMRU(sFile)
+                .WriteWork(sFile)
             Else
                 ' Answering No clears the flag, so the fee grid is not reloaded, but the project
                 ' is still written.
@@ -199,7 +189,7 @@ Public Class frmNewWork
                     XPFocus(frm.msgFy)
                 End If
 
-                .WriteWork(s)
+                .WriteWork(sFile)
             End If
 
         End With
@@ -296,7 +286,7 @@ ErrorHandler:
                 cboQFJB.Text = gsUser(2)
                 cboQFJB2.SelectedIndex = gsUser(3)
                 If Val(gsUser(4)) <> 0 Then
-                    Check1.CheckState = 1
+                    Check1.CheckState = CheckState.Checked
                 End If
             Else
                 cboQFJB.SelectedIndex = 2
@@ -358,7 +348,7 @@ ErrorHandler:
             txtJSDW.Text = .JSDW
             txtJZMJ.Text = .JZMJ
             If .QFJB = "-1" Then
-                Check1.CheckState = 1
+                Check1.CheckState = CheckState.Checked
             Else
                 cboQFJB.Text = .QFJB
             End If
@@ -396,19 +386,19 @@ ErrorHandler:
         mLoc = CType(sender, TextBox).Tag
     End Sub
 
-    Private Sub SelectTxtSHT(ByVal sA As String)
+    Private Sub SelectTxtSHT(ByVal sSheet As String)
         With Me
             Select Case mLoc
                 Case 0
-                    .txtSheetBranelix.Text = sA
+                    .txtSheetBranelix.Text = sSheet
                 Case 1
-                    .txtSheetClhz.Text = sA
+                    .txtSheetClhz.Text = sSheet
                 Case 2
-                    .txtSheetCltc.Text = sA
+                    .txtSheetCltc.Text = sSheet
                 Case 3
-                    .txtSheetFyqd.Text = sA
+                    .txtSheetFyqd.Text = sSheet
                 Case 4
-                    .txtSheetBzsm.Text = sA
+                    .txtSheetBzsm.Text = sSheet
             End Select
         End With
     End Sub
