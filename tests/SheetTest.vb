@@ -28,7 +28,7 @@ Public Class SheetTest
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Do While colForms.Count > 0
-            Dim f As Form = CType(colForms(1), Form)
+            Dim f As Form = colForms(1)
             If TypeOf f Is FrmJs Then
                 CType(f, FrmJs).miWorkChange = 0
                 f.Close()
