@@ -36,8 +36,8 @@ Public Class MainWindowTest
         Assert.False(frmM.DotNetBar1.Bars("toolbarJs").Visible)
 
         Dim a As New Form, b As New Form
-        Assert.Equal(1, LoadNewD(a, "", 4))
-        Assert.Equal(2, LoadNewD(b, "", 4))
+        Assert.Equal(1, LoadNewD(a, "", FormType.Sheet))
+        Assert.Equal(2, LoadNewD(b, "", FormType.Sheet))
         ClickMenu("mnuWindowTileVertical")
         Assert.Equal(a.Top, b.Top)
         Assert.NotEqual(a.Left, b.Left)
@@ -66,7 +66,7 @@ Public Class MainWindowTest
         StartMain(True)
         Dim f As New Form, g As New C1.Win.C1FlexGrid.C1FlexGrid
         f.Controls.Add(g)
-        LoadNewD(f, "", 4)
+        LoadNewD(f, "", FormType.Sheet)
         f.ActiveControl = g
         ClickToolbar("tbbH")
         Assert.True(g.GetCellStyleDisplay(1, 1).Font.Bold)
