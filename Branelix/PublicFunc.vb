@@ -74,12 +74,12 @@ Module PublicFunc
     '返回：Boolean 是一个布尔量，
     'true=它有一个文件路径，
     'fasle=它没有一个文件路径。
-    Public Function PathIsFileName(ByVal FileName As String) As Boolean
+    Public Function FileNameHasPath(ByVal FileName As String) As Boolean
         If InStr(FileName, "\") = 0 Then
-            PathIsFileName = False
+            FileNameHasPath = False
 
         Else
-            PathIsFileName = True
+            FileNameHasPath = True
 
         End If
     End Function

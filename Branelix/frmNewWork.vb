@@ -78,8 +78,8 @@ Public Class frmNewWork
         End If
 
         ' A bare project name is placed under gsPathName\work, and the folder is created if it is
-        ' missing. A name that PathIsFileName accepts is used as given.
-        If PublicFunc.PathIsFileName(txtName.Text) = False Then
+        ' missing. A name that FileNameHasPath accepts is used as given.
+        If PublicFunc.FileNameHasPath(txtName.Text) = False Then
             sFolder = gsPathName + "\work"
             If Dir(sFolder, FileAttribute.Directory) = "" Then
                 MkDir(sFolder)
