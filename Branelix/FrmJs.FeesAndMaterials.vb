@@ -46,7 +46,7 @@ Partial Public Class FrmJs
                         j = InStr(s1, msFys(m))
                         If j Then
                             ' Only the first fee name found is substituted, at every copy; the search then stops.
-                            s1 = Replace(s1, msFys(m), "[" & gdFy(m) & "]")
+                            s1 = Replace(s1, msFys(m), "[" & mdFy(m) & "]")
                             Exit For
                         End If
                     Next
@@ -62,7 +62,7 @@ Partial Public Class FrmJs
                         s1 = .Item(k + lRow, 6)
                         j = InStr(s1, msFys(m))
                         If j Then
-                            s1 = Replace(s1, msFys(m), "[" & gdFy(m) & "]")
+                            s1 = Replace(s1, msFys(m), "[" & mdFy(m) & "]")
                             j = InStr(s1, "费率")
                             If j Then
                                 sRate = Val(.Item(k + lRow, 4)) / 100
@@ -466,7 +466,7 @@ Partial Public Class FrmJs
                 End If
 
                 dQty = 0
-                ' Sum the price differences into the total row; gdFy(4) passes this total to the
+                ' Sum the price differences into the total row; mdFy(4) passes this total to the
                 ' fee formulas. The rows are counted again, as formwork rows may have been added
                 ' or removed above.
                 For i = 1 To .Rows.Count - 2
@@ -475,7 +475,7 @@ Partial Public Class FrmJs
                 Next
                 l = .Rows.Count - 1
                 .Item(l, 8) = dQty
-                gdFy(4) = Val(.Item(l, 8))
+                mdFy(4) = Val(.Item(l, 8))
             End With
             mbAddOrDelCl = True
         End If

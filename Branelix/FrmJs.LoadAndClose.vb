@@ -157,10 +157,10 @@ Partial Public Class FrmJs
             sGCLB = Microsoft.VisualBasic.Left$(sCaption, Len(sCaption) - 8 - Len(gWork.NoPathName))
             mTableName = gData.Tables(sGCLB)
             msScjName = gsPathName & "\dek\New.scj"
-            ' gdFy must already hold at least 8 elements, and msClDws, msTzxs and msgDisp at least
+            ' mdFy must already hold at least 8 elements, and msClDws, msTzxs and msgDisp at least
             ' 4.
             For iCol = 0 To 7
-                gdFy(iCol) = 0
+                mdFy(iCol) = 0
             Next iCol
             msClDws(0) = "T"
             msClDws(1) = "M3"

@@ -64,14 +64,14 @@ Partial Public Class FrmJs
 
             dData = 0
             lRows = .Rows.Count - 2
-            ' The price differences of all data rows are summed into the total row and gdFy(4).
+            ' The price differences of all data rows are summed into the total row and mdFy(4).
             For i = .Rows.Fixed To lRows
                 dDj = Val(.Item(i, 8))
                 If dDj <> 0 Then dData = dData + dDj
             Next
             lRows = .Rows.Count - 1
             .Item(lRows, 8) = dData
-            gdFy(4) = dData
+            mdFy(4) = dData
 
         End With
         Return 1

@@ -32,7 +32,7 @@ Partial Public Class FrmJs
         mformat = New StringFormat
         iAlign = title.CellAlignment
         'DrawString(string, font, brush, layoutRectangle, format)
-        Me.giPages = Me.msgPrint.PrintParameters.PageCount
+        Me.miPages = Me.msgPrint.PrintParameters.PageCount
         Me.miThePage = Me.msgPrint.PrintParameters.PageNumber
         ' The stored alignment code has 1 and 2 the other way round from StringAlignment (Center =
         ' 1, Far = 2), so the two are swapped here. Code 0 (Near) passes through unchanged.

@@ -334,10 +334,10 @@ ErrorHand:
 				If iType = 0 Then
 					' The row's column-9 total is taken out under the old VAT type and then added
 					' under the new one. Type 0 only removes it.
-					AddOrDelZZS(gdFy(5), gdFy(6), gdFy(7), -dZH, iOldType, iCurRow, 0)
+					AddOrDelZZS(mdFy(5), mdFy(6), mdFy(7), -dZH, iOldType, iCurRow, 0)
 				Else
-					If iOldType <> 0 Then AddOrDelZZS(gdFy(5), gdFy(6), gdFy(7), -dZH, iOldType, iCurRow, 0)
-					AddOrDelZZS(gdFy(5), gdFy(6), gdFy(7), dZH, iType, iCurRow, 0)
+					If iOldType <> 0 Then AddOrDelZZS(mdFy(5), mdFy(6), mdFy(7), -dZH, iOldType, iCurRow, 0)
+					AddOrDelZZS(mdFy(5), mdFy(6), mdFy(7), dZH, iType, iCurRow, 0)
 				End If
 				CalcFy(3)
 			End If
@@ -469,10 +469,10 @@ ErrorHand:
                 .Item(iLoc, 10) = Val(.Item(iLoc, 10)) + dHLf
                 .Item(iLoc, 11) = Val(.Item(iLoc, 11)) + dHJhf
                 .Item(iLoc, 12) = Val(.Item(iLoc, 12)) + dHJf
-                gdFy(0) = Val(.Item(iLoc, 9))
-                gdFy(1) = Val(.Item(iLoc, 10))
-                gdFy(2) = Val(.Item(iLoc, 11))
-                gdFy(3) = Val(.Item(iLoc, 12))
+                mdFy(0) = Val(.Item(iLoc, 9))
+                mdFy(1) = Val(.Item(iLoc, 10))
+                mdFy(2) = Val(.Item(iLoc, 11))
+                mdFy(3) = Val(.Item(iLoc, 12))
 
                 .Item(lRow, 9) = dRfo
                 .Item(lRow, 10) = dFo
@@ -485,7 +485,7 @@ ErrorHand:
                     If iLoc <> 0 Then
                         ' The VAT entry moves by the same total-cost delta, and CInt rounds the
                         ' quantity to an integer.
-                        AddOrDelZZS(gdFy(5), gdFy(6), gdFy(7), dHZf, iLoc, lRow, CInt(dS))
+                        AddOrDelZZS(mdFy(5), mdFy(6), mdFy(7), dHZf, iLoc, lRow, CInt(dS))
                     End If
                 End If
 
@@ -541,7 +541,7 @@ ErrorHand:
                     .Item(lRow, 8) = dHLf
                     iLoc = .Rows.Count - 1
                     .Item(iLoc, 8) = Val(.Item(iLoc, 8)) + dS
-                    gdFy(4) = Val(.Item(iLoc, 8))
+                    mdFy(4) = Val(.Item(iLoc, 8))
                     CalcFy(3)
                 End With
 

@@ -77,9 +77,9 @@ Partial Public Class FrmJs
                     .XjRow = CInt(sCell(5))
                 End With
             Next
-            gdFy(5) = br.ReadDouble()
-            gdFy(6) = br.ReadDouble()
-            gdFy(7) = br.ReadDouble()
+            mdFy(5) = br.ReadDouble()
+            mdFy(6) = br.ReadDouble()
+            mdFy(7) = br.ReadDouble()
             With msgPrintersetting
                 sData = br.ReadString()
                 ' A printer of another machine is left to the default one.
@@ -113,10 +113,10 @@ Partial Public Class FrmJs
         SetmsAllCl()
         With msgDe
             For I = 0 To 3
-                gdFy(I) = Val(.Item(.Rows.Count - 1, iDE_Zjj + I))
+                mdFy(I) = Val(.Item(.Rows.Count - 1, iDE_Zjj + I))
             Next
         End With
-        gdFy(4) = Val(msgCl.Item(msgCl.Rows.Count - 1, iCL_Hj))
+        mdFy(4) = Val(msgCl.Item(msgCl.Rows.Count - 1, iCL_Hj))
         ReadFy(0)
         Return 0
     End Function

@@ -9,8 +9,8 @@ Partial Public Class FrmJs
         Dim sTemp As String, sName As String, sFyTable As String, sZjTable As String, sFylbTable As String
         Dim s() As String, rValu() As Single, rValu2() As Single, drs() As DataRow
         Dim t As Integer
-        ' Indices 0 to 7 match gdFy slots, so this order must not change. Index 8, "费率", is
-        ' replaced by each row's own rate in rValu2 rather than a gdFy total.
+        ' Indices 0 to 7 match mdFy slots, so this order must not change. Index 8, "费率", is
+        ' replaced by each row's own rate in rValu2 rather than a mdFy total.
         msFys(0) = "总基价" : msFys(1) = "总人工费" : msFys(2) = "总材料费" : msFys(3) = "总机械费" : msFys(4) = "材料价差"
         msFys(5) = "钢筋砼" : msFys(6) = "金属构件" : msFys(7) = "木门窗" : msFys(8) = "费率"
         If iType <> 0 Then ClearGrid(msgFy)
@@ -158,8 +158,8 @@ Partial Public Class FrmJs
                     If n <> 0 Then
                         If i <> 8 Then
                             ' Puts the current total in place of every copy of the name. For
-                            ' example, "总人工费*费率" with gdFy(1) = 1000 becomes "[1000]*费率".
-                            msGs(j) = Replace(msGs(j), msFys(i), "[" & CStr(gdFy(i)) & "]")
+                            ' example, "总人工费*费率" with mdFy(1) = 1000 becomes "[1000]*费率".
+                            msGs(j) = Replace(msGs(j), msFys(i), "[" & CStr(mdFy(i)) & "]")
                         Else
                             msGs(j) = Replace(msGs(j), msFys(i), "[" & CStr(rValu2(j)) & "]")
                         End If
@@ -188,7 +188,7 @@ Partial Public Class FrmJs
                     n = InStr(msGs(j), msFys(i))
                     If n <> 0 Then
                         If i <> 8 Then
-                            msGs(j) = Replace(msGs(j), msFys(i), "[" & CStr(gdFy(i)) & "]")
+                            msGs(j) = Replace(msGs(j), msFys(i), "[" & CStr(mdFy(i)) & "]")
                         Else
                             msGs(j) = Replace(msGs(j), msFys(i), "[" & CStr(rValu2(j)) & "]")
                         End If
@@ -253,7 +253,7 @@ DO_LOOP:
                     Case "gcdz" : sValue = .Address
                     Case "dqlb" : sValue = .DQLB
                     Case "date" : sValue = .CalcDate
-                    Case "pages" : sValue = giPages
+                    Case "pages" : sValue = miPages
                     Case "page" : sValue = miThePage
                     Case "gclx" : sValue = .GCLX
                     Case "gclb" : sValue = .GCLB
@@ -274,14 +274,14 @@ DO_LOOP:
                     Case "jsdw" : sValue = .JSDW
                     Case "sgdw" : sValue = .SGDW
                     Case "jzmj" : sValue = .JZMJ
-                    Case "y_rg" : sValue = gdFy(1)
-                    Case "y_cl" : sValue = gdFy(2)
-                    Case "y_jx" : sValue = gdFy(3)
-                    Case "y_jj" : sValue = gdFy(0)
-                    Case "y_gjt" : sValue = gdFy(5)
-                    Case "y_mm" : sValue = gdFy(7)
-                    Case "y_js" : sValue = gdFy(6)
-                    Case "c_hj" : sValue = gdFy(4)
+                    Case "y_rg" : sValue = mdFy(1)
+                    Case "y_cl" : sValue = mdFy(2)
+                    Case "y_jx" : sValue = mdFy(3)
+                    Case "y_jj" : sValue = mdFy(0)
+                    Case "y_gjt" : sValue = mdFy(5)
+                    Case "y_mm" : sValue = mdFy(7)
+                    Case "y_js" : sValue = mdFy(6)
+                    Case "c_hj" : sValue = mdFy(4)
                     Case "c_gc"
                         ' The material figures are recomputed on each use unless mbAddOrDelCl is
                         ' set.

@@ -26,9 +26,9 @@ Partial Public Class FrmJs
         Dim Y4, xjK, sumxjK As Double
         Dim iRS As Integer
         Dim dJE As Double
-        gdFy(5) = 0 '增值费
-        gdFy(6) = 0
-        gdFy(7) = 0
+        mdFy(5) = 0 '增值费
+        mdFy(6) = 0
+        mdFy(7) = 0
         With msgDe
             i = 1
             For iRS = 1 To miDirNum
@@ -51,11 +51,11 @@ Partial Public Class FrmJs
                             iZZSType = GetZZSType(xx)
                             If iZZSType <> 0 Then
                                 If iZZSType = mGJ Then
-                                    gdFy(5) = gdFy(5) + dZjj
+                                    mdFy(5) = mdFy(5) + dZjj
                                 ElseIf iZZSType = mJS Then
-                                    gdFy(6) = gdFy(6) + dZjj
+                                    mdFy(6) = mdFy(6) + dZjj
                                 ElseIf iZZSType = mMM Then
-                                    gdFy(7) = gdFy(7) + dZjj
+                                    mdFy(7) = mdFy(7) + dZjj
                                 End If
                             End If
                         End If
@@ -74,7 +74,7 @@ Partial Public Class FrmJs
                     sumxjK += xjK
                 End If
             Next iRS
-            ' When the project total is zero, the last row and gdFy(0) to gdFy(3) keep their
+            ' When the project total is zero, the last row and mdFy(0) to mdFy(3) keep their
             ' previous values.
             If sumdxj Then
                 xx = .Rows.Count - 1
@@ -82,10 +82,10 @@ Partial Public Class FrmJs
                 .Item(xx, 10) = sumxjH
                 .Item(xx, 11) = sumxjN
                 .Item(xx, 12) = sumxjK
-                gdFy(0) = sumdxj
-                gdFy(1) = sumxjH
-                gdFy(2) = sumxjN
-                gdFy(3) = sumxjK
+                mdFy(0) = sumdxj
+                mdFy(1) = sumxjH
+                mdFy(2) = sumxjN
+                mdFy(3) = sumxjK
             End If
         End With
     End Sub
@@ -583,10 +583,10 @@ Partial Public Class FrmJs
                             End With
                         Next
                         bw.Write(sData)
-                        ' Only the tax-type sums are stored; gdFy(0) to gdFy(3) are not saved.
-                        bw.Write(gdFy(5))
-                        bw.Write(gdFy(6))
-                        bw.Write(gdFy(7))
+                        ' Only the tax-type sums are stored; mdFy(0) to mdFy(3) are not saved.
+                        bw.Write(mdFy(5))
+                        bw.Write(mdFy(6))
+                        bw.Write(mdFy(7))
                     End With
                     With msgCl
                         For I = 2 To miClID

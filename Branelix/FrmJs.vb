@@ -97,7 +97,7 @@ Partial Public Class FrmJs
     ''' <summary>
     ''' Upper bound 7, so indices 0 to 7 are valid.
     ''' </summary>
-    Private gdFy(7) As Double                       '保存手续费、职工福利费、管理费、亏损贴补、变动差价、预备费
+    Private mdFy(7) As Double                       '保存手续费、职工福利费、管理费、亏损贴补、变动差价、预备费
     '保存运输费率，增加公路运输费定义
     Private mdClDatas(3) As Double                  '用于保存当前工料机下一行的测算数据 长，宽，高，体积
     ''' <summary>
@@ -139,7 +139,7 @@ Partial Public Class FrmJs
     Const mGJ As Integer = 1
     Const mMM As Integer = 3
     Const mJS As Integer = 2
-    Private giPages As Integer                      '页数
+    Private miPages As Integer                      '页数
     Private miThePage As Integer
 
 End Class
